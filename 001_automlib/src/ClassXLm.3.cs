@@ -3,11 +3,6 @@ namespace automlib
 	using System;
 	using System.ComponentModel;
 	using System.Windows.Forms;
-	using DAL;
-	using BLL;
-	using BLL.ELU;
-	using quanovel.Utilidades;
-	using quanovel.Efile;
 	using System.Xml;
 	using System.IO;
 

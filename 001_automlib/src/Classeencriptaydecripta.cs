@@ -182,7 +182,7 @@ namespace automlib
                 string str2 = strArray[num];
                 if (str2.Length == 1)
                 {
-                    str3 = str3 + list.GetByIndex(list.IndexOfKey(str2)).ToString();
+                    str3 = str3 + list.GetByIndex(list.IndexOfKey(str2[0])).ToString();
                 }
             }
             num2 = this.tranformacadeainte(str3);
@@ -220,7 +220,7 @@ namespace automlib
             for (int l = 0; l < chArray4.Length; l++)
             {
                 char c = chArray4[l];
-                str7 = str7 + list.GetKey(list.IndexOfValue(this.tranformacadeainte(c.ToString()))).ToString() + "Z";
+                str7 = str7 + list.GetKey(list.IndexOfValue(c)).ToString() + "Z";
             }
             str4 = str7 + str5;
             if (str4 == id)

@@ -1,0 +1,9 @@
+namespace automlib
+{
+    /// <summary>
+    /// XML validator created by ClassEfilesuport; its callers only create it.
+    /// </summary>
+    public class xlmvalidator
+    {
+    }
+}
