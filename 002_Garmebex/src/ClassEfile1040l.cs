@@ -44,6 +44,7 @@ namespace Garmebex
 				// the file is closed.
 				w.WriteStartElement("SOAP","Envelope","http://schemas.xmlsoap.org/soap/envelope/");
 				w.WriteAttributeString("xmlns","xsi",null,"http://www.w3.org/2001/XMLSchema-instance");
+				w.WriteAttributeString("xmlns","efile",null,"http://www.irs.gov/efile");
 				//Encabezado
 				w.WriteStartElement("SOAP","Header",null);
 					w.WriteStartElement("efile","TransmissionHeader",null);

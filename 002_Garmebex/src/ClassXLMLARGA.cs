@@ -1,5 +1,4 @@
 using System;
-using TributaTipo1;
 using System.Xml;
 using System.Windows.Forms;
 using System.IO;
@@ -1926,12 +1925,11 @@ namespace Garmebex
                     string[] c1 = c.BinRecordLectorI(clienteid + AnejoE, Servidor);
 
                     if (c1 == null) { c1 = a; }
-                    // The DSP marker is searched for in d, and each index where it is found is
-                    // used as the offset into c1. A match needs at least 124 fields after it in
-                    // c1.
-                    for (x1 = 0; x1 < d.Length; x1++)
+                    // Each index of c1 that holds the DSP marker is the offset of one block. A
+                    // match needs at least 124 fields after it in c1.
+                    for (x1 = 0; x1 < c1.Length; x1++)
                     {
-                        if (DSP == d[x1])
+                        if (DSP == c1[x1])
                         {
                             x.WriteStartElement("ScheduleE");
                             x.WriteStartElement("CurrentDepreciation");
@@ -3985,9 +3983,7 @@ namespace Garmebex
                             x.WriteElementString("Code", " ");
 
                             dia = " ";
-                            // This flag index adds xx twice, so it moves by double the marker
-                            // offset.
-                            if (M[37 + xx + xx] == "1") { dia = "Y"; } else { dia = "N"; }
+                            if (M[37 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
                             x.WriteElementString("FillInHerePrincipalIndustry", dia);
 
                             x.WriteElementString("LocationOfPrincipalOffice", M[5 + xx]);

@@ -205,7 +205,7 @@ namespace Garmebex
                 // (139). A shorter array makes the method fail and return false.
                 if (heding[38] == "1")
                 {
-                    str2 = "N";
+                    str2 = "Y";
                     writer.WriteElementString("DeseasedDuringTheYear", str2);
                     // The date is assembled from three header fields in the order [54]-[53]-[52]
                     // and then formatted by FormatDat.
@@ -218,7 +218,7 @@ namespace Garmebex
                 }
                 if (heding[36] == "1")
                 {
-                    str2 = "";
+                    str2 = "Y";
                     writer.WriteElementString("Amended", str2);
                 }
                 else
@@ -603,7 +603,7 @@ namespace Garmebex
                 writer.WriteElementString("SpecialistsName", strArray9[1]);
                 writer.WriteElementString("NameFirmBusiness", strArray9[3]);
                 writer.WriteElementString("RegistrationNo", strArray9[12]);
-                writer.WriteElementString("EmployersIdentificationNo", strArray9[11]);
+                writer.WriteElementString("EmployersIdentificationNo", strArray9[8]);
                 if (strArray9[0x10] == "1")
                 {
                     str2 = "Y";
@@ -615,8 +615,6 @@ namespace Garmebex
                 writer.WriteElementString("SelfEmployed", str2);
                 writer.WriteElementString("Address", strArray9[4]);
                 writer.WriteElementString("Address2", strArray9[10]);
-                // City is read from [11], the same index that EmployersIdentificationNo takes
-                // above.
                 writer.WriteElementString("City", strArray9[11]);
                 writer.WriteElementString("State", strArray9[13]);
                 // When the formatted ZIP comes back empty, the placeholder "00000-0000" is written

@@ -185,8 +185,7 @@ namespace Garmebex
                 toback.WriteEndElement();
                 toback.WriteElementString("SoftwareId", "00000000");
 
-                // This value is written for every planilla, including the annual return.
-                toback.WriteElementString("ReturnType", "941PR");
+                toback.WriteElementString("ReturnType", planilla == 1 ? "940PR" : "941PR");
 
 
 

@@ -59,7 +59,7 @@ namespace Parts.Tests
             Assert.Contains("PR481_2008", xml);
             Assert.Contains("<DeseasedDuringTheYear>Y</DeseasedDuringTheYear>", xml);
             Assert.Contains("<TotalIncomeTaxWithheld>2000.00</TotalIncomeTaxWithheld>", xml);
-            Assert.Contains("corta.xml", Visor());
+            Assert.Contains("corta.xml", Visor("corta.xml"));
         }
 
         [Fact]

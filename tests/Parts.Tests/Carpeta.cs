@@ -27,15 +27,17 @@ namespace Parts.Tests
             return Path.Combine(Servidor, nombre);
         }
 
-        /// <summary>What the viewer stand-in was asked to open, waiting briefly for it to start.</summary>
-        protected string Visor()
+        /// <summary>What the viewer stand-in was asked to open, once it holds esperado (waits up to 5 s).</summary>
+        protected string Visor(string esperado)
         {
             string log = Archivo("viewer.log");
-            for (int i = 0; i < 50 && !File.Exists(log); i++)
+            string texto = "";
+            for (int i = 0; i < 50 && !texto.Contains(esperado); i++)
             {
                 System.Threading.Thread.Sleep(100);
+                texto = File.Exists(log) ? File.ReadAllText(log) : "";
             }
-            return File.Exists(log) ? File.ReadAllText(log) : "";
+            return texto;
         }
 
         /// <summary>A record of n empty slots with the given values set.</summary>
