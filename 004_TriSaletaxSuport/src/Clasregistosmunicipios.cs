@@ -91,11 +91,11 @@ namespace TriSaletaxSuport
                 Stream entrada = theExecutingAssembly.GetManifestResourceStream(direcource);
 
                
-                TributaLib.text.pdf.PdfReader reader = new TributaLib.text.pdf.PdfReader(entrada);
+                iTextSharp.text.pdf.PdfReader reader = new iTextSharp.text.pdf.PdfReader(entrada);
                 int n = reader.NumberOfPages;
                 // Only page 1 of the blank form is used. The output document takes the same size,
                 // so the template coordinates map one to one onto the output page.
-                TributaLib.text.Rectangle pagesize1 = reader.GetPageSize(VV);
+                iTextSharp.text.Rectangle pagesize1 = reader.GetPageSize(VV);
                 float width = pagesize1.Width;
                 float height = pagesize1.Height;
                 // X is 0, so graafangel and postarny are simply the page width and height. All
@@ -116,24 +116,25 @@ namespace TriSaletaxSuport
                 String archople = Direcion_Generar_pdf + "Rejistromunisipal.pdf";
 
 
-                TributaLib.text.Document document = new TributaLib.text.Document(pagesize1, 50, 50, 50, 50);
+                iTextSharp.text.Document document = new iTextSharp.text.Document(pagesize1, 50, 50, 50, 50);
              
                 // FileMode.Create truncates any existing file. If Reader still has the previous
                 // output open, this throws and the catch shows its message. Nothing has been drawn
                 // at that point.
-                TributaLib.text.pdf.PdfWriter writer = TributaLib.text.pdf.PdfWriter.GetInstance(document, new FileStream(archople, FileMode.Create));
+                FileStream salida = new FileStream(archople, FileMode.Create);
+                iTextSharp.text.pdf.PdfWriter writer = iTextSharp.text.pdf.PdfWriter.GetInstance(document, salida);
                
                 document.Open();
           
                
               
 
-                TributaLib.text.pdf.PdfContentByte conten = writer.DirectContent;
+                iTextSharp.text.pdf.PdfContentByte conten = writer.DirectContent;
                 // The page must be started before the imported form is placed on it, or the
                 // template would have no page to land on.
                 document.NewPage();
 
-                TributaLib.text.pdf.PdfImportedPage pagina = writer.GetImportedPage(reader, VV);
+                iTextSharp.text.pdf.PdfImportedPage pagina = writer.GetImportedPage(reader, VV);
 
 
                 // The blank form is laid down first so that every text drawn afterwards sits on
@@ -141,7 +142,7 @@ namespace TriSaletaxSuport
                 conten.AddTemplate(pagina, X, X);
                 // A built-in Type 1 font with Cp1252 encoding and no embedding. Characters outside
                 // that code page will not render.
-                TributaLib.text.pdf.BaseFont fonte = TributaLib.text.pdf.BaseFont.CreateFont("Helvetica-Bold", "Cp1252", false);
+                iTextSharp.text.pdf.BaseFont fonte = iTextSharp.text.pdf.BaseFont.CreateFont("Helvetica-Bold", "Cp1252", false);
 
                 conten.SetFontAndSize(fonte, 09);
                 tempowix = tempowix - 450;
@@ -395,6 +396,7 @@ namespace TriSaletaxSuport
                 // Close must come before Reader is launched. It flushes and releases the file, and
                 // Reader would otherwise get an incomplete or locked PDF.
                 document.Close();
+                salida.Close();
 
                 String filop = "AcroRd32.exe";
 
@@ -452,9 +454,9 @@ namespace TriSaletaxSuport
                 Stream entrada = theExecutingAssembly.GetManifestResourceStream(direcource);
 
 
-                TributaLib.text.pdf.PdfReader reader = new TributaLib.text.pdf.PdfReader(entrada);
+                iTextSharp.text.pdf.PdfReader reader = new iTextSharp.text.pdf.PdfReader(entrada);
                 int n = reader.NumberOfPages;
-                TributaLib.text.Rectangle pagesize1 = reader.GetPageSize(VV);
+                iTextSharp.text.Rectangle pagesize1 = reader.GetPageSize(VV);
                 float width = pagesize1.Width;
                 float height = pagesize1.Height;
                 float graafangel = width - X;
@@ -467,9 +469,10 @@ namespace TriSaletaxSuport
                 String archople = Direcion_Generar_pdf + "Rejistromunisipal.pdf";
 
 
-                TributaLib.text.Document document = new TributaLib.text.Document(pagesize1, 50, 50, 50, 50);
+                iTextSharp.text.Document document = new iTextSharp.text.Document(pagesize1, 50, 50, 50, 50);
 
-                TributaLib.text.pdf.PdfWriter writer = TributaLib.text.pdf.PdfWriter.GetInstance(document, new FileStream(archople, FileMode.Create));
+                FileStream salida = new FileStream(archople, FileMode.Create);
+                iTextSharp.text.pdf.PdfWriter writer = iTextSharp.text.pdf.PdfWriter.GetInstance(document, salida);
 
                 document.Open();
 
@@ -477,14 +480,14 @@ namespace TriSaletaxSuport
 
 
                        
-                TributaLib.text.pdf.PdfContentByte conten = writer.DirectContent;
+                iTextSharp.text.pdf.PdfContentByte conten = writer.DirectContent;
                 document.NewPage();
 
-                TributaLib.text.pdf.PdfImportedPage pagina = writer.GetImportedPage(reader, VV);
+                iTextSharp.text.pdf.PdfImportedPage pagina = writer.GetImportedPage(reader, VV);
 
 
                 conten.AddTemplate(pagina, X, X);
-                TributaLib.text.pdf.BaseFont fonte = TributaLib.text.pdf.BaseFont.CreateFont("Helvetica-Bold", "Cp1252", false);
+                iTextSharp.text.pdf.BaseFont fonte = iTextSharp.text.pdf.BaseFont.CreateFont("Helvetica-Bold", "Cp1252", false);
 
 
                 conten.SetFontAndSize(fonte, 09);
@@ -809,6 +812,7 @@ namespace TriSaletaxSuport
 
 
                 document.Close();
+                salida.Close();
                 String nomdearchivo = "";
                 String filop = "AcroRd32.exe";
 
@@ -862,9 +866,9 @@ namespace TriSaletaxSuport
                 Stream entrada = theExecutingAssembly.GetManifestResourceStream(direcource);
 
 
-                TributaLib.text.pdf.PdfReader reader = new TributaLib.text.pdf.PdfReader(entrada);
+                iTextSharp.text.pdf.PdfReader reader = new iTextSharp.text.pdf.PdfReader(entrada);
                 int n = reader.NumberOfPages;
-                TributaLib.text.Rectangle pagesize1 = reader.GetPageSize(VV);
+                iTextSharp.text.Rectangle pagesize1 = reader.GetPageSize(VV);
                 float width = pagesize1.Width;
                 float height = pagesize1.Height;
                 float graafangel = width - X;
@@ -877,9 +881,10 @@ namespace TriSaletaxSuport
                 String archople = Direcion_Generar_pdf + "Rejistromunisipal.pdf";
 
 
-                TributaLib.text.Document document = new TributaLib.text.Document(pagesize1, 50, 50, 50, 50);
+                iTextSharp.text.Document document = new iTextSharp.text.Document(pagesize1, 50, 50, 50, 50);
 
-                TributaLib.text.pdf.PdfWriter writer = TributaLib.text.pdf.PdfWriter.GetInstance(document, new FileStream(archople, FileMode.Create));
+                FileStream salida = new FileStream(archople, FileMode.Create);
+                iTextSharp.text.pdf.PdfWriter writer = iTextSharp.text.pdf.PdfWriter.GetInstance(document, salida);
 
                 document.Open();
 
@@ -888,14 +893,14 @@ namespace TriSaletaxSuport
 
 
 
-                TributaLib.text.pdf.PdfContentByte conten = writer.DirectContent;
+                iTextSharp.text.pdf.PdfContentByte conten = writer.DirectContent;
                 document.NewPage();
 
-                TributaLib.text.pdf.PdfImportedPage pagina = writer.GetImportedPage(reader, VV);
+                iTextSharp.text.pdf.PdfImportedPage pagina = writer.GetImportedPage(reader, VV);
 
 
                 conten.AddTemplate(pagina, X, X);
-                TributaLib.text.pdf.BaseFont fonte = TributaLib.text.pdf.BaseFont.CreateFont("Helvetica-Bold", "Cp1252", false);
+                iTextSharp.text.pdf.BaseFont fonte = iTextSharp.text.pdf.BaseFont.CreateFont("Helvetica-Bold", "Cp1252", false);
 
 
                 conten.SetFontAndSize(fonte, 09);
@@ -1191,6 +1196,7 @@ namespace TriSaletaxSuport
 
 
                 document.Close();
+                salida.Close();
 
 
 
@@ -1244,9 +1250,9 @@ namespace TriSaletaxSuport
                 Stream entrada = theExecutingAssembly.GetManifestResourceStream(direcource);
 
 
-                TributaLib.text.pdf.PdfReader reader = new TributaLib.text.pdf.PdfReader(entrada);
+                iTextSharp.text.pdf.PdfReader reader = new iTextSharp.text.pdf.PdfReader(entrada);
                 int n = reader.NumberOfPages;
-                TributaLib.text.Rectangle pagesize1 = reader.GetPageSize(VV);
+                iTextSharp.text.Rectangle pagesize1 = reader.GetPageSize(VV);
                 float width = pagesize1.Width;
                 float height = pagesize1.Height;
                 float graafangel = width - X;
@@ -1263,9 +1269,10 @@ namespace TriSaletaxSuport
                 String archople = Direcion_Generar_pdf + "Rejistromunisipal.pdf";
 
 
-                TributaLib.text.Document document = new TributaLib.text.Document(pagesize1, 50, 50, 50, 50);
+                iTextSharp.text.Document document = new iTextSharp.text.Document(pagesize1, 50, 50, 50, 50);
 
-                TributaLib.text.pdf.PdfWriter writer = TributaLib.text.pdf.PdfWriter.GetInstance(document, new FileStream(archople, FileMode.Create));
+                FileStream salida = new FileStream(archople, FileMode.Create);
+                iTextSharp.text.pdf.PdfWriter writer = iTextSharp.text.pdf.PdfWriter.GetInstance(document, salida);
 
                 document.Open();
 
@@ -1274,14 +1281,14 @@ namespace TriSaletaxSuport
 
 
 
-                TributaLib.text.pdf.PdfContentByte conten = writer.DirectContent;
+                iTextSharp.text.pdf.PdfContentByte conten = writer.DirectContent;
                 document.NewPage();
 
-                TributaLib.text.pdf.PdfImportedPage pagina = writer.GetImportedPage(reader, VV);
+                iTextSharp.text.pdf.PdfImportedPage pagina = writer.GetImportedPage(reader, VV);
 
 
                 conten.AddTemplate(pagina, X, X);
-                TributaLib.text.pdf.BaseFont fonte = TributaLib.text.pdf.BaseFont.CreateFont("Helvetica-Bold", "Cp1252", false);
+                iTextSharp.text.pdf.BaseFont fonte = iTextSharp.text.pdf.BaseFont.CreateFont("Helvetica-Bold", "Cp1252", false);
 
 
                 conten.SetFontAndSize(fonte, 09);
@@ -1459,7 +1466,7 @@ namespace TriSaletaxSuport
                 alturi =alturi + 4f;
 
                 texstoxx=libertad.quitaletras(texstoxx);
-                texstoxx = sosaseguin.Trim();
+                texstoxx = texstoxx.Trim();
 
                 // The same last-four rule applies here. The Length checks keep Substring in range
                 // for strings shorter than four characters.
@@ -1666,6 +1673,7 @@ namespace TriSaletaxSuport
 
 
                 document.Close();
+                salida.Close();
 
                 String nomdearchivo = "";
                 String filop = "AcroRd32.exe";

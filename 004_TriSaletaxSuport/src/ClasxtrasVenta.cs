@@ -2,9 +2,9 @@ using System;
 using System.IO;
 using System.Reflection;
 using System.Windows.Forms;
-using TributaLib.text;
-using TributaLib.text.pdf;
-using TributaLib.text.xml;
+using iTextSharp.text;
+using iTextSharp.text.pdf;
+using iTextSharp.text.xml;
 using automlib;
 
 namespace TriSaletaxSuport
@@ -113,7 +113,8 @@ namespace TriSaletaxSuport
                     document = new Document(pageSize, 50, 50, 50, 50);
 
                     // FileMode.Create replaces any existing file at pdf_generado without asking.
-                    writer = PdfWriter.GetInstance(document, new FileStream(pdf_generado, FileMode.Create));
+                    FileStream salida = new FileStream(pdf_generado, FileMode.Create);
+                    writer = PdfWriter.GetInstance(document, salida);
                     document.Open();
 
                     cb = writer.DirectContent;
@@ -344,7 +345,7 @@ namespace TriSaletaxSuport
                     basurita = datas[35];
                     // Gaps between fields (30, 45, 90, 32, 47 points) are measured from the
                     // previous field's second box, because agrego is never reset here. The fields
-                    // run datas[36], datas[35], datas[37], datas[39], datas[38], datas[39]. Second
+                    // run datas[36], datas[35], datas[37], datas[39], datas[38], datas[40]. Second
                     // boxes end at W − 509.7, −467.4, −410.1, −307.8, −263.5 and −204.2.
                     agrego = agrego + 30;
                     if (basurita.Length > 1)
@@ -377,7 +378,7 @@ namespace TriSaletaxSuport
                     if (basurita.Length != 0)
                         cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
-                    basurita = datas[39];
+                    basurita = datas[40];
                     agrego = agrego + 47;
                     if (basurita.Length > 1)
                         cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
@@ -994,6 +995,7 @@ namespace TriSaletaxSuport
 		        // before it throws, the catch returns false, but by then the FileMode.Create
 		        // stream may already have created or emptied the output file.
 		        document.Close();
+		        salida.Close();
                 valor = true;
             }
 		    catch(Exception e)
@@ -1044,7 +1046,8 @@ namespace TriSaletaxSuport
                 pdf_generado = Direcion_Generar_pdf + "SaleHorm.pdf";
                 document = new Document(pageSize, 50, 50, 50, 50);
 
-                writer = PdfWriter.GetInstance(document, new FileStream(pdf_generado, FileMode.Create));
+                FileStream salida = new FileStream(pdf_generado, FileMode.Create);
+                writer = PdfWriter.GetInstance(document, salida);
                 document.Open();
 
                 cb = writer.DirectContent;
@@ -1839,6 +1842,7 @@ namespace TriSaletaxSuport
                 }
                 
 		        document.Close();
+		        salida.Close();
                 valor = true;
             }
 		    catch(Exception e)
@@ -1887,7 +1891,8 @@ namespace TriSaletaxSuport
                 pdf_generado = Direcion_Generar_pdf + "CaguasSalet.pdf";
                 document = new Document(pageSize, 50, 50, 50, 50);
 
-                writer = PdfWriter.GetInstance(document, new FileStream(pdf_generado, FileMode.Create));
+                FileStream salida = new FileStream(pdf_generado, FileMode.Create);
+                writer = PdfWriter.GetInstance(document, salida);
                 document.Open();
 
                 cb = writer.DirectContent;
@@ -2097,7 +2102,7 @@ namespace TriSaletaxSuport
                 if (basurita.Length != 0)
                     cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
-                basurita = datas[39];
+                basurita = datas[40];
                 agrego = agrego + 43;
                 if (basurita.Length > 1)
                     cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
@@ -2664,6 +2669,7 @@ namespace TriSaletaxSuport
                 }
                 
 		        document.Close();
+		        salida.Close();
                 valor = true;
             }
 		    catch(Exception e)
@@ -2716,7 +2722,8 @@ namespace TriSaletaxSuport
                 pdf_generado = Direcion_Generar_pdf + "CaguasSalet.pdf";
                 document = new Document(pageSize, 50, 50, 50, 50);
 
-                writer = PdfWriter.GetInstance(document, new FileStream(pdf_generado, FileMode.Create));
+                FileStream salida = new FileStream(pdf_generado, FileMode.Create);
+                writer = PdfWriter.GetInstance(document, salida);
                 document.Open();
 
                 cb = writer.DirectContent;
@@ -2919,7 +2926,7 @@ namespace TriSaletaxSuport
                 if (basurita.Length != 0)
                     cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
-                basurita = datas[39];
+                basurita = datas[40];
                 agrego = agrego + 43;
                 if (basurita.Length > 1)
                     cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
@@ -3486,6 +3493,7 @@ namespace TriSaletaxSuport
                 }
                 
 		        document.Close();
+		        salida.Close();
                 valor = true;
             }
 		    catch(Exception e)

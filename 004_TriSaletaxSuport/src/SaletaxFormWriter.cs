@@ -1,6 +1,6 @@
 using System;
-using TributaLib.text;
-using TributaLib.text.pdf;
+using iTextSharp.text;
+using iTextSharp.text.pdf;
 using System.IO;
 using System.Windows.Forms;
 using System.Reflection;
@@ -109,7 +109,7 @@ namespace TriSaletaxSuport
 
                     // PDF coordinates start at the bottom-left. x and y begin at the page's width
                     // and height, and fields are placed by subtracting from that top-right corner.
-                    TributaLib.text.Rectangle pag = pdfReader.GetPageSize(PageNumber); //returns a rectangle
+                    iTextSharp.text.Rectangle pag = pdfReader.GetPageSize(PageNumber); //returns a rectangle
                     float width = pag.Width;
                     float height = pag.Height;
 
@@ -131,8 +131,9 @@ namespace TriSaletaxSuport
 
                     // The margins do not affect anything drawn through DirectContent; the position
                     // comes only from the coordinates given.
-                    TributaLib.text.Document document = new TributaLib.text.Document(pag, 50, 50, 50, 50);
-                    PdfWriter writer = PdfWriter.GetInstance(document, new FileStream(pdf_generado, FileMode.Create));
+                    iTextSharp.text.Document document = new iTextSharp.text.Document(pag, 50, 50, 50, 50);
+                    FileStream salida = new FileStream(pdf_generado, FileMode.Create);
+                    PdfWriter writer = PdfWriter.GetInstance(document, salida);
                     document.Open();
                     PdfContentByte cb = writer.DirectContent;
 
@@ -252,7 +253,7 @@ namespace TriSaletaxSuport
            // The ellipse spans 12 × 7 points with its lower-left at the current point.
            cb.Ellipse(xc1 + 0, yc1, xc1 + 12, yc1 + 7);
            // The fill colour must be set before Fill for the mark to come out black.
-           cb.SetColorFill(TributaLib.text.Color.BLACK);
+           cb.SetColorFill(iTextSharp.text.BaseColor.Black);
            cb.Fill();
            cb.Stroke();
         }
@@ -263,7 +264,7 @@ namespace TriSaletaxSuport
         if (datas[24] == "1")
         {
             cb.Ellipse(xc1 + 0, yc1, xc1 + 12, yc1 + 7);
-            cb.SetColorFill(TributaLib.text.Color.BLACK);
+            cb.SetColorFill(iTextSharp.text.BaseColor.Black);
             cb.Fill();
             cb.Stroke();
         }
@@ -391,7 +392,7 @@ namespace TriSaletaxSuport
         if (datas[25] == "1")
         {
             cb.Ellipse(xc1 + 0, yc1, xc1 + 12, yc1 + 7);
-            cb.SetColorFill(TributaLib.text.Color.BLACK);
+            cb.SetColorFill(iTextSharp.text.BaseColor.Black);
             cb.Fill();
             cb.Stroke();
         }
@@ -1369,6 +1370,7 @@ namespace TriSaletaxSuport
         // Closing the document writes the file and closes its stream; until then the output file
         // is incomplete.
         document.Close();
+        salida.Close();
         
 
         return true;
@@ -1400,7 +1402,7 @@ namespace TriSaletaxSuport
                   PdfReader pdfReader = new PdfReader(str);
                   int numberOfPages = pdfReader.NumberOfPages;
 
-                  TributaLib.text.Rectangle pag = pdfReader.GetPageSize(PageNumber); //returns a rectangle
+                  iTextSharp.text.Rectangle pag = pdfReader.GetPageSize(PageNumber); //returns a rectangle
                   float width = pag.Width;
                   float height = pag.Height;
 
@@ -1416,8 +1418,9 @@ namespace TriSaletaxSuport
                   pdf_generado = Direcion_Generar_pdf + "Saletax2.pdf";
 
 
-                  TributaLib.text.Document document = new TributaLib.text.Document(pag, 50, 50, 50, 50);
-                  PdfWriter writer = PdfWriter.GetInstance(document, new FileStream(pdf_generado, FileMode.Create));
+                  iTextSharp.text.Document document = new iTextSharp.text.Document(pag, 50, 50, 50, 50);
+                  FileStream salida = new FileStream(pdf_generado, FileMode.Create);
+                  PdfWriter writer = PdfWriter.GetInstance(document, salida);
                   document.Open();
                   PdfContentByte cb = writer.DirectContent;
 
@@ -1956,6 +1959,7 @@ namespace TriSaletaxSuport
             }
 
             document.Close();
+            salida.Close();
 
 
 
@@ -1985,7 +1989,7 @@ namespace TriSaletaxSuport
          PdfReader pdfReader = new PdfReader(str);
          int numberOfPages = pdfReader.NumberOfPages;
 
-         TributaLib.text.Rectangle pag = pdfReader.GetPageSize(PageNumber); //returns a rectangle
+         iTextSharp.text.Rectangle pag = pdfReader.GetPageSize(PageNumber); //returns a rectangle
          float width = pag.Width;
          float height = pag.Height;
 
@@ -2001,8 +2005,9 @@ namespace TriSaletaxSuport
          pdf_generado = Direcion_Generar_pdf + "CarolinaSalet.pdf";
 
 
-         TributaLib.text.Document document = new TributaLib.text.Document(pag, 50, 50, 50, 50);
-         PdfWriter writer = PdfWriter.GetInstance(document, new FileStream(pdf_generado, FileMode.Create));
+         iTextSharp.text.Document document = new iTextSharp.text.Document(pag, 50, 50, 50, 50);
+         FileStream salida = new FileStream(pdf_generado, FileMode.Create);
+         PdfWriter writer = PdfWriter.GetInstance(document, salida);
          document.Open();
          PdfContentByte cb = writer.DirectContent;
 
@@ -2339,6 +2344,7 @@ namespace TriSaletaxSuport
          }
      
          document.Close();
+         salida.Close();
 
 
        return true;

@@ -1,0 +1,17 @@
+namespace tributalib
+{
+	/// <summary>
+	/// Towns of the monthly municipal sales-tax return.
+	/// </summary>
+	public class Classpueblos_crimypat
+	{
+		public enum Pueblos
+		{
+			Caguas,
+			Guaynabo,
+			Hormigueros,
+			Ponce,
+			San_Juan
+		}
+	}
+}
