@@ -19,22 +19,21 @@ Module ModuleEF
     Friend datasalidasyactivado As Boolean = False
     Public datos As Efiledataextra
     Public efs As ClassEfilesuport
-    Public cualific As ClassCualifica
     ''' <summary>
     ''' These clients are created once, when the module is first touched. The single instance of
     ''' each is shared by every caller in the program.
     ''' </summary>
-    Friend Security As New WebReferenceTest.EtieSecurity()
-    Friend WSProcessTransaction As New WebReferenceTest.EtieServices()
-    Friend ServiceTiket As New WebReferenceTest.ServiceTicket()
-    Friend ObjAutHeader As New WebReferenceTest.AuthHeader()
-    Friend MyResponse As New WebReferenceTest.Response()
+    Friend Security As New pr.gobierno.hacienda.hws.EtieSecurity()
+    Friend WSProcessTransaction As New pr.gobierno.hacienda.hws.EtieServices()
+    Friend ServiceTiket As New pr.gobierno.hacienda.hws.ServiceTicket()
+    Friend ObjAutHeader As New pr.gobierno.hacienda.hws.AuthHeader()
+    Friend MyResponse As New pr.gobierno.hacienda.hws.Response()
     Private outxml As String
 
-    Friend usuario As New WebReferenceTest.Users()
-    Friend usuario1 As New WebReferenceTest.Users()
+    Friend usuario As New pr.gobierno.hacienda.hws.Users()
+    Friend usuario1 As New pr.gobierno.hacienda.hws.Users()
 
-    Friend userpininfo As New WebReferenceTest.UserPinInformation()
+    Friend userpininfo As New pr.gobierno.hacienda.hws.UserPinInformation()
 
     Public xL As New ClassXLMLARGA
     Public f1 As New automlib.Classfechas1

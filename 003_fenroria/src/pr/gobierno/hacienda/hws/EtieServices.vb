@@ -71,7 +71,7 @@ Namespace pr.gobierno.hacienda.hws
         ''' </summary>
         Public Sub New()
             MyBase.New
-            Me.Url = "https://hws.hacienda.gobierno.pr/etieservices/etieservices.asmx"
+            Me.Url = Global.fenroria.My.MySettings.Default.efile_pr_gobierno_hacienda_hws_EtieServices
             ' The default URL is remote, so this branch runs only if that default is a localhost
             ' address on a port of 1024 or higher.
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
