@@ -151,11 +151,11 @@ namespace Parts.Tests
             Escribe(f, "textBox201", "2009");
             Escribe(f, "textBox202", "31");
             Escribe(f, "textBox203", "03");
-            Escribe(f, "textBox204", "2009");
+            Escribe(f, "textBox204", "2018");
             Assert.Empty(CerrandoDialogos(f, () => Llama(f, "pictureBox4_Click", null, null)));
             Assert.Empty(CerrandoDialogos(f, () => Llama(f, "pictureBox4_Click", null, null)));
             string contenido = Contenido(Archivo(pdf));
-            foreach (string digito in new[] { "(1)", "(2)", "(3)", "(4)", "(5)", "(6)", "(9)", "(VOID)" })
+            foreach (string digito in new[] { "(1)", "(2)", "(3)", "(4)", "(5)", "(6)", "(8)", "(9)", "(VOID)" })
             {
                 Assert.Contains(digito, contenido);
             }
@@ -244,6 +244,12 @@ namespace Parts.Tests
             string log = Visor("/p");
             Assert.Equal(4, log.Split('\n').Length - 1);
             Assert.Contains("/p", log);
+            // The Hormigueros form prints the digits of its own text argument, letters dropped.
+            string contenido = Contenido(Archivo("Rejistromunisipal.pdf"));
+            foreach (string digito in new[] { "(1)", "(2)", "(3)", "(4)" })
+            {
+                Assert.Contains(digito, contenido);
+            }
         }
     }
 }
