@@ -14,6 +14,11 @@ namespace TriSaletaxSuport
 			Form1Venta venta = new Form1Venta();
 			venta.Servidor = args.Length > 0 ? args[0] : "";
 			venta.Clientid = args.Length > 1 ? args[1] : "";
+			// The client's header comes from the main tax program; here its entries start blank.
+			for (int i = 0; i < venta.Heading.Length; i++)
+			{
+				venta.Heading[i] = "";
+			}
 			Application.Run(venta);
 		}
 	}
