@@ -72,6 +72,42 @@ Public Class EfileTests
         Assert.Equal("OK", mensage3)
     End Sub
 
+    <Theory>
+    <InlineData("-100")>
+    <InlineData("-101")>
+    <InlineData("-102")>
+    <InlineData("-103")>
+    <InlineData("-104")>
+    <InlineData("-105")>
+    <InlineData("-107")>
+    <InlineData("-109")>
+    <InlineData("-110")>
+    <InlineData("-111")>
+    <InlineData("-201")>
+    <InlineData("-112103")>
+    <InlineData("-112104")>
+    <InlineData("-112501")>
+    <InlineData("-112901")>
+    <InlineData("-112906")>
+    <InlineData("-112907")>
+    <InlineData("-113")>
+    <InlineData("-114")>
+    <InlineData("-130")>
+    <InlineData("-131")>
+    <InlineData("-200")>
+    <InlineData("-300")>
+    <InlineData("-301")>
+    <InlineData("-302")>
+    <InlineData("-303")>
+    <InlineData("-112105")>
+    <InlineData("-903")>
+    <InlineData("-129")>
+    Public Sub EachListedCodeHasItsOwnMessage(ByVal codigo As String)
+        codigoerr1(codigo)
+        Assert.NotEqual("Confrontando problemas técnicos.", mensage1)
+        Assert.Contains(codigo, mensage3)
+    End Sub
+
     <Fact>
     Public Sub ErrorDialogShowsTheReasonAndClosesOnOk()
         Dim f As New Formerrorotcuali()
