@@ -132,7 +132,8 @@ Public Class StandInService
                 End Using
                 Return Store(xml, ivuForms, Text(operation, "UploadType"))
             Case "IVUQuerySingleFormStatus"
-                Dim form As StoredDocument = ivuForms.Find(Function(d) d.Receipt = Text(operation, "strTransReference"))
+                Dim reference As String = Text(operation, "strTransReference")
+                Dim form As StoredDocument = ivuForms.Find(Function(d) d.Receipt = reference)
                 If form Is Nothing Then Return ResponseXml("-100", "Form not found", "", "")
                 Return ResponseXml("0", form.Status, form.Receipt, FormXml(form))
             Case "IVUQueryAllFormsStatus"

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
 
@@ -31,7 +32,7 @@ namespace Parts.Tests
             reloj.Interval = 200;
             reloj.Tick += delegate
             {
-                foreach (Form f in new List<Form>(Application.OpenForms.Cast()))
+                foreach (Form f in Application.OpenForms.Cast<Form>().ToList())
                 {
                     if (f != principal && f.Visible)
                     {
@@ -44,11 +45,6 @@ namespace Parts.Tests
             try { accion(); }
             finally { reloj.Stop(); reloj.Dispose(); }
             return vistos;
-        }
-
-        private static IEnumerable<Form> Cast(this FormCollection formas)
-        {
-            foreach (Form f in formas) yield return f;
         }
     }
 }

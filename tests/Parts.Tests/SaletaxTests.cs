@@ -45,8 +45,7 @@ namespace Parts.Tests
         /// <summary>One month saved as the screen saves it: marker, 16 amounts, town, 6 date boxes, 9 blanks.</summary>
         private static string[] Mes(string pueblo, string mes, string ventas)
         {
-            string[] r = Registro(33, 0, "separador", 1, ventas, 17, pueblo, 18, "01", 19, mes, 20, "2009");
-            return r;
+            return Registro(33, 0, "separador", 1, ventas, 17, pueblo, 18, "01", 19, mes, 20, "2009");
         }
 
         /// <summary>The text operators of every page of a PDF, as written.</summary>
