@@ -393,8 +393,8 @@ namespace TriSaletaxSuport
 
 
 
-                // Close must come before Reader is launched. It flushes and releases the file, and
-                // Reader would otherwise get an incomplete or locked PDF.
+                // Both closes must come before Reader is launched. They flush and release the file,
+                // and Reader would otherwise get an incomplete or locked PDF.
                 document.Close();
                 salida.Close();
 

@@ -1367,8 +1367,8 @@ namespace TriSaletaxSuport
             cb.EndText();
         }
      
-        // Closing the document writes the file and closes its stream; until then the output file
-        // is incomplete.
+        // Closing the document writes the file, and closing its stream flushes it; until then the
+        // output file is incomplete.
         document.Close();
         salida.Close();
         
