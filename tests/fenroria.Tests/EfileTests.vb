@@ -27,12 +27,16 @@ Public Class ServicioLocal
 End Class
 
 Public Class EfileTests
-    Implements IClassFixture(Of ServicioLocal)
+    Implements IClassFixture(Of ServicioLocal), IDisposable
 
     Private ReadOnly carpeta As String = Path.Combine(Path.GetTempPath(), "fenroria-" & Guid.NewGuid().ToString("N"))
 
     Public Sub New(ByVal servicio As ServicioLocal)
         Directory.CreateDirectory(carpeta)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(carpeta, True)
     End Sub
 
     Private Function Registro(ByVal n As Integer, ParamArray pares() As Object) As String()
