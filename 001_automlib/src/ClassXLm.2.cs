@@ -290,10 +290,10 @@ escribe.WriteElementString("LastName",heding[26] );
 escribe.WriteElementString("SecondLastName",heding[14] );
 escribe.WriteElementString("PostalAddress",heding[25] );
 escribe.WriteElementString("PostalAddress2",heding[24] );
-escribe.WriteElementString("PostalAddressCity",heding[43] );
-escribe.WriteElementString("PostalAddressState",heding[43] );
-escribe.WriteElementString("PostalAddressZipCode",heding[43] );
-escribe.WriteElementString("SocialSecurityNo",c.formatear_seguro_sexsual(heding[43]));
+escribe.WriteElementString("PostalAddressCity",heding[5] );
+escribe.WriteElementString("PostalAddressState",heding[74] );
+escribe.WriteElementString("PostalAddressZipCode",heding[6] );
+escribe.WriteElementString("SocialSecurityNo",c.formatear_seguro_sexsual(heding[13]));
 // Birth date is joined from entries 10, 11 and 12 in that order, without the date formatter used
 // for the spouse.
 escribe.WriteElementString("DateBirth",heding[10]+"-"+heding[11]+"-"+heding[12] );
@@ -316,7 +316,7 @@ escribe.WriteElementString("HomeAddress2",heding[8] );
 escribe.WriteElementString("HomeAddressCity",heding[75] );
 escribe.WriteElementString("HomeAddressState",heding[77] );
 escribe.WriteElementString("HomeAddressZipCode",heding[3] );
-escribe.WriteElementString("Email",c.formatearEmail(heding[27]));
+escribe.WriteElementString("Email",c.formatearEmail(heding[4]));
 escribe.WriteEndElement();// final de datos generales 
 //Part1 de datos generales 
 escribe.WriteStartElement("Part1"); 
@@ -333,8 +333,8 @@ if (buffer1[5]=="1"){ valor1 ="Y"; }else {valor1="N";}
 escribe.WriteElementString("OtherExempt",valor1 );
 if (buffer1[6]=="1"){ valor1 ="Y"; }else {valor1="N";}
 escribe.WriteElementString("AsumePayment",valor1 );
-// Only the last of slots 12–16 holding "1" decides the letter. If none does, valor1 still holds
-// the value set just above.
+// Only the last of slots 12–16 holding "1" decides the letter. If none does, it is empty.
+valor1="";
 if (buffer1[12]=="1"){ valor1 ="G";  }
 if (buffer1[13]=="1"){ valor1 ="H";  }
 if (buffer1[14]=="1"){ valor1 ="I";  }
@@ -352,8 +352,8 @@ if (buffer1[9]=="1"){ valor1 ="3"; }
 if (buffer1[10]=="1"){ valor1 ="4"; }
 if (buffer1[11]=="1"){ valor1 ="5"; }
 escribe.WriteElementString("FillingStatus",valor1);
-// With no reset before this chain, GovernmentContract keeps the filing-status code when neither
-// slot 17 nor 18 is "1".
+// GovernmentContract is empty when neither slot 17 nor 18 is "1".
+valor1="";
 if (buffer1[17]=="1"){ valor1 ="Taxpayer"; }
 if (buffer1[18]=="1"){ valor1 ="Spouse";}
 escribe.WriteElementString("GovernmentContract",valor1 );
@@ -614,9 +614,7 @@ escribe.WriteElementString("LoanNo",buffer3[33] );
 escribe.WriteElementString("EmployersIdentNo",buffer3[34] );
 escribe.WriteElementString("Amount",c.tranformatode( buffer3[35]) );
  }
- // The second student-loan line is gated on slot 0, the first mortgage entity name, which was
- // already trimmed above.
- if (buffer3[0]!="")
+ if (buffer3[36].Trim()!="")
  {
 escribe.WriteElementString("FinancialInst",buffer3[36] );
 escribe.WriteElementString("LoanNo",buffer3[37] );
@@ -721,8 +719,7 @@ escribe.WriteElementString("Initial",buffer35[81] );
 escribe.WriteElementString("LastName",buffer35[60] );
 escribe.WriteElementString("SecondLastName",buffer35[59] );
 escribe.WriteElementString("Relationship",buffer35[16] );
-// This block reads the category from slot 8, the same slot used by the first dependent.
-escribe.WriteElementString("Category",buffer35[8] ); 
+escribe.WriteElementString("Category",buffer35[17] ); 
 escribe.WriteElementString("DateOfBirth",buffer35[19] );
 escribe.WriteElementString("SocialSecurityNo",c.formatear_seguro_sexsual(buffer35[18]) );
 }
@@ -845,10 +842,8 @@ if (buffer35[63]!="")
 escribe.WriteElementString("Name",buffer35[63] );
 escribe.WriteElementString("Initial",buffer35[111] );
 escribe.WriteElementString("LastName",buffer35[110] );
-// This block reads SecondLastName from slot 1, the slot that also holds the head of household's
-// first name.
-escribe.WriteElementString("SecondLastName",buffer35[1] );
-escribe.WriteElementString("DateOfBirth",buffer35[109] );
+escribe.WriteElementString("SecondLastName",buffer35[109] );
+escribe.WriteElementString("DateOfBirth",buffer35[64] );
 escribe.WriteElementString("Relationship",buffer35[65] );
 escribe.WriteElementString("SocialSecurityNo",c.formatear_seguro_sexsual(buffer35[62]) );
 escribe.WriteElementString("ContributedAmount",c.tranformatode(buffer35[61]) );
@@ -911,9 +906,7 @@ escribe.WriteStartElement("RecaptureInvestmentCredits");
 escribe.WriteStartElement("ColumnA");
 valor1="";
 escribe.WriteElementString("NameOfEntity",buffer4[1] );
-// The EIN is produced by c.formatear_seguro_sexsualPatron from slot 1, the same slot written as
-// the entity name.
-escribe.WriteElementString("EmployersIDNo",c.formatear_seguro_sexsualPatron(buffer4[1]) );
+escribe.WriteElementString("EmployersIDNo",c.formatear_seguro_sexsualPatron(buffer4[4]) );
 if (buffer20[1]=="1"){ valor1 ="Yes"; }else { valor1="No";}
 escribe.WriteElementString("SolidWasteDisposal",valor1 );
 if (buffer20[4]=="1"){ valor1 ="Yes"; }else { valor1="No";}
@@ -934,14 +927,14 @@ if (buffer20[25]=="1"){ valor1 ="Yes"; }else { valor1="No";}
 escribe.WriteElementString("AcquisitionExemptBusinessClosingOperPR",valor1 );
 if (buffer20[28]=="1"){ valor1 ="Yes"; }else { valor1="No";}
 escribe.WriteElementString("ConservationEasement",valor1 );
-escribe.WriteElementString("Other",buffer4[1]);
+escribe.WriteElementString("Other",buffer4[7]);
 escribe.WriteEndElement();
 //final de columna A
 // inicio de columna B
 escribe.WriteStartElement("ColumnB");
 valor1="";
-escribe.WriteElementString("NameOfEntity",buffer4[1] );
-escribe.WriteElementString("EmployersIDNo",c.formatear_seguro_sexsualPatron(buffer4[1]) );
+escribe.WriteElementString("NameOfEntity",buffer4[2] );
+escribe.WriteElementString("EmployersIDNo",c.formatear_seguro_sexsualPatron(buffer4[5]) );
 if (buffer20[2]=="1"){ valor1 ="Yes"; }else { valor1="No";}
 escribe.WriteElementString("SolidWasteDisposal",valor1 );
 if (buffer20[5]=="1"){ valor1 ="Yes"; }else { valor1="No";}
@@ -970,8 +963,8 @@ escribe.WriteEndElement();
 //inicio de columna C
 escribe.WriteStartElement("ColumnC");
 valor1="";
-escribe.WriteElementString("NameOfEntity",buffer4[1] );
-escribe.WriteElementString("EmployersIDNo",c.formatear_seguro_sexsualPatron(buffer4[1]) );
+escribe.WriteElementString("NameOfEntity",buffer4[3] );
+escribe.WriteElementString("EmployersIDNo",c.formatear_seguro_sexsualPatron(buffer4[6]) );
 if (buffer20[3]=="1"){ valor1 ="Yes"; }else { valor1="No";}
 escribe.WriteElementString("SolidWasteDisposal",valor1 );
 if (buffer20[6]=="1"){ valor1 ="Yes"; }else { valor1="No";}
@@ -992,7 +985,7 @@ if (buffer20[27]=="1"){ valor1 ="Yes"; }else { valor1="No";}
 escribe.WriteElementString("AcquisitionExemptBusinessClosingOperPR",valor1 );
 if (buffer20[30]=="1"){ valor1 ="Yes"; }else { valor1="No";}
 escribe.WriteElementString("ConservationEasement",valor1 );
-if(buffer20[37]=="1") { escribe.WriteElementString("Other",buffer4[1]);}
+if(buffer20[37]=="1") { escribe.WriteElementString("Other",buffer4[7]);}
 escribe.WriteEndElement();
 //fin de columna C
 escribe.WriteElementString("TotalCreditClaimedExcess",c.tranformatode( buffer4[8]) );
@@ -1116,8 +1109,8 @@ escribe.WriteElementString("NetIncomeFromAllSources",c.tranformatode( buffer8[10
 escribe.WriteEndElement();
 // inicio part3
 escribe.WriteStartElement("Part3");
-// There is no reset before this chain, so CreditClaimedForTaxes keeps the previous valor1 when
-// neither slot 21 nor 22 is "1".
+// CreditClaimedForTaxes is empty when neither slot 21 nor 22 is "1".
+valor1="";
 if (buffer8[21]=="1"){ valor1 ="Paid"; }
 if (buffer8[22]=="1"){ valor1 ="Accrued"; }
 escribe.WriteElementString("CreditClaimedForTaxes",valor1 );
@@ -2034,9 +2027,9 @@ escribe.WriteElementString("ColumnD", c.tranformatode(buffer43[109]));
 escribe.WriteElementString("ColumnE", c.tranformatode(buffer43[110]));
 escribe.WriteEndElement();
 
-escribe.WriteElementString("TotalTaxWithheld", c.tranformatode(buffer43[12]));
-escribe.WriteElementString("Option", c.tranformatode(buffer43[13]));
-escribe.WriteElementString("TotalInterestAddLine4and9", c.tranformatode(buffer43[14]));
+escribe.WriteElementString("TotalTaxWithheld", c.tranformatode(buffer43[112]));
+escribe.WriteElementString("Option", c.tranformatode(buffer43[113]));
+escribe.WriteElementString("TotalInterestAddLine4and9", c.tranformatode(buffer43[114]));
 
 // final part 1 
 escribe.WriteEndElement();
@@ -2469,17 +2462,17 @@ escribe.WriteElementString("ColumnB", c.tranformatode(valor1)  );
 // final multiply matical expenses
 escribe.WriteEndElement();
 escribe.WriteStartElement("MultiplyAdjustedGrossIncome");
-escribe.WriteElementString("ColumnA",c.tranformatode( buffer21[1]) );
-escribe.WriteElementString("ColumnB",c.tranformatode( buffer21[1]) );
+escribe.WriteElementString("ColumnA",c.tranformatode( buffer21[49]) );
+escribe.WriteElementString("ColumnB",c.tranformatode( buffer21[50]) );
 escribe.WriteEndElement();
-escribe.WriteElementString("AllowableDeductionForMedical",c.tranformatode( buffer21[1]) );
-escribe.WriteElementString("SubtractLine3b" ,c.tranformatode(buffer21[1]) );
-escribe.WriteElementString("MultiplyLine1b" ,c.tranformatode(buffer21[1]) );
-escribe.WriteElementString("DeductionForOtherContributions",c.tranformatode( buffer21[1]) );
-escribe.WriteElementString("MultiplyTheAdjustedGrossIncome",c.tranformatode( buffer21[1]) );
-escribe.WriteElementString("AllowableDeduction",c.tranformatode( buffer21[1]) );
-escribe.WriteElementString("AdditionalDeductionUpto15",c.tranformatode( buffer21[1]) );
-escribe.WriteElementString("TotalAllowableDeduction",c.tranformatode( buffer21[1]) );
+escribe.WriteElementString("AllowableDeductionForMedical",c.tranformatode( buffer21[51]) );
+escribe.WriteElementString("SubtractLine3b" ,c.tranformatode(buffer21[52]) );
+escribe.WriteElementString("MultiplyLine1b" ,c.tranformatode(buffer21[53]) );
+escribe.WriteElementString("DeductionForOtherContributions",c.tranformatode( buffer21[54]) );
+escribe.WriteElementString("MultiplyTheAdjustedGrossIncome",c.tranformatode( buffer21[55]) );
+escribe.WriteElementString("AllowableDeduction",c.tranformatode( buffer21[56]) );
+escribe.WriteElementString("AdditionalDeductionUpto15",c.tranformatode( buffer21[57]) );
+escribe.WriteElementString("TotalAllowableDeduction",c.tranformatode( buffer21[58]) );
 
 // final del schedule
 escribe.WriteEndElement();
@@ -2668,15 +2661,13 @@ if (buffer22[50]=="1")
  { valor1 ="Y"; }
 if (buffer22[51]=="1")
  { valor1 ="N"; }
-// FarmingIncome and FillInHerePrincipalIndustry are written as the literal "Y|N". The valor1
-// values computed just before them are not used.
-escribe.WriteElementString("FarmingIncome","Y|N");
+escribe.WriteElementString("FarmingIncome",valor1);
 escribe.WriteElementString("EmployersIdentificationNo",buffer22[1] );
 escribe.WriteElementString("IndustrialCode"," ");
 escribe.WriteElementString("Code"," ");
 if (buffer22[49]=="1")
  { valor1 ="Y"; }else { valor1 ="N"; }
-escribe.WriteElementString("FillInHerePrincipalIndustry","Y|N");
+escribe.WriteElementString("FillInHerePrincipalIndustry",valor1);
 escribe.WriteElementString("LocationOfFarmingBusinnes",buffer22[7] );
 escribe.WriteElementString("NatureOfFarming",buffer22[3] );
 escribe.WriteElementString("DateOperationsBegan",fc.formatofechaCCYY_MM_DDEfile(buffer22[6]+"-"+buffer22[5]+"-"+buffer22[4]) );
@@ -2747,18 +2738,16 @@ escribe.WriteEndElement();
 escribe.WriteStartElement("ScheduleM");
 escribe.WriteStartElement("Part1");
 valor1=" ";
-// Schedule M reads its Y/N and principal-industry flags from the farming page (buffer22), not from
-// the professions page.
-if (buffer22[38]=="1")
+if (buffer23[38]=="1")
  { valor1 ="Y"; }
-if (buffer22[39]=="1")
+if (buffer23[39]=="1")
  { valor1 ="N"; }
 escribe.WriteElementString("IncomeFrom",valor1 );
 escribe.WriteElementString("EmployersIdentificationNo",buffer23[1] );
 escribe.WriteElementString("IndustrialCode"," ");
 escribe.WriteElementString("Code"," ");
 valor1=" ";
-if (buffer22[37]=="1")
+if (buffer23[37]=="1")
  { valor1 ="Y"; }
 else { valor1 ="N"; }
 escribe.WriteElementString("FillInHerePrincipalIndustry",valor1 );
@@ -3159,17 +3148,20 @@ escribe.WriteStartElement("InformativeReturn");
 escribe.WriteEndElement();
 // inicio payment 
 escribe.WriteStartElement("Payment");
-// Every Payment field comes from slot 1 of the first page, apart from the literal
-// "Checks|Savings".
+// The account is Part5's and the amount is BalanceTaxDue. AccountInNameOf still comes from slot 1
+// of the first page; the ids and dates are left empty, as on the short form.
 escribe.WriteElementString("AccountInNameOf",buffer1[1] );
-escribe.WriteElementString("AccountNo",buffer1[1] );
-escribe.WriteElementString("RouteNo",buffer1[1] );
-escribe.WriteElementString("AccountType","Checks|Savings" );
-escribe.WriteElementString("Amount",c.tranformatode( buffer1[1]) );
-escribe.WriteElementString("TransId",buffer1[1] );
-escribe.WriteElementString("RecId",buffer1[1] );
-escribe.WriteElementString("PaymentDate",buffer1[1] );
-escribe.WriteElementString("PaymentTime",buffer1[1] );
+escribe.WriteElementString("AccountNo",buffer10[57] );
+escribe.WriteElementString("RouteNo",buffer10[58] );
+valor1="";
+if (buffer10[59]=="1"){ valor1 ="Checks"; }
+if (buffer10[60]=="1"){ valor1 ="Savings"; }
+escribe.WriteElementString("AccountType",valor1 );
+escribe.WriteElementString("Amount",c.tranformatode( buffer10[50]) );
+escribe.WriteElementString("TransId","" );
+escribe.WriteElementString("RecId","" );
+escribe.WriteElementString("PaymentDate","" );
+escribe.WriteElementString("PaymentTime","" );
 // final de payment
 escribe.WriteEndElement();
 

@@ -130,7 +130,7 @@ namespace automlib
 			}
 			writer.WriteElementString("PostalAddress2",heding[24]);//Calle o segunda direccion
 			writer.WriteElementString("PostalAddressCity",heding[5]);//nueva ciudad de la direccion
-			writer.WriteElementString("PostalAddresState",heding[5]);//nuevo estado de la direccion
+			writer.WriteElementString("PostalAddresState",heding[74]);//nuevo estado de la direccion
 			if(heding[23]!=""){
 				// The element is written only when heding[23] is filled in, but its value is
 				// formatted from heding[6].
@@ -325,8 +325,8 @@ namespace automlib
 				//incio de part3
 				
 				writer.WriteStartElement("Part3");//inicio del tag part3
-				writer.WriteElementString("AdjustedGrossIncome",c.tranformatode(Vari1[12]));//ingreso bruto ajustado
-				writer.WriteElementString("StdDedPersExeption",c.tranformatode(Vari1[13]));
+				writer.WriteElementString("AdjustedGrossIncome",c.tranformatode(Vari1[11]));//ingreso bruto ajustado
+				writer.WriteElementString("StdDedPersExeption",c.tranformatode(Vari1[12]));
 				
 				
 				writer.WriteStartElement("AditionalDeductions");
@@ -432,8 +432,8 @@ namespace automlib
 				
 				//inicio de la parte 5
 				writer.WriteStartElement("Part5");
-				// If both flags are "1", Savings wins. If neither is set, x keeps the last value
-				// it was given above.
+				// If both flags are "1", Savings wins. If neither is set, TypeAccount is empty.
+				x="";
 				if(Parte3[31]=="1")
 					x="Checks";
 				if(Parte3[32]=="1")
@@ -449,7 +449,7 @@ namespace automlib
 				writer.WriteElementString("NameFirmBusiness",Configuracion[3]);
 				
 				
-				writer.WriteElementString("RegistrationNo",Parte3[12]);
+				writer.WriteElementString("RegistrationNo",Configuracion[12]);
 				
 				writer.WriteElementString("EmployersIdentificationNo",Configuracion[11]);
 				if(Configuracion[16]=="1"){
@@ -1312,6 +1312,7 @@ namespace automlib
 						
 							writer.WriteStartElement("ScheduleI");
 							
+						x="";
 						if(a==0){
 							x="TaxPayer";
 						}
@@ -1321,9 +1322,6 @@ namespace automlib
 						
 							
 								writer.WriteElementString("FillIn",x);
-									// x is cleared right after FillIn is written, so at this point
-									// it no longer holds TaxPayer or Spouse.
-									x="";
 						//inicio de la parte 1
 							writer.WriteStartElement("Part1");
 							
@@ -1404,6 +1402,7 @@ namespace automlib
 									writer.WriteElementString("DepreciationClaimed",c.tranformatode (Fest[i+5]));//line 4 money
 									writer.WriteElementString("EstimatedUsefullLife",""+Fest[i+6]);//line 5 numerical value
 									writer.WriteElementString("DepreciationClaimedThisYear",c.tranformatode (Fest[i+7]));//line 6 money deprec first
+									margen+=c.tranformacadealong(Fest[i+7]);
 							}
 								}
 								if(x=="Spouse"){
@@ -1414,6 +1413,7 @@ namespace automlib
 									writer.WriteElementString("DepreciationClaimed",c.tranformatode (Fest[i+5]));//line 4 money
 									writer.WriteElementString("EstimatedUsefullLife",""+Fest[i+6]);//line 5 numerical value
 									writer.WriteElementString("DepreciationClaimedThisYear",c.tranformatode (Fest[i+7]));//line 6 money deprec first
+									margen+=c.tranformacadealong(Fest[i+7]);
 							}
 								}
 								
@@ -1423,8 +1423,9 @@ namespace automlib
 							
 							writer.WriteEndElement();
 							
-							// margen stays 0. A custom format made only of '#' placeholders
-							// formats 0 as an empty string, so the formatter receives "".
+							// margen sums this year's depreciation of the rows written above. A custom
+							// format made only of '#' placeholders formats 0 as an empty string, so the
+							// formatter then receives "".
 							writer.WriteElementString("Total",c.tranformatode (margen.ToString("##,###,###,###,###")));
 							writer.WriteEndElement();
 							//fin de la parte 2
@@ -1525,12 +1526,12 @@ namespace automlib
 				writer.WriteElementString("AccountInNameOf",Parte3[24] + " " + Parte3[25]);
 				writer.WriteElementString("AccountNo",Parte3[22]);
 				writer.WriteElementString("RouteNo",Parte3[23]);
-				if(Vari[5]=="1")
+				if(Parte3[31]=="1")
 					x="Checks";
-				else
+				if(Parte3[32]=="1")
 					x="Savings";
 				writer.WriteElementString("AccountType",x);
-				// Both branches above set x to a non-empty value, so Amount is always written.
+				// Amount is written only when an account type is set.
 				if(x!=""){
 					writer.WriteElementString("Amount",Parte3[20]);
 				}

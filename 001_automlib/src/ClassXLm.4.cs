@@ -79,10 +79,10 @@ namespace automlib
                 // so all three always match within one file.
                 string Serialn = d.GeneraSerial("jorvik ");
                 DateTime DiaObtenido = DateTime.Now;
-                JulianCalendar cal = new JulianCalendar();
-                // Date parts come from the Julian calendar, not the Gregorian one, and are joined
-                // without padding or separators, so different dates can give the same text. For
-                // example, day 1 of month 12 and day 11 of month 2 both start "112".
+                GregorianCalendar cal = new GregorianCalendar();
+                // Date parts are joined without padding or separators, so different dates can
+                // give the same text. For example, day 1 of month 12 and day 11 of month 2 both
+                // start "112".
                 string account = cal.GetDayOfMonth(DiaObtenido).ToString() + cal.GetMonth(DiaObtenido).ToString() + cal.GetYear(DiaObtenido).ToString();
                 xWriter.WriteAttributeString("TransmissionId", "CQI" + account + "AO" + Serialn);
                 xWriter.WriteEndElement();
@@ -133,14 +133,14 @@ namespace automlib
                 if (datas[26] == "1")
                 { Respuesta="Y" ;}
                 xWriter.WriteElementString("ChangeOfAddress", Respuesta);
-                // Period is month followed by datas[17] with no separator, while Year below comes
-                // from datas[21].
+                // Period is month followed by datas[17] with no separator; Year below is the same
+                // datas[17].
                 xWriter.WriteElementString("PeriodMonthYear", datas[22] + datas[17]);
                 xWriter.WriteElementString("Name", datas[31]);
                 xWriter.WriteElementString("Title", datas[30]);
                 xWriter.WriteElementString("Day", datas[19]);
                 xWriter.WriteElementString("Month", datas[22]);
-                xWriter.WriteElementString("Year", datas[21]);
+                xWriter.WriteElementString("Year", datas[17]);
                 xWriter.WriteElementString("SpecialistName", (Datosdif[1] + " " + Datosdif[2]) + " " + Datosdif[6] + " " + Datosdif[7]);
                 xWriter.WriteElementString("RegistrationNo", Datosdif[12]);
                 // Amounts pass through c.tranformatode before writing; the bank routing, name and
@@ -199,8 +199,8 @@ namespace automlib
                 xWriter.WriteEndElement();
                 xWriter.WriteEndElement();
                 xWriter.WriteElementString("PaymentIdentifier", "");
-                // TotalPaymentAmount is taken from datas[21], the same value written as Year
-                // above, and is not passed through tranformatode.
+                // TotalPaymentAmount is taken from datas[21] and is not passed through
+                // tranformatode.
                 xWriter.WriteElementString("TotalPaymentAmount", datas[21]);
                 xWriter.WriteElementString("OriginationDate", "");
                 xWriter.WriteElementString("ReferenceDocumentId", "");

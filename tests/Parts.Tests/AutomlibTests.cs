@@ -33,17 +33,76 @@ namespace Parts.Tests
         [Fact]
         public void LongForm2008HoldsTheSavedPages()
         {
-            c.GuardadatabinI(Registro(200, 26, "1,234.5"), "77" + d.FLarga, Servidor);
-            string[] heding = Registro(200, 28, "JUANA", 26, "RIVERA", 43, "581-00-1234");
+            c.GuardadatabinI(Registro(200, 26, "1,234.5", 6, "1", 7, "1"), "77" + d.FLarga, Servidor);
+            string[] heding = Registro(200, 28, "JUANA", 27, "M", 26, "RIVERA", 13, "581-00-1234", 5, "PONCE", 74, "PR", 6, "00731", 4, "juana@correo.pr");
             ClassXLm x = new ClassXLm();
             x.Servidor = Servidor;
             Assert.True(x.Guarda_FormaLargaxlm(Archivo("larga.xml"), "77", heding));
 
             XmlDocument doc = new XmlDocument();
             doc.Load(Archivo("larga.xml"));
-            Assert.Equal("1234.50", doc.SelectSingleNode("//*[local-name()='InterestIncome']").InnerText);
-            Assert.Contains("RIVERA", doc.OuterXml);
-            Assert.Contains("581001234", doc.OuterXml);
+            Assert.Equal("1234.50", Nodo(doc, "InterestIncome"));
+            Assert.Equal("RIVERA", Nodo(doc, "LastName"));
+            Assert.Equal("581001234", Nodo(doc, "SocialSecurityNo"));
+            Assert.Equal("PONCE", Nodo(doc, "PostalAddressCity"));
+            Assert.Equal("PR", Nodo(doc, "PostalAddressState"));
+            Assert.Equal("00731", Nodo(doc, "PostalAddressZipCode"));
+            Assert.Equal("juana@correo.pr", Nodo(doc, "Email"));
+            // No income source and no government contract box is checked.
+            Assert.Equal("", Nodo(doc, "HighestSourceOfIncome"));
+            Assert.Equal("1", Nodo(doc, "FillingStatus"));
+            Assert.Equal("", Nodo(doc, "GovernmentContract"));
+        }
+
+        private static string Nodo(XmlNode doc, string camino)
+        {
+            XmlNode n = doc.SelectSingleNode(".//*[local-name()='" + camino.Replace("/", "']/*[local-name()='") + "']");
+            return n == null ? null : n.InnerText;
+        }
+
+        private static string[] Todos(XmlNode doc, string nombre)
+        {
+            XmlNodeList l = doc.SelectNodes(".//*[local-name()='" + nombre + "']");
+            string[] r = new string[l.Count];
+            for (int i = 0; i < l.Count; i++) r[i] = l[i].InnerText;
+            return r;
+        }
+
+        [Fact]
+        public void LongForm2008SchedulesReadTheirOwnSlots()
+        {
+            c.GuardadatabinI(Registro(200, 32, "BANCO UNO", 36, "BANCO DOS"), "77" + d.AnejA, Servidor);
+            c.GuardadatabinI(Registro(200, 1, "JEFE", 5, "ANA", 8, "A", 20, "LUIS", 17, "B", 63, "PEDRO", 109, "SOTO", 64, "2001-05-01"), "77" + d.AnejA1, Servidor);
+            c.GuardadatabinI(Registro(200, 1, "ENTIDAD A", 2, "ENTIDAD B", 3, "ENTIDAD C", 4, "660000001", 5, "660000002", 6, "660000003", 7, "OTRO"), "77" + d.AnejoB, Servidor);
+            c.GuardadatabinI(Registro(200, 11, "BANCO DOS", 12, "660000009", 112, "300"), "77" + d.AnejoF, Servidor);
+            c.GuardadatabinI(Registro(200, 1, "DR. LOPEZ", 49, "100", 58, "900"), "77" + d.AnejoJ, Servidor);
+            c.GuardadatabinI(Registro(200, 50, "1", 49, "1"), "77" + d.AnejoL, Servidor);
+            c.GuardadatabinI(Registro(200, 38, "1"), "77" + d.AnejoM, Servidor);
+            c.GuardadatabinI(Registro(200, 50, "75", 57, "123456", 58, "021000021", 59, "1"), "77" + d.FLarga2, Servidor);
+            ClassXLm x = new ClassXLm();
+            x.Servidor = Servidor;
+            Assert.True(x.Guarda_FormaLargaxlm(Archivo("larga.xml"), "77", Registro(200)));
+
+            XmlDocument doc = new XmlDocument();
+            doc.Load(Archivo("larga.xml"));
+            Assert.Equal(new[] { "BANCO UNO", "BANCO DOS" }, Todos(doc, "FinancialInst"));
+            Assert.Equal(new[] { "A", "B" }, Todos(doc.SelectSingleNode("//*[local-name()='Dependents']"), "Category"));
+            Assert.Contains("<SecondLastName>SOTO</SecondLastName><DateOfBirth>2001-05-01</DateOfBirth>", doc.SelectSingleNode("//*[local-name()='BeneficiariesEduContAcct']").InnerXml);
+            Assert.Equal("ENTIDAD B", Nodo(doc, "ColumnB/NameOfEntity"));
+            Assert.Equal("660000002", Nodo(doc, "ColumnB/EmployersIDNo"));
+            Assert.Equal("660000003", Nodo(doc, "ColumnC/EmployersIDNo"));
+            Assert.Equal("OTRO", Nodo(doc, "ColumnA/Other"));
+            Assert.Equal("300.00", Nodo(doc, "ScheduleF/Part1/TotalTaxWithheld"));
+            Assert.Equal("100.00", Nodo(doc, "MultiplyAdjustedGrossIncome/ColumnA"));
+            Assert.Equal("900.00", Nodo(doc, "TotalAllowableDeduction"));
+            Assert.Equal("Y", Nodo(doc, "ScheduleL/Part1/FarmingIncome"));
+            Assert.Equal("Y", Nodo(doc, "ScheduleL/Part1/FillInHerePrincipalIndustry"));
+            Assert.Equal("Y", Nodo(doc, "ScheduleM/Part1/IncomeFrom"));
+            Assert.Equal("N", Nodo(doc, "ScheduleM/Part1/FillInHerePrincipalIndustry"));
+            Assert.Equal("123456", Nodo(doc, "Payment/AccountNo"));
+            Assert.Equal("021000021", Nodo(doc, "Payment/RouteNo"));
+            Assert.Equal("Checks", Nodo(doc, "Payment/AccountType"));
+            Assert.Equal("75.00", Nodo(doc, "Payment/Amount"));
         }
 
         [Fact]
@@ -63,10 +122,46 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void ShortForm2008ReadsAccountsAndDepreciationFromTheirOwnSlots()
+        {
+            c.GuardadatabinI(Registro(200, 11, "30,000", 12, "3,500", 13, "1,000"), "77" + d.FCorta2, Servidor);
+            c.GuardadatabinI(Registro(200, 12, "250", 20, "250", 31, "1"), "77" + d.FCorta3, Servidor);
+            c.GuardadatabinI(Registro(30, 12, "REG-77"), d.SetupyConfig, "");
+            c.GuardadatabinI(Registro(18, 0, "EQUIPO", 7, "1,000", 8, "1", 9, "AUTO", 16, "500", 17, "2"), "77" + d.AnejoI2, Servidor);
+            ClassXLm x = new ClassXLm();
+            x.Servidor = Servidor;
+            x.TipoAnejI = true;
+            Assert.True(x.Guarda_Formacortaxlm(Archivo("corta.xml"), "77", Registro(200, 5, "PONCE", 74, "PR")));
+
+            XmlDocument doc = new XmlDocument();
+            doc.Load(Archivo("corta.xml"));
+            Assert.Equal("PR", Nodo(doc, "PostalAddresState"));
+            Assert.Equal("30000.00", Nodo(doc, "Part3/AdjustedGrossIncome"));
+            Assert.Equal("3500.00", Nodo(doc, "StdDedPersExeption"));
+            Assert.Equal("1000.00", Nodo(doc, "TotContributionsIndRetirementAcct"));
+            Assert.Equal("REG-77", Nodo(doc, "Part5/RegistrationNo"));
+            Assert.Equal("Checks", Nodo(doc, "Part5/TypeAccount"));
+            Assert.Equal("Checks", Nodo(doc, "Payment/AccountType"));
+            XmlNodeList i = doc.SelectNodes("//*[local-name()='ScheduleI']");
+            Assert.Equal("EQUIPO", Nodo(i[0], "PropertyClassification"));
+            Assert.Equal(new[] { "EQUIPO" }, Todos(i[0], "PropertyClassification"));
+            Assert.Equal("1000.00", i[0].SelectSingleNode(".//*[local-name()='Part2']/*[local-name()='Total']").InnerText);
+            Assert.Equal(new[] { "AUTO" }, Todos(i[1], "PropertyClassification"));
+
+            // With neither account box checked, no account type and no amount are written.
+            c.GuardadatabinI(Registro(200, 20, "250"), "77" + d.FCorta3, Servidor);
+            Assert.True(x.Guarda_Formacortaxlm(Archivo("corta.xml"), "77", Registro(200)));
+            doc.Load(Archivo("corta.xml"));
+            Assert.Equal("", Nodo(doc, "Part5/TypeAccount"));
+            Assert.Equal("", Nodo(doc, "Payment/AccountType"));
+            Assert.Null(Nodo(doc, "Payment/Amount"));
+        }
+
+        [Fact]
         public void IvuReturnHoldsHeaderAndAmounts()
         {
             string[] heading = Registro(80, 37, "COLMADO LA ESQUINA", 78, "1234567", 10, "660123456");
-            string[] datas = Registro(40, 1, "10,500.25", 2, "500", 22, "03", 21, "2009", 17, "2009");
+            string[] datas = Registro(40, 1, "10,500.25", 2, "500", 22, "03", 21, "150.00", 17, "2009");
             ClassXLm x = new ClassXLm();
             Assert.True(x.Guarda_FormaIvuef(Archivo("ivu.xml"), "77", heading, datas));
 
@@ -76,6 +171,8 @@ namespace Parts.Tests
             Assert.Equal("500.00", doc.SelectSingleNode("//ExemptSales").InnerText);
             Assert.Equal("1234567", doc.SelectSingleNode("//MerchantRegistrationNo").InnerText);
             Assert.Equal("032009", doc.SelectSingleNode("//PeriodMonthYear").InnerText);
+            Assert.Equal("2009", doc.SelectSingleNode("//Year").InnerText);
+            Assert.Equal("150.00", doc.SelectSingleNode("//TotalPaymentAmount").InnerText);
         }
 
         [Fact]
