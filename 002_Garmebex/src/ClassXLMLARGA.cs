@@ -1016,9 +1016,9 @@ namespace Garmebex
                 x.WriteElementString("NameFirmOrBusiness", CO[3]);
                 x.WriteElementString("Address", CO[4] + " " + CO[10]);
                 x.WriteElementString("Address2", CO[0]);
-                x.WriteElementString("City", CO[0]);
-                x.WriteElementString("State", CO[0]);
-                x.WriteElementString("ZipCode", c.FormatZZ(CO[0]));
+                x.WriteElementString("City", CO[11]);
+                x.WriteElementString("State", CO[13]);
+                x.WriteElementString("ZipCode", c.FormatZZ(CO[14] + "-" + CO[21]));
                 x.WriteElementString("RegistrationNo", CO[12]);
                 x.WriteElementString("EmployersIndentificationNo", CO[8]);
                 // The one flag CO[16] fills both SelfEmployed and TaxReturnPrepPayment.
@@ -1139,7 +1139,7 @@ namespace Garmebex
                         x.WriteElementString("EmployersIdentNo", ha[35]);
                         x.WriteElementString("Amount", c.Formatint(ha[36]));
                     }
-                    if (ha[0] != "")
+                    if (ha[37].Trim() != "")
                     {
                         x.WriteElementString("FinancialInst", ha[37]);
                         x.WriteElementString("LoanNo", ha[38]);
@@ -1570,8 +1570,8 @@ namespace Garmebex
                     x.WriteEndElement();
                     x.WriteStartElement("ColumnB");
                     dia = "";
-                    x.WriteElementString("NameOfEntity", b[1]);
-                    x.WriteElementString("EmployersIDNo", c.formatear_seguro_sexsualPatron(b[1]));
+                    x.WriteElementString("NameOfEntity", b[2]);
+                    x.WriteElementString("EmployersIDNo", c.formatear_seguro_sexsualPatron(b[5]));
                     if (b2[2] == "1")
                     {
                         dia = "Y";
@@ -1666,8 +1666,8 @@ namespace Garmebex
                     x.WriteEndElement();
                     x.WriteStartElement("ColumnC");
                     dia = "";
-                    x.WriteElementString("NameOfEntity", b[1]);
-                    x.WriteElementString("EmployersIDNo", c.formatear_seguro_sexsualPatron(b[1]));
+                    x.WriteElementString("NameOfEntity", b[3]);
+                    x.WriteElementString("EmployersIDNo", c.formatear_seguro_sexsualPatron(b[6]));
                     if (b2[3] == "1")
                     {
                         dia = "Y";
@@ -1779,8 +1779,8 @@ namespace Garmebex
                     x.WriteElementString("Section", dia);
                     x.WriteElementString("Amount", c.Formatint(b[13]));
                     x.WriteEndElement();
-                    // This element reuses dia. If neither b2[33] nor b2[34] is "1", the value left
-                    // over from the section choice above is written.
+                    // This element is empty if neither b2[33] nor b2[34] is "1".
+                    dia = "";
                     if (b2[33] == "1") { dia = "1"; }
                     if (b2[34] == "1") { dia = "2"; }
                     x.WriteElementString("CreditForInvestmentActNo362Choice", dia);
@@ -1897,8 +1897,8 @@ namespace Garmebex
                     x.WriteElementString("NetIncomeFromAllSources", c.Formatint(c1[10]));
                     x.WriteEndElement();
                     x.WriteStartElement("Part3");
-                    // If neither flag is set, dia still holds the value from the last element
-                    // written before it.
+                    // If neither flag is set, the element is empty.
+                    dia = "";
                     if (c1[21] == "1") { dia = "Paid"; }
                     if (c1[22] == "1") { dia = "Accrued"; }
                     x.WriteElementString("CreditClaimedForTaxes", dia);
@@ -2097,27 +2097,27 @@ namespace Garmebex
                         x.WriteElementString("TaxableYearsSpecify", fa[10]);
                         if (fa[11] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[2]);
+                            x.WriteElementString("NameOfChild", fa[11]);
 
                         }
                         if (fa[12] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[3]);
+                            x.WriteElementString("NameOfChild", fa[12]);
 
                         }
                         if (fa[13] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[4]);
+                            x.WriteElementString("NameOfChild", fa[13]);
 
                         }
                         if (fa[14] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[5]);
+                            x.WriteElementString("NameOfChild", fa[14]);
 
                         }
                         if (fa[15] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[6]);
+                            x.WriteElementString("NameOfChild", fa[15]);
 
                         }
                         x.WriteElementString("SocialSecurityNo", fa[16].Replace("-", ""));
@@ -2952,22 +2952,20 @@ namespace Garmebex
                             x.WriteStartElement("SpecialPartnershipsProfit");
                             if (f2[x1 + 48] != "")
                             {
-                                // The payer name and id come from d at the f2 offset, while the
-                                // profit comes from f2.
-                                x.WriteElementString("PayersName", d[x1 + 48]);
-                                x.WriteElementString("EmployersIdNo", d[x1 + 49]);
+                                x.WriteElementString("PayersName", f2[x1 + 48]);
+                                x.WriteElementString("EmployersIdNo", f2[x1 + 49]);
                                 x.WriteElementString("Profits", c.Formatint(f2[x1 + 50]));
                             }
                             if (f2[x1 + 51] != "")
                             {
-                                x.WriteElementString("PayersName", d[x1 + 51]);
-                                x.WriteElementString("EmployersIdNo", d[x1 + 52]);
+                                x.WriteElementString("PayersName", f2[x1 + 51]);
+                                x.WriteElementString("EmployersIdNo", f2[x1 + 52]);
                                 x.WriteElementString("Profits", c.Formatint(f2[x1 + 53]));
                             }
                             if (f2[x1 + 54] != "")
                             {
-                                x.WriteElementString("PayersName", d[x1 + 54]);
-                                x.WriteElementString("EmployersIdNo", d[x1 + 55]);
+                                x.WriteElementString("PayersName", f2[x1 + 54]);
+                                x.WriteElementString("EmployersIdNo", f2[x1 + 55]);
                                 x.WriteElementString("Profits", c.Formatint(f2[x1 + 56]));
                             }
                             x.WriteEndElement();
@@ -3622,6 +3620,7 @@ namespace Garmebex
                         // spouse pass reads I[41] to I[62].
                         for (int xx = 0; xx < 60; xx = xx + 40)
                         {
+                            dia = "";
                             x.WriteStartElement("ScheduleI");
                             if (xx == 0)
                             {
@@ -3633,9 +3632,6 @@ namespace Garmebex
 
                             }
                             x.WriteElementString("FillIn", dia);
-                            // dia is cleared right after FillIn is written, so the owner tests on
-                            // dia in the depreciation loop see an empty string.
-                            dia = "";
                             x.WriteStartElement("Part1");
                             x.WriteStartElement("MealsEntertainment");
                             x.WriteElementString("TotalExpenses", c.Formatint(I[1 + xx]));
@@ -3687,6 +3683,7 @@ namespace Garmebex
                                         x.WriteElementString("DepreciationClaimed", c.Formatint(I2[(5 + xxx)]));
                                         x.WriteElementString("EstimatedUsefullLife", I2[(6 + xxx)]);
                                         x.WriteElementString("DepreciationClaimedThisYear", c.Formatint(I2[(7 + xxx)]));
+                                        sum += c.tranformacadealong(I2[(7 + xxx)]);
 
                                     }
                                     if (dia == "Spouse" && I2[0 + xxx] != "" && I2[(8 + xxx)] == "2")
@@ -3697,12 +3694,12 @@ namespace Garmebex
                                         x.WriteElementString("DepreciationClaimed", c.Formatint(I2[(5 + xxx)]));
                                         x.WriteElementString("EstimatedUsefullLife", I2[(6 + xxx)]);
                                         x.WriteElementString("DepreciationClaimedThisYear", c.Formatint(I2[(7 + xxx)]));
+                                        sum += c.tranformacadealong(I2[(7 + xxx)]);
                                     }
                                 }
                             }
                             x.WriteEndElement();
-                            // sum is never added to in this method, so this writes the format of
-                            // zero.
+                            // sum is this year's depreciation of the rows written above.
                             x.WriteElementString("Total", c.Formatint(sum.ToString("##,###,###,###,###")));
 
 
@@ -3879,10 +3876,9 @@ namespace Garmebex
                     x.WriteStartElement("ScheduleL");
                     x.WriteStartElement("Part1");
                     dia = " ";
-                    // The flags set dia, but FarmingIncome is written as a fixed literal.
                     if (L[50] == "1") { dia = "Y"; }
                     if (L[51] == "1") { dia = "N"; }
-                    x.WriteElementString("FarmingIncome", "Y|N");
+                    x.WriteElementString("FarmingIncome", dia);
                     x.WriteElementString("EmployersIdentificationNo", L[1]);
                     x.WriteElementString("IndustrialCode", " ");
                     x.WriteElementString("Code", " ");

@@ -939,17 +939,16 @@ namespace Garmebex
                     string[] strArray10 = this.c.BinRecordLectorI(clienteid + base.AnejoCO, this.Servidor);
                     if (strArray10 != null)
                     {
-                        string[] strArray11 = this.c.BinRecordLectorI(clienteid + base.AnejoCOW, this.Servidor);
-                        string[] strArray12 = this.c.BinRecordLectorI(clienteid + base.AnejoCOY, this.Servidor);
-                        string[] strArray13 = this.c.BinRecordLectorI(clienteid + base.AnejoCOX, this.Servidor);
+                        string[] strArray11 = this.c.BinRecordLectorI(clienteid + base.AnejoCOW, this.Servidor) ?? new string[0];
+                        string[] strArray12 = this.c.BinRecordLectorI(clienteid + base.AnejoCOY, this.Servidor) ?? new string[0];
+                        string[] strArray13 = this.c.BinRecordLectorI(clienteid + base.AnejoCOX, this.Servidor) ?? new string[0];
                         writer.WriteStartElement("ScheduleCO");
                         writer.WriteStartElement("Item1");
                         writer.WriteStartElement("ColumnA");
                         writer.WriteStartElement("TaxWithHeld");
                         num4 = 0;
                         // Only entries that are exactly "0" are skipped; empty strings are still
-                        // written through Formatint. This loop reads strArray11 without a null
-                        // check, unlike strArray10 above it.
+                        // written through Formatint. A missing detail record lists no amounts.
                         while (strArray11.Length > num4)
                         {
                             if (4 == num4)
@@ -1418,6 +1417,7 @@ namespace Garmebex
                         // therefore hold at least 63 entries.
                         while (num28 < 60)
                         {
+                            str2 = "";
                             writer.WriteStartElement("ScheduleI");
                             if (num28 == 0)
                             {
@@ -1428,10 +1428,8 @@ namespace Garmebex
                                 str2 = "Spouse";
                             }
                             // On the first pass this writes "Taxpayer" and on the second "Spouse".
-                            // str2 is cleared right after, so the owner tests in Part2 below
-                            // compare against an empty string.
+                            // The owner tests in Part2 below compare against the same text.
                             writer.WriteElementString("FillIn", str2);
-                            str2 = "";
                             writer.WriteStartElement("Part1");
                             writer.WriteStartElement("MealsEntertainment");
                             writer.WriteElementString("TotalExpenses", this.c.Formatint(strArray14[1 + num28]));
@@ -1474,9 +1472,7 @@ namespace Garmebex
                                 // the last row.
                                 while (num25 < strArray15.Length)
                                 {
-                                    // The string compared here is "TaxPayer", with a capital P.
-                                    // That is the exact text this condition tests.
-                                    if (((str2 == "TaxPayer") && (strArray15[num25] != "")) && ("1" == strArray15[num25 + 8]))
+                                    if (((str2 == "Taxpayer") && (strArray15[num25] != "")) && ("1" == strArray15[num25 + 8]))
                                     {
                                         writer.WriteElementString("PropertyClassification", strArray15[num25]);
                                         // For the taxpayer, the date parts are joined with "-" and
@@ -1488,6 +1484,7 @@ namespace Garmebex
                                         writer.WriteElementString("DepreciationClaimed", this.c.Formatint(strArray15[num25 + 5]));
                                         writer.WriteElementString("EstimatedUsefullLife", strArray15[num25 + 6]);
                                         writer.WriteElementString("DepreciationClaimedThisYear", this.c.Formatint(strArray15[num25 + 7]));
+                                        num29 += this.c.tranformacadealong(strArray15[num25 + 7]);
                                     }
                                     if (((str2 == "Spouse") && (strArray15[num25] != "")) && ("2" == strArray15[num25 + 8]))
                                     {
@@ -1497,13 +1494,13 @@ namespace Garmebex
                                         writer.WriteElementString("DepreciationClaimed", this.c.Formatint(strArray15[num25 + 5]));
                                         writer.WriteElementString("EstimatedUsefullLife", strArray15[num25 + 6]);
                                         writer.WriteElementString("DepreciationClaimedThisYear", this.c.Formatint(strArray15[num25 + 7]));
+                                        num29 += this.c.tranformacadealong(strArray15[num25 + 7]);
                                     }
                                     num25 += 9;
                                 }
                             }
                             writer.WriteEndElement();
-                            // num29 is never added to in this method, so Total is always built
-                            // from a zero value.
+                            // num29 is this year's depreciation of the rows written above.
                             writer.WriteElementString("Total", this.c.Formatint(num29.ToString("##,###,###,###,###")));
                             writer.WriteEndElement();
                             writer.WriteEndElement();

@@ -85,7 +85,7 @@ namespace Garmebex
                 toback.WriteEndElement();
                 toback.WriteEndElement();
                 toback.WriteEndElement();
-                toback.WriteStartElement("SOAP", "body", null);
+                toback.WriteStartElement("SOAP", "Body", null);
                 toback.WriteStartElement("efile", "OriginHeader", null);
                 toback.WriteStartElement("ReturnOriginHeader");
                 toback.WriteElementString("OriginId", transmitionid);
@@ -95,7 +95,9 @@ namespace Garmebex
                 // OriginManifest; there is one.
                 toback.WriteAttributeString("itemCount", "1");
                 //aqui el name item
-                toback.WriteElementString("ItemReference", "contentLocation", contentlocalition);
+                toback.WriteStartElement("ItemReference");
+                toback.WriteAttributeString("contentLocation", contentlocalition);
+                toback.WriteEndElement();
                 toback.WriteEndElement();
                 toback.WriteStartElement("Originator");
                 toback.WriteElementString("EFIN", "1252e");
@@ -126,6 +128,7 @@ namespace Garmebex
                 toaque.WriteLine("Content-Type: Multipart/Related; boundary=MIME94xBoundary; type=text/xml;");
                 toaque.WriteLine("X-eFileRoutingCode: 94x");
                 toaque.WriteLine("Content-Description: Tax return");
+                toaque.WriteLine();
 
 
                 toaque.WriteLine("--MIME94xBoundary");
@@ -135,6 +138,7 @@ namespace Garmebex
                 // uses contentlocalition instead, which is the value the envelope's ItemReference
                 // points to.
                 toaque.WriteLine("Content-Location: Envelope94x");
+                toaque.WriteLine();
                 
                 toaque.Write(rs.InnerXml);
                 
@@ -147,6 +151,7 @@ namespace Garmebex
                 toaque.WriteLine("Content-Type: text/xml; charset=UTF-8");
                 toaque.WriteLine("Content-Transfer-Encoding: 8bit");
                 toaque.WriteLine("Content-Location: " + contentlocalition);
+                toaque.WriteLine();
                 // The variable is reused for a second writer on a new file. The envelope writer
                 // was closed above, so only the new file is affected.
                 toback = XmlWriter.Create("1" + achivoaguardar, wSettings);
@@ -159,11 +164,11 @@ namespace Garmebex
                 // without a schemaLocation.
                 if (planilla == 1)
                 {
-                    toback.WriteAttributeString("xsi", "schemaLocation", (null), "http://www.irs.gov/efile ReturnData940PR.xsd");
+                    toback.WriteAttributeString("xsi", "schemaLocation", "http://www.w3.org/2001/XMLSchema-instance", "http://www.irs.gov/efile ReturnData940PR.xsd");
                 }
                 if (planilla == 2)
                 {
-                    toback.WriteAttributeString("xsi", "schemaLocation", (null), "http://www.irs.gov/efile ReturnData941PR.xsd");
+                    toback.WriteAttributeString("xsi", "schemaLocation", "http://www.w3.org/2001/XMLSchema-instance", "http://www.irs.gov/efile ReturnData941PR.xsd");
                 }
                 toback.WriteAttributeString("xmlns", "xsi", null, "http://www.w3.org/2001/XMLSchema-instance");
                 toback.WriteElementString("ContentLocation", contentlocalition);

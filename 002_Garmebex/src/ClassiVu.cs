@@ -93,13 +93,12 @@ namespace Garmebex
                 System.DateTime daatemarc;
                 daatemarc = System.DateTime.Now;
 
-                System.Globalization.JulianCalendar JL;
-                JL = new System.Globalization.JulianCalendar();
+                System.Globalization.GregorianCalendar JL;
+                JL = new System.Globalization.GregorianCalendar();
 
-                // Day, month and year are concatenated with no padding or separators. Julian
-                // calendar values differ from Gregorian ones, and different dates can produce the
-                // same text, for example 1/11 and 11/1 in the same year both give "111" followed
-                // by the year.
+                // Day, month and year are concatenated with no padding or separators, so different
+                // dates can produce the same text, for example 1/11 and 11/1 in the same year both
+                // give "111" followed by the year.
                 string datamarcalabase = JL.GetDayOfMonth(daatemarc).ToString() + JL.GetMonth(daatemarc).ToString() + JL.GetYear(daatemarc).ToString();
                 // The same "CQI" + date + "AO" + serial value is written as TransmissionId,
                 // DocumentId and ReferenceDocumentId, so all three must keep matching if the
@@ -146,8 +145,8 @@ namespace Garmebex
                 writer.WriteElementString("Title", datas[30]);
                 writer.WriteElementString("Day", datas[19]);
                 writer.WriteElementString("Month",datas[22]);
-                // Year and TotalPaymentAmount both read datas[21].
-                writer.WriteElementString("Year", datas[21]);
+                // Year is the period's year, datas[17]; TotalPaymentAmount reads datas[21].
+                writer.WriteElementString("Year", datas[17]);
                 writer.WriteElementString("SpecialistName",datasetupef[1] + " " + datasetupef[2] + " " + datasetupef[6] + " " + datasetupef[7]);
                 writer.WriteElementString("RegistrationNo", datasetupef[12]);
 

@@ -1,3 +1,4 @@
+using System;
 using System.IO;
 using System.Xml;
 using automlib;
@@ -59,6 +60,44 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void LongForm2009SchedulesReadTheirOwnSlots()
+        {
+            c.GuardadatabinI(Registro(200, 33, "BANCO UNO", 37, "BANCO DOS"), "9" + d.AnejA, Servidor);
+            c.GuardadatabinI(Registro(200, 2, "NENE", 11, "NINA"), "9" + d.AnejoCH, Servidor);
+            c.GuardadatabinI(Registro(200, 1, "ENTIDAD A", 2, "ENTIDAD B", 5, "660000002"), "9" + d.AnejoB, Servidor);
+            c.GuardadatabinI(Registro(200, 31, "1"), "9" + d.AnejoBcb, Servidor);
+            c.GuardadatabinI(Registro(200, 0, d.DSP, 48, "SOCIEDAD", 49, "660000005", 50, "900"), "9" + d.AnejoFp2, Servidor);
+            c.GuardadatabinI(Registro(200, 50, "1"), "9" + d.AnejoL, Servidor);
+            c.GuardadatabinI(Registro(18, 0, "EQUIPO", 7, "1,000", 8, "1", 9, "AUTO", 16, "500", 17, "2"), "9" + d.AnejoI2, Servidor);
+            c.GuardadatabinI(Registro(30, 11, "PONCE", 13, "PR", 14, "00731", 21, "1234"), d.SetupyConfig, "");
+            ClassXLMLARGA x = new ClassXLMLARGA();
+            x.Servidor = Servidor;
+            x.TipoAnejA = x.TipoAnejCH = x.TipoAnejB = x.TipoAnejC = x.TipoAnejF = x.TipoAnejL = x.TipoAnejI = true;
+            Assert.True(x.Guarda_FormaLargaxlm(Archivo("larga.xml"), "9", Registro(200)));
+
+            XmlDocument doc = Carga("larga.xml");
+            Assert.Equal(2, doc.SelectNodes("//*[local-name()='FinancialInst']").Count);
+            Assert.Equal("NINA", Nodo(doc, "ScheduleCH']/*[local-name()='Part2']/*[local-name()='NameOfChild"));
+            Assert.Equal("ENTIDAD B", Nodo(doc, "ColumnB']/*[local-name()='NameOfEntity"));
+            Assert.Equal("660000002", Nodo(doc, "ColumnB']/*[local-name()='EmployersIDNo"));
+            Assert.Equal("Section4A", Nodo(doc, "Section"));
+            Assert.Equal("", Nodo(doc, "CreditForInvestmentActNo362Choice"));
+            Assert.Equal("", Nodo(doc, "CreditClaimedForTaxes"));
+            Assert.Equal("SOCIEDAD", Nodo(doc, "SpecialPartnershipsProfit']/*[local-name()='PayersName"));
+            Assert.Equal("660000005", Nodo(doc, "SpecialPartnershipsProfit']/*[local-name()='EmployersIdNo"));
+            Assert.Equal("Y", Nodo(doc, "FarmingIncome"));
+            Assert.Equal("PONCE", Nodo(doc, "Part5']/*[local-name()='City"));
+            Assert.Equal("PR", Nodo(doc, "Part5']/*[local-name()='State"));
+            Assert.Equal("00731-1234", Nodo(doc, "Part5']/*[local-name()='ZipCode"));
+            XmlNodeList i = doc.SelectNodes("//*[local-name()='ScheduleI']");
+            Assert.Contains("<PropertyClassification>EQUIPO</PropertyClassification>", i[0].InnerXml);
+            Assert.DoesNotContain("AUTO", i[0].InnerXml);
+            Assert.Contains("<Total>1000</Total>", i[0].InnerXml);
+            Assert.Contains("<PropertyClassification>AUTO</PropertyClassification>", i[1].InnerXml);
+            Assert.Contains("<Total>500</Total>", i[1].InnerXml);
+        }
+
+        [Fact]
         public void LongForm2009LeavesOutASwitchedOffSchedule()
         {
             Assert.True(Larga(false, false).Guarda_FormaLargaxlm(Archivo("larga.xml"), "9", Registro(200)));
@@ -114,6 +153,25 @@ namespace Parts.Tests
         }
 
         [Fact]
+        public void ShortForm2009WritesDepreciationByOwnerAndAScheduleCOWithoutDetails()
+        {
+            ClassXLmcorta x = Corta("0");
+            x.TipoAnejI = x.TipoAnejCO = true;
+            c.GuardadatabinI(Registro(18, 0, "EQUIPO", 7, "1,000", 8, "1", 9, "AUTO", 16, "500", 17, "2"), "9" + d.AnejoI2, Servidor);
+            c.GuardadatabinI(Registro(200, 5, "100"), "9" + d.AnejoCO, Servidor);
+            Assert.True(x.Guarda_Formacortaxlm(Archivo("corta.xml"), "9", Registro(200)));
+
+            XmlDocument doc = Carga("corta.xml");
+            XmlNodeList i = doc.SelectNodes("//*[local-name()='ScheduleI']");
+            Assert.Contains("<FillIn>Taxpayer</FillIn>", i[0].OuterXml);
+            Assert.Contains("<PropertyClassification>EQUIPO</PropertyClassification>", i[0].InnerXml);
+            Assert.Contains("<Total>1000</Total>", i[0].InnerXml);
+            Assert.Contains("<PropertyClassification>AUTO</PropertyClassification>", i[1].InnerXml);
+            Assert.Equal("100", Nodo(doc, "ScheduleCO']/*[local-name()='Item1']/*[local-name()='ColumnA']/*[local-name()='Total"));
+            Assert.Null(Nodo(doc, "ScheduleCO']/*[local-name()='Item1']//*[local-name()='Amount"));
+        }
+
+        [Fact]
         public void ShortForm2009WithoutRefundClearsThePayment()
         {
             ClassXLmcorta x = Corta("0");
@@ -141,7 +199,14 @@ namespace Parts.Tests
             Assert.Equal("941PR", Nodo(datos, "ReturnType"));
             Assert.Equal("4500", Nodo(datos, "TotalQuarterLiability"));
             string mime = File.ReadAllText(Archivo("3trimestre.xml.TXT"));
-            Assert.Contains("Content-Location: Envelope94x", mime);
+            string fin = Environment.NewLine;
+            Assert.Contains("Content-Description: Tax return" + fin + fin + "--MIME94xBoundary", mime);
+            Assert.Contains("Content-Location: Envelope94x" + fin + fin + "<", mime);
+            Assert.Contains("Content-Location: locasionnn12458ghjk" + fin + fin + "<", mime);
+            Assert.Equal("http://www.irs.gov/efile ReturnData941PR.xsd", datos.DocumentElement.GetAttribute("schemaLocation", "http://www.w3.org/2001/XMLSchema-instance"));
+            XmlDocument sobre = Carga("trimestre.xml");
+            Assert.NotNull(sobre.SelectSingleNode("//*[local-name()='Body' and namespace-uri()='http://schemas.xmlsoap.org/soap/envelope/']"));
+            Assert.Equal("locasionnn12458ghjk", ((XmlElement) sobre.SelectSingleNode("//*[local-name()='ItemReference']")).GetAttribute("contentLocation"));
             Assert.Contains("IRS941PRScheduleB", mime);
             Assert.EndsWith("--MIME94xBoundary--", mime.TrimEnd());
             Assert.NotNull(Nodo(Carga("trimestre.xml"), "TransmissionHeader"));
