@@ -177,8 +177,8 @@ namespace TriSaletaxSuport
                     f8, Brushes.Black, x -= y, y2 + addlineas - datas[2].Length * 5.3f, vertical);
                 g.DrawString(datas[4],
                     f8, Brushes.Black, x -= y, y2 + addlineas - datas[4].Length * 5.3f, vertical);
-                g.DrawString(datas[6],
-                    f8, Brushes.Black, x -= y, y2 + addlineas - datas[6].Length * 5.3f, vertical);
+                g.DrawString(datas[5],
+                    f8, Brushes.Black, x -= y, y2 + addlineas - datas[5].Length * 5.3f, vertical);
                 g.DrawString(datas[6],
                        f8, Brushes.Black, x -= y, y2 + addlineas - datas[6].Length * 5.3f, vertical);
                 g.DrawString(datas[7],
@@ -195,10 +195,10 @@ namespace TriSaletaxSuport
                 numero2 += (float)c.tranformacadeadouble(datas[14]);
 
                 g.DrawString(numero2.ToString("###,###,###,###.##"),
-                    f8, Brushes.Black, x -= y, y2 + addlineas - numero2.ToString().Length * 5.3f, vertical);
+                    f8, Brushes.Black, x -= y, y2 + addlineas - numero2.ToString("###,###,###,###.##").Length * 5.3f, vertical);
 
                 g.DrawString(datas[15],
-                 f8, Brushes.Black, x -= y, y2 + addlineas - datas[4].Length * 5.3f, vertical);
+                 f8, Brushes.Black, x -= y, y2 + addlineas - datas[15].Length * 5.3f, vertical);
                 matr.Reset();
 
 
@@ -323,7 +323,7 @@ namespace TriSaletaxSuport
                 g.DrawString(datas[7],
                     f8, Brushes.Black, x -= y, y2 + addlineas - datas[7].Length * 5.3f, vertical);
                 g.DrawString(datas[10],
-                    f8, Brushes.Black, x -= y * .7f, y2 + addlineas - datas[9].Length * 5.3f, vertical);
+                    f8, Brushes.Black, x -= y * .7f, y2 + addlineas - datas[10].Length * 5.3f, vertical);
                 g.DrawString(datas[12],
                      f8, Brushes.Black, x -= y * .7f, y2 + addlineas - datas[12].Length * 5.3f, vertical);
                 g.DrawString(datas[13],

@@ -8,6 +8,7 @@ namespace tributalib
 		public enum Pueblos
 		{
 			Caguas,
+			Carolina,
 			Guaynabo,
 			Hormigueros,
 			Ponce,

@@ -2719,7 +2719,7 @@ namespace TriSaletaxSuport
                 float distancia = 12.1f;
                 // This name is joined to Direcion_Generar_pdf like the others, and pdf_generado is
                 // overwritten with it before writing.
-                pdf_generado = Direcion_Generar_pdf + "CaguasSalet.pdf";
+                pdf_generado = Direcion_Generar_pdf + "PonceSalet.pdf";
                 document = new Document(pageSize, 50, 50, 50, 50);
 
                 FileStream salida = new FileStream(pdf_generado, FileMode.Create);

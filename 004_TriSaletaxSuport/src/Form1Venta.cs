@@ -1525,13 +1525,12 @@ namespace TriSaletaxSuport
 				// Records are flat runs of 33 strings. Each run holds "separador", the sixteen
 				// amount boxes textBox180..195 at t+1..t+16, the town at t+17, the filing dates
 				// from textBox199..204 at t+18..t+23, and nine blanks. A record matches on month
-				// (t+19) and town (t+17) only, so a second year for the same month overwrites the
-				// first.
+				// (t+19), year (t+20) and town (t+17).
 				for(int t = 0; t < ventamensualmun.Count-10; t++)
 				{
 					// Every matching record is overwritten, because the loop does not stop at the
 					// first hit.
-					if(ventamensualmun[t].ToString()== "separador" && ventamensualmun[t+19].ToString() == textBox200.Text && ventamensualmun[t+17].ToString() == textBox196.Text)
+					if(ventamensualmun[t].ToString()== "separador" && ventamensualmun[t+19].ToString() == textBox200.Text && ventamensualmun[t+20].ToString() == textBox201.Text && ventamensualmun[t+17].ToString() == textBox196.Text)
 					{
 						ventamensualmun[t+1] = textBox180.Text;    
 						ventamensualmun[t+2] = textBox181.Text;   
@@ -1616,6 +1615,7 @@ namespace TriSaletaxSuport
 				// Towns are added before the stored data is read, so the list is filled even if
 				// reading fails.
 				comboBox12.Items.Add(Classpueblos_crimypat.Pueblos.Caguas.ToString());
+				comboBox12.Items.Add(Classpueblos_crimypat.Pueblos.Carolina.ToString());
 				comboBox12.Items.Add(Classpueblos_crimypat.Pueblos.Guaynabo.ToString());
 				comboBox12.Items.Add(Classpueblos_crimypat.Pueblos.Hormigueros.ToString());
 				comboBox12.Items.Add(Classpueblos_crimypat.Pueblos.Ponce.ToString());
@@ -1649,13 +1649,15 @@ namespace TriSaletaxSuport
 			{
 
 				bool valado = false;
+				string anio = textBox201.Text;
 
 				for(int t = 0; t < ventamensualmun.Count-10; t++)
 				{
 				
 					// The month is compared as text, so "1" does not match a record stored as
 					// "01". comboBox11 always writes two digits. If several records match, the
-					// last one wins. When none matches, the boxes keep what they showed before.
+					// one of the year on screen wins, else the last one. When none matches, the
+					// boxes keep what they showed before.
 					if(ventamensualmun[t].ToString()== "separador" && ventamensualmun[t+19].ToString() == textBox200.Text && ventamensualmun[t+17].ToString() == textBox196.Text)
 					{
 						// The month and town are not reloaded, since they are the lookup key.
@@ -1683,7 +1685,10 @@ namespace TriSaletaxSuport
 						textBox203.Text = ventamensualmun[t+22].ToString();  
 						textBox204.Text = ventamensualmun[t+23].ToString();
 						valado = true;
-						
+						if(ventamensualmun[t+20].ToString() == anio)
+						{
+							break;
+						}
 					}
 				}
 				return valado;

@@ -66,7 +66,8 @@ namespace Parts.Tests
         {
             Form1Venta f = Abre();
             Assert.Empty(Campo<System.Collections.ArrayList>(f, "ventamensualmun"));
-            Assert.Equal(5, Campo<ComboBox>(f, "comboBox12").Items.Count);
+            Assert.Equal(6, Campo<ComboBox>(f, "comboBox12").Items.Count);
+            Assert.True(Campo<ComboBox>(f, "comboBox12").Items.Contains("Carolina"));
             Assert.True(Campo<ComboBox>(f, "comboBox12").Items.Contains("San Juan"));
             f.Dispose();
         }
@@ -136,10 +137,37 @@ namespace Parts.Tests
             g.Dispose();
         }
 
+        [Fact]
+        public void TheSameMonthOfAnotherYearIsKeptApart()
+        {
+            Form1Venta f = Abre();
+            Escoge(f, "comboBox12", "Ponce");
+            Escribe(f, "textBox201", "2008");
+            Escoge(f, "comboBox11", "MAYO");
+            Escribe(f, "textBox180", "1,000.00");
+            CerrandoDialogos(f, () => Llama(f, "pictureBox5_Click", null, null));
+            Escribe(f, "textBox201", "2009");
+            Escribe(f, "textBox180", "2,000.00");
+            f.Close();
+            Assert.Equal(66, c.BinRecordLector("77" + d.Saletax, Servidor).Length);
+
+            Form1Venta g = Abre();
+            Escoge(g, "comboBox12", "Ponce");
+            Escribe(g, "textBox201", "2008");
+            Escoge(g, "comboBox11", "MAYO");
+            Assert.Equal("1,000.00", Texto(g, "textBox180"));
+            Escribe(g, "textBox201", "2009");
+            Escoge(g, "comboBox11", "JUNIO");
+            Escoge(g, "comboBox11", "MAYO");
+            Assert.Equal("2,000.00", Texto(g, "textBox180"));
+            g.Dispose();
+        }
+
         [Theory]
         [InlineData("Caguas", "CaguasSalet.pdf")]
         [InlineData("Hormigueros", "SaleHorm.pdf")]
-        [InlineData("Ponce", "CaguasSalet.pdf")]
+        [InlineData("Ponce", "PonceSalet.pdf")]
+        [InlineData("Carolina", "CarolinaSalet.pdf")]
         public void PrintWritesTheTownsPdfAndOpensIt(string pueblo, string pdf)
         {
             Form1Venta f = Abre();
