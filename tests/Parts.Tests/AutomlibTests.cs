@@ -54,12 +54,6 @@ namespace Parts.Tests
             Assert.Equal("", Nodo(doc, "GovernmentContract"));
         }
 
-        private static string Nodo(XmlNode doc, string camino)
-        {
-            XmlNode n = doc.SelectSingleNode(".//*[local-name()='" + camino.Replace("/", "']/*[local-name()='") + "']");
-            return n == null ? null : n.InnerText;
-        }
-
         private static string[] Todos(XmlNode doc, string nombre)
         {
             XmlNodeList l = doc.SelectNodes(".//*[local-name()='" + nombre + "']");

@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Xml;
 using Xunit;
 
 // Tests share the current folder (the setup record lives there), so they run one at a time.
@@ -38,6 +39,13 @@ namespace Parts.Tests
                 texto = File.Exists(log) ? File.ReadAllText(log) : "";
             }
             return texto;
+        }
+
+        /// <summary>The text of the first element below doc on the path "A/B/C" (local names), or null.</summary>
+        protected static string Nodo(XmlNode doc, string camino)
+        {
+            XmlNode n = doc.SelectSingleNode(".//*[local-name()='" + camino.Replace("/", "']/*[local-name()='") + "']");
+            return n == null ? null : n.InnerText;
         }
 
         /// <summary>A record of n empty slots with the given values set.</summary>

@@ -12,12 +12,6 @@ namespace Parts.Tests
         private readonly Cautom c = new Cautom();
         private readonly Clasedata d = new Clasedata();
 
-        private static string Nodo(XmlDocument doc, string nombre)
-        {
-            XmlNode n = doc.SelectSingleNode("//*[local-name()='" + nombre + "']");
-            return n == null ? null : n.InnerText;
-        }
-
         private XmlDocument Carga(string archivo)
         {
             XmlDocument doc = new XmlDocument();
@@ -77,18 +71,18 @@ namespace Parts.Tests
 
             XmlDocument doc = Carga("larga.xml");
             Assert.Equal(2, doc.SelectNodes("//*[local-name()='FinancialInst']").Count);
-            Assert.Equal("NINA", Nodo(doc, "ScheduleCH']/*[local-name()='Part2']/*[local-name()='NameOfChild"));
-            Assert.Equal("ENTIDAD B", Nodo(doc, "ColumnB']/*[local-name()='NameOfEntity"));
-            Assert.Equal("660000002", Nodo(doc, "ColumnB']/*[local-name()='EmployersIDNo"));
+            Assert.Equal("NINA", Nodo(doc, "ScheduleCH/Part2/NameOfChild"));
+            Assert.Equal("ENTIDAD B", Nodo(doc, "ColumnB/NameOfEntity"));
+            Assert.Equal("660000002", Nodo(doc, "ColumnB/EmployersIDNo"));
             Assert.Equal("Section4A", Nodo(doc, "Section"));
             Assert.Equal("", Nodo(doc, "CreditForInvestmentActNo362Choice"));
             Assert.Equal("", Nodo(doc, "CreditClaimedForTaxes"));
-            Assert.Equal("SOCIEDAD", Nodo(doc, "SpecialPartnershipsProfit']/*[local-name()='PayersName"));
-            Assert.Equal("660000005", Nodo(doc, "SpecialPartnershipsProfit']/*[local-name()='EmployersIdNo"));
+            Assert.Equal("SOCIEDAD", Nodo(doc, "SpecialPartnershipsProfit/PayersName"));
+            Assert.Equal("660000005", Nodo(doc, "SpecialPartnershipsProfit/EmployersIdNo"));
             Assert.Equal("Y", Nodo(doc, "FarmingIncome"));
-            Assert.Equal("PONCE", Nodo(doc, "Part5']/*[local-name()='City"));
-            Assert.Equal("PR", Nodo(doc, "Part5']/*[local-name()='State"));
-            Assert.Equal("00731-1234", Nodo(doc, "Part5']/*[local-name()='ZipCode"));
+            Assert.Equal("PONCE", Nodo(doc, "Part5/City"));
+            Assert.Equal("PR", Nodo(doc, "Part5/State"));
+            Assert.Equal("00731-1234", Nodo(doc, "Part5/ZipCode"));
             XmlNodeList i = doc.SelectNodes("//*[local-name()='ScheduleI']");
             Assert.Contains("<PropertyClassification>EQUIPO</PropertyClassification>", i[0].InnerXml);
             Assert.DoesNotContain("AUTO", i[0].InnerXml);
@@ -167,8 +161,8 @@ namespace Parts.Tests
             Assert.Contains("<PropertyClassification>EQUIPO</PropertyClassification>", i[0].InnerXml);
             Assert.Contains("<Total>1000</Total>", i[0].InnerXml);
             Assert.Contains("<PropertyClassification>AUTO</PropertyClassification>", i[1].InnerXml);
-            Assert.Equal("100", Nodo(doc, "ScheduleCO']/*[local-name()='Item1']/*[local-name()='ColumnA']/*[local-name()='Total"));
-            Assert.Null(Nodo(doc, "ScheduleCO']/*[local-name()='Item1']//*[local-name()='Amount"));
+            Assert.Equal("100", Nodo(doc, "ScheduleCO/Item1/ColumnA/Total"));
+            Assert.Null(doc.SelectSingleNode("//*[local-name()='ScheduleCO']/*[local-name()='Item1']//*[local-name()='Amount']"));
         }
 
         [Fact]
