@@ -8,31 +8,31 @@ namespace automlib
         /// </summary>
         private int tipoplanilla;
         
-        private bool lla1;
+        private bool tipoAnejA;
         
-        private bool lla2;
+        private bool tipoAnejA1;
         
-        private bool lla3;
+        private bool tipoAnejB;
         
-        private bool lla4;
+        private bool tipoAnejC;
         
-        private bool lla8;
+        private bool tipoAnejCH;
         
-        private bool lla6;
+        private bool tipoAnejCO;
         
-        private bool lla5;
+        private bool tipoAnejI;
         
-        private bool lla7;
+        private bool tipoAnejH;
         
-        private bool valbool79;
+        private bool efileChek2008;
         
-        private bool lla18;
+        private bool tipoW2;
 
         /// <summary>
         /// Starts as an empty string rather than null, so reading Servidor before assignment yields
         /// an empty string; the setter can still store null.
         /// </summary>
-        private string servr = "";
+        private string servidor = "";
         
         /// <summary>
         /// Created per instance at construction and never reassigned or exposed by this part of the
@@ -62,11 +62,11 @@ namespace automlib
         {
             get
             {
-                return this.servr;
+                return this.servidor;
             }
             set
             {
-                servr = value;
+                servidor = value;
             }
         }
 
@@ -74,11 +74,11 @@ namespace automlib
         {
             get
             {
-                return this.lla1;
+                return this.tipoAnejA;
             }
             set
             {
-                lla1 = value;
+                tipoAnejA = value;
             }
         }
 
@@ -86,11 +86,11 @@ namespace automlib
         {
             get
             {
-                return this.lla2;
+                return this.tipoAnejA1;
             }
             set
             {
-                lla2 = value;
+                tipoAnejA1 = value;
             }
         }
 
@@ -98,11 +98,11 @@ namespace automlib
         {
             get
             {
-                return this.lla3;
+                return this.tipoAnejB;
             }
             set
             {
-                lla3 = value;
+                tipoAnejB = value;
             }
         }
 
@@ -110,27 +110,23 @@ namespace automlib
         {
             get
             {
-                return this.lla4;
+                return this.tipoAnejC;
             }
             set
             {
-                lla4 = value;
+                tipoAnejC = value;
             }
         }
 
-        /// <summary>
-        /// Backed by lla8, not lla5: the numeric field suffixes do not follow property order, so
-        /// check the getter before renaming fields.
-        /// </summary>
         public bool TipoAnejCH
         {
             get
             {
-                return this.lla8;
+                return this.tipoAnejCH;
             }
             set
             {
-                lla8 = value;
+                tipoAnejCH = value;
             }
         }
 
@@ -138,41 +134,35 @@ namespace automlib
         {
             get
             {
-                return this.lla6;
+                return this.tipoAnejCO;
             }
             set
             {
-                lla6 = value;
+                tipoAnejCO = value;
             }
         }
 
-        /// <summary>
-        /// Backed by lla5.
-        /// </summary>
         public bool TipoAnejI
         {
             get
             {
-                return this.lla5;
+                return this.tipoAnejI;
             }
             set
             {
-                lla5 = value;
+                tipoAnejI = value;
             }
         }
 
-        /// <summary>
-        /// Backed by lla7.
-        /// </summary>
         public bool TipoAnejH
         {
             get
             {
-                return this.lla7;
+                return this.tipoAnejH;
             }
             set
             {
-                lla7 = value;
+                tipoAnejH = value;
             }
         }
 
@@ -183,11 +173,11 @@ namespace automlib
         {
             get
             {
-                return this.valbool79;
+                return this.efileChek2008;
             }
             set
             {
-                valbool79 = value;
+                efileChek2008 = value;
             }
         }
         
@@ -195,11 +185,11 @@ namespace automlib
         {
             get
             {
-                return this.lla18;
+                return this.tipoW2;
             }
             set
             {
-                lla18 = value;
+                tipoW2 = value;
             }
         }
     }
