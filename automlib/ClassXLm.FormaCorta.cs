@@ -21,7 +21,7 @@ namespace automlib
 			// This array stands in for any record that is missing. Its 200 empty strings let every
 			// fixed index below 200 read as "" instead of failing. When several records are
 			// missing they all point at this one array, so a value stored into one of them, such
-			// as Vari1[6] = "0" further down, shows up in the others too.
+			// as fCorta2[6] = "0" further down, shows up in the others too.
 			string[] limpioss = new string[200];
 			for (int r=0;r<limpioss.Length;r++)
 			{
@@ -30,23 +30,23 @@ namespace automlib
 			} 
 			// A null result means the record does not exist for this client; the checks below rely
 			// on that.
-			string [] Vari= c.BinRecordLectorI(clienteid+FCorta1,Servidor);
-			if(Vari==null)
-				Vari=limpioss;
-			for(int a=0;a<Vari.Length;a++){
-				Vari[a].Trim();
+			string [] fCorta1= c.BinRecordLectorI(clienteid+FCorta1,Servidor);
+			if(fCorta1==null)
+				fCorta1=limpioss;
+			for(int a=0;a<fCorta1.Length;a++){
+				fCorta1[a].Trim();
 			}
-			string [] Vari1= c.BinRecordLectorI(clienteid+FCorta2,Servidor);
-			if(Vari1==null)
-				Vari1=limpioss;
-			for(int a=0;a<Vari1.Length;a++){
-				Vari1[a].Trim();
+			string [] fCorta2= c.BinRecordLectorI(clienteid+FCorta2,Servidor);
+			if(fCorta2==null)
+				fCorta2=limpioss;
+			for(int a=0;a<fCorta2.Length;a++){
+				fCorta2[a].Trim();
 			}
-			string [] Parte3= c.BinRecordLectorI(clienteid+FCorta3,Servidor);
-			if(Parte3==null)
-				Parte3=limpioss;
-			for(int a=0;a<Parte3.Length;a++){
-				Parte3[a].Trim();
+			string [] fCorta3= c.BinRecordLectorI(clienteid+FCorta3,Servidor);
+			if(fCorta3==null)
+				fCorta3=limpioss;
+			for(int a=0;a<fCorta3.Length;a++){
+				fCorta3[a].Trim();
 			}
 			string [] Parte1= c.BinRecordLectorI(clienteid+FCortacb,Servidor);
 			if(Parte1==null)
@@ -258,11 +258,11 @@ namespace automlib
 			if (Parte1[15]=="1")
 				x="J";
 			writer.WriteElementString("HighestSourceOfIncome",x);
-			if(Vari[1]!=""){
-				writer.WriteElementString("TaxpayerOcupation",Vari[1]);//Ocupasion primera de contribuyente 
+			if(fCorta1[1]!=""){
+				writer.WriteElementString("TaxpayerOcupation",fCorta1[1]);//Ocupasion primera de contribuyente 
 			}
-			if(Vari[2]!=""){
-				writer.WriteElementString("SpouseOcupation",Vari[2]);
+			if(fCorta1[2]!=""){
+				writer.WriteElementString("SpouseOcupation",fCorta1[2]);
 			}//ocupacion primera de conyugue
 
 			// The checks run in order, so a later flag overrides an earlier one. For example,
@@ -294,7 +294,7 @@ namespace automlib
 				writer.WriteStartElement("WagCommAllowTips");
 				// The attribute has to be written before any child element of WagCommAllowTips, or
 				// the writer throws.
-				writer.WriteAttributeString("NoWithholdingStatements",Vari[5]);
+				writer.WriteAttributeString("NoWithholdingStatements",fCorta1[5]);
 				   // formas can no longer be null at this point, because a missing record was
 				   // replaced by the 200-entry blank array. The loop reads formas2 at every index
 				   // of formas, so formas2 must be at least as long as formas. When both records
@@ -312,121 +312,121 @@ namespace automlib
 					writer.WriteEndElement();
 					// These totals come straight from the stored record. They are not added up
 					// from the pairs written above.
-					writer.WriteElementString("TotalIncomeTaxWithheld",c.tranformatode(Vari[15]));//suma de los formularios w2 por todo los espacion disponibles
-					writer.WriteElementString("TotalWagesCommAllowTips",c.tranformatode(Vari[16]));//suma de los fomularios w2 por todo los espacios disponibles
+					writer.WriteElementString("TotalIncomeTaxWithheld",c.tranformatode(fCorta1[15]));//suma de los formularios w2 por todo los espacion disponibles
+					writer.WriteElementString("TotalWagesCommAllowTips",c.tranformatode(fCorta1[16]));//suma de los fomularios w2 por todo los espacios disponibles
 					
-					writer.WriteElementString("IncomeTaxWithheld",c.tranformatode(Vari[7]));
-					writer.WriteElementString("FederalWages",c.tranformatode(Vari[6]));
+					writer.WriteElementString("IncomeTaxWithheld",c.tranformatode(fCorta1[7]));
+					writer.WriteElementString("FederalWages",c.tranformatode(fCorta1[6]));
 					
-				writer.WriteElementString("IncomeAnnuitiesPensions",c.tranformatode(Vari[9]));
-				writer.WriteElementString("AjustedGrossIncome",c.tranformatode(Vari[10]));
+				writer.WriteElementString("IncomeAnnuitiesPensions",c.tranformatode(fCorta1[9]));
+				writer.WriteElementString("AjustedGrossIncome",c.tranformatode(fCorta1[10]));
 				writer.WriteEndElement();
 				//fin del part 2
 				//incio de part3
 				
 				writer.WriteStartElement("Part3");//inicio del tag part3
-				writer.WriteElementString("AdjustedGrossIncome",c.tranformatode(Vari1[11]));//ingreso bruto ajustado
-				writer.WriteElementString("StdDedPersExeption",c.tranformatode(Vari1[12]));
+				writer.WriteElementString("AdjustedGrossIncome",c.tranformatode(fCorta2[11]));//ingreso bruto ajustado
+				writer.WriteElementString("StdDedPersExeption",c.tranformatode(fCorta2[12]));
 				
 				
 				writer.WriteStartElement("AditionalDeductions");
 				//EMPIEZAN LAS DEDUCCIONES ADICIONALES 
-				if("0"!=Vari1[17] && ""!=Vari1[17])
+				if("0"!=fCorta2[17] && ""!=fCorta2[17])
 				{
-					writer.WriteElementString("EmployersIdNo",Vari1[14]);//I.R.A Employer's Identification
-					writer.WriteElementString("Amount",c.tranformatode(Vari1[17]));//I.R.A Amount
-					writer.WriteElementString("FinancialInstitutions",Vari1[18]);//I.R.A Financial Institution's Name
-					writer.WriteElementString("AccountNo",Vari1[19]);//I.R.A Account No.
+					writer.WriteElementString("EmployersIdNo",fCorta2[14]);//I.R.A Employer's Identification
+					writer.WriteElementString("Amount",c.tranformatode(fCorta2[17]));//I.R.A Amount
+					writer.WriteElementString("FinancialInstitutions",fCorta2[18]);//I.R.A Financial Institution's Name
+					writer.WriteElementString("AccountNo",fCorta2[19]);//I.R.A Account No.
 				}
-				if("0"!=Vari1[21] && ""!=Vari1[21])
+				if("0"!=fCorta2[21] && ""!=fCorta2[21])
 				{
-					writer.WriteElementString("EmployersIdNo",Vari1[20]);//KEOGH Employer's Identification
-					writer.WriteElementString("Amount",c.tranformatode(Vari1[21]));//KEOGH Amount
-					writer.WriteElementString("FinancialInstitutions",Vari1[22]);//KEOGH Financial Institution's Name
-					writer.WriteElementString("AccountNo",Vari1[23]);//KEOGH  Account No.    
+					writer.WriteElementString("EmployersIdNo",fCorta2[20]);//KEOGH Employer's Identification
+					writer.WriteElementString("Amount",c.tranformatode(fCorta2[21]));//KEOGH Amount
+					writer.WriteElementString("FinancialInstitutions",fCorta2[22]);//KEOGH Financial Institution's Name
+					writer.WriteElementString("AccountNo",fCorta2[23]);//KEOGH  Account No.    
 				}
-				if("0"!=Vari1[3] && ""!=Vari1[3])
+				if("0"!=fCorta2[3] && ""!=fCorta2[3])
 				{
-					writer.WriteElementString("EmployersIdNo",Vari1[2]);//SELF-EMPLOYED Employer's Identification
-					writer.WriteElementString("Amount",c.tranformatode(Vari1[3]));//SELF-EMPLOYED Amount
-					writer.WriteElementString("FinancialInstitutions",Vari1[4]);//SELF-EMPLOYED Financial Institution's Name
-					writer.WriteElementString("AccountNo",Vari1[5]);//SELF-EMPLOYED  Account No.    
+					writer.WriteElementString("EmployersIdNo",fCorta2[2]);//SELF-EMPLOYED Employer's Identification
+					writer.WriteElementString("Amount",c.tranformatode(fCorta2[3]));//SELF-EMPLOYED Amount
+					writer.WriteElementString("FinancialInstitutions",fCorta2[4]);//SELF-EMPLOYED Financial Institution's Name
+					writer.WriteElementString("AccountNo",fCorta2[5]);//SELF-EMPLOYED  Account No.    
 				}
 				writer.WriteEndElement();
 				//FIN DE LA DEDUCCION ADICIONAL
-				writer.WriteElementString("TotContributionsIndRetirementAcct",c.tranformatode(Vari1[13]));//Total de contributions to individual retirement accounts
-				writer.WriteElementString("ContGovPensionretirementSystems",c.tranformatode(Vari1[24]));
-				writer.WriteElementString("DeductionsVeterans",c.tranformatode(Vari1[25]));
-				writer.WriteElementString("OrdinaryNecesaryExpenses",c.tranformatode(Vari1[26]));
+				writer.WriteElementString("TotContributionsIndRetirementAcct",c.tranformatode(fCorta2[13]));//Total de contributions to individual retirement accounts
+				writer.WriteElementString("ContGovPensionretirementSystems",c.tranformatode(fCorta2[24]));
+				writer.WriteElementString("DeductionsVeterans",c.tranformatode(fCorta2[25]));
+				writer.WriteElementString("OrdinaryNecesaryExpenses",c.tranformatode(fCorta2[26]));
 				writer.WriteStartElement("AutomobileLoanInterest");
-				writer.WriteElementString("Bank",Vari1[28]);
-				writer.WriteElementString("LoanNumber",c.tranformatode(Vari1[29]));
-				writer.WriteElementString("EmployersIdNo",Vari1[1]);
-				writer.WriteElementString("Amount",c.tranformatode(Vari1[27]));
+				writer.WriteElementString("Bank",fCorta2[28]);
+				writer.WriteElementString("LoanNumber",c.tranformatode(fCorta2[29]));
+				writer.WriteElementString("EmployersIdNo",fCorta2[1]);
+				writer.WriteElementString("Amount",c.tranformatode(fCorta2[27]));
 				writer.WriteEndElement();
-				writer.WriteElementString("YoungPeopleWork",Vari1[30]);
-				writer.WriteElementString("EducContAcct",Vari1[31]);
-				writer.WriteElementString("PersonalComputerDepend",Vari1[32]);
-				writer.WriteElementString("UniversityOfPuertoRicoFund",Vari1[7]);
-				writer.WriteElementString("DeductionBothWork",Vari1[33]);
-				writer.WriteElementString("TotAdditionalDeductions",Vari1[35]);
-				writer.WriteElementString("TelephoneServicePayment",Vari1[43]);
+				writer.WriteElementString("YoungPeopleWork",fCorta2[30]);
+				writer.WriteElementString("EducContAcct",fCorta2[31]);
+				writer.WriteElementString("PersonalComputerDepend",fCorta2[32]);
+				writer.WriteElementString("UniversityOfPuertoRicoFund",fCorta2[7]);
+				writer.WriteElementString("DeductionBothWork",fCorta2[33]);
+				writer.WriteElementString("TotAdditionalDeductions",fCorta2[35]);
+				writer.WriteElementString("TelephoneServicePayment",fCorta2[43]);
 				//empiesan las exenciiones DEPENDIENTES 
 				
 				writer.WriteStartElement("ExemptionDependants");
 				//no untiversitarios
-	 if(Vari1[6]==""){Vari1[6]="0";}
-				writer.WriteElementString("NonUniversityTotal",Vari1[6]);
-				writer.WriteElementString("NonUnversityAmount",c.tranformatode(Vari1[37]));
+	 if(fCorta2[6]==""){fCorta2[6]="0";}
+				writer.WriteElementString("NonUniversityTotal",fCorta2[6]);
+				writer.WriteElementString("NonUnversityAmount",c.tranformatode(fCorta2[37]));
 
 				//dependiente untiversidad
-				writer.WriteElementString("UniversityTotal",Vari1[34]);
-				writer.WriteElementString("UniversityAmount",c.tranformatode(Vari1[39]));
+				writer.WriteElementString("UniversityTotal",fCorta2[34]);
+				writer.WriteElementString("UniversityAmount",c.tranformatode(fCorta2[39]));
 				//incapasidad
-				writer.WriteElementString("DisabledTotal",c.tranformatode(Vari1[38]));
-				writer.WriteElementString("DisabledAmount",c.tranformatode(Vari1[40]));
+				writer.WriteElementString("DisabledTotal",c.tranformatode(fCorta2[38]));
+				writer.WriteElementString("DisabledAmount",c.tranformatode(fCorta2[40]));
 				writer.WriteEndElement();
 		
 				//TERMINA LAS EXEMPCIONES DEPENDIENTES
 
-				writer.WriteElementString("TotalExemptionDependants",c.tranformatode(Vari1[36]));//total de exemciones dependientes
-				writer.WriteElementString("TotaldeductionsExemptions",c.tranformatode(Vari1[41]));
-				writer.WriteElementString("NetTaxableIncome",c.tranformatode(Vari1[42]));
+				writer.WriteElementString("TotalExemptionDependants",c.tranformatode(fCorta2[36]));//total de exemciones dependientes
+				writer.WriteElementString("TotaldeductionsExemptions",c.tranformatode(fCorta2[41]));
+				writer.WriteElementString("NetTaxableIncome",c.tranformatode(fCorta2[42]));
 				//fin de la parte 3
 				writer.WriteEndElement();
 				//inicio de la parte 4
 					writer.WriteStartElement("Part4");
-				writer.WriteElementString("TaxDetermined",c.tranformatode(Parte3[1]));
-				writer.WriteElementString("CreditSalariedTaxpayers",c.tranformatode(Parte3[2]));
-				writer.WriteElementString("CreditContributionsEducFund",c.tranformatode(Parte3[3]));//CREDITO CONTRIBUCION 
-				writer.WriteElementString("CreditAlternatePowerCar",c.tranformatode(Parte3[4]));//credito carro poder alturnatico
-				writer.WriteElementString("CreditSolarPowerEquip",c.tranformatode(Parte3[26]));
-				writer.WriteElementString("TaxLiability",c.tranformatode(Parte3[27]));
+				writer.WriteElementString("TaxDetermined",c.tranformatode(fCorta3[1]));
+				writer.WriteElementString("CreditSalariedTaxpayers",c.tranformatode(fCorta3[2]));
+				writer.WriteElementString("CreditContributionsEducFund",c.tranformatode(fCorta3[3]));//CREDITO CONTRIBUCION 
+				writer.WriteElementString("CreditAlternatePowerCar",c.tranformatode(fCorta3[4]));//credito carro poder alturnatico
+				writer.WriteElementString("CreditSolarPowerEquip",c.tranformatode(fCorta3[26]));
+				writer.WriteElementString("TaxLiability",c.tranformatode(fCorta3[27]));
 				writer.WriteStartElement("TaxWithheld");
 				
-				writer.WriteElementString("TaxWithheldWages",c.tranformatode(Parte3[5]));
-				writer.WriteElementString("TaxWithheldAnnuities",c.tranformatode(Parte3[6]));
-				writer.WriteElementString("CompensatoryCreditForPens",c.tranformatode(Parte3[7]));
-				writer.WriteElementString("CreditForWork",c.tranformatode(Parte3[8]));
-				writer.WriteElementString("TotalTaxWithheld",c.tranformatode(Parte3[9]));//retencion de impuesto total
+				writer.WriteElementString("TaxWithheldWages",c.tranformatode(fCorta3[5]));
+				writer.WriteElementString("TaxWithheldAnnuities",c.tranformatode(fCorta3[6]));
+				writer.WriteElementString("CompensatoryCreditForPens",c.tranformatode(fCorta3[7]));
+				writer.WriteElementString("CreditForWork",c.tranformatode(fCorta3[8]));
+				writer.WriteElementString("TotalTaxWithheld",c.tranformatode(fCorta3[9]));//retencion de impuesto total
 				writer.WriteEndElement();
 				
-				writer.WriteElementString("AmounttaxDue",c.tranformatode(Parte3[10]));
-				writer.WriteElementString("LessAutomaticExtension",c.tranformatode(Parte3[11]));//menos extencion
-				writer.WriteElementString("BalanceTaxDue",c.tranformatode(Parte3[12]));
+				writer.WriteElementString("AmounttaxDue",c.tranformatode(fCorta3[10]));
+				writer.WriteElementString("LessAutomaticExtension",c.tranformatode(fCorta3[11]));//menos extencion
+				writer.WriteElementString("BalanceTaxDue",c.tranformatode(fCorta3[12]));
 				writer.WriteStartElement("LessAmountPaid");
-				writer.WriteElementString("WithReturn",c.tranformatode(Parte3[13]));
+				writer.WriteElementString("WithReturn",c.tranformatode(fCorta3[13]));
 				writer.WriteStartElement("OtherElectronicsTrans");
-				writer.WriteElementString("TransactionNumber",Parte3[14]);
-				writer.WriteElementString("Amount",c.tranformatode(Parte3[15]));
+				writer.WriteElementString("TransactionNumber",fCorta3[14]);
+				writer.WriteElementString("Amount",c.tranformatode(fCorta3[15]));
 				writer.WriteEndElement();
-				writer.WriteElementString("Interest",c.tranformatode(Parte3[16]));
-				writer.WriteElementString("Surcharge",c.tranformatode(Parte3[17]));
-				writer.WriteElementString("Penalties",c.tranformatode(Parte3[18]));
-				writer.WriteElementString("AmountSurchargePenalties",c.tranformatode(Parte3[19]));
+				writer.WriteElementString("Interest",c.tranformatode(fCorta3[16]));
+				writer.WriteElementString("Surcharge",c.tranformatode(fCorta3[17]));
+				writer.WriteElementString("Penalties",c.tranformatode(fCorta3[18]));
+				writer.WriteElementString("AmountSurchargePenalties",c.tranformatode(fCorta3[19]));
 				writer.WriteEndElement();
-				writer.WriteElementString("BalancetaxDue",c.tranformatode(Parte3[20]));
-				writer.WriteElementString("AmountToBeRefunded",c.tranformatode(Parte3[21]));
+				writer.WriteElementString("BalancetaxDue",c.tranformatode(fCorta3[20]));
+				writer.WriteElementString("AmountToBeRefunded",c.tranformatode(fCorta3[21]));
 				//fin de la parte 4
 				writer.WriteEndElement();
 				
@@ -434,15 +434,15 @@ namespace automlib
 				writer.WriteStartElement("Part5");
 				// If both flags are "1", Savings wins. If neither is set, TypeAccount is empty.
 				x="";
-				if(Parte3[31]=="1")
+				if(fCorta3[31]=="1")
 					x="Checks";
-				if(Parte3[32]=="1")
+				if(fCorta3[32]=="1")
 					x="Savings";
 				writer.WriteElementString("TypeAccount",x);
-				writer.WriteElementString("RouteNo",Parte3[23]);
-				writer.WriteElementString("AccountNumber",Parte3[22]);
-				writer.WriteElementString("AccountInNameof",Parte3[24]);
-				writer.WriteElementString("AccountInNameOfSpouse",Parte3[25]);
+				writer.WriteElementString("RouteNo",fCorta3[23]);
+				writer.WriteElementString("AccountNumber",fCorta3[22]);
+				writer.WriteElementString("AccountInNameof",fCorta3[24]);
+				writer.WriteElementString("AccountInNameOfSpouse",fCorta3[25]);
 				// These preparer fields come from the shared setup record, not from the client's
 				// record.
 				writer.WriteElementString("SpecialistsName",Configuracion[1]);
@@ -1523,17 +1523,17 @@ namespace automlib
 				writer.WriteStartElement("Payment");
 				// The two account-holder names are joined with a single space, so two blank names
 				// give " ".
-				writer.WriteElementString("AccountInNameOf",Parte3[24] + " " + Parte3[25]);
-				writer.WriteElementString("AccountNo",Parte3[22]);
-				writer.WriteElementString("RouteNo",Parte3[23]);
-				if(Parte3[31]=="1")
+				writer.WriteElementString("AccountInNameOf",fCorta3[24] + " " + fCorta3[25]);
+				writer.WriteElementString("AccountNo",fCorta3[22]);
+				writer.WriteElementString("RouteNo",fCorta3[23]);
+				if(fCorta3[31]=="1")
 					x="Checks";
-				if(Parte3[32]=="1")
+				if(fCorta3[32]=="1")
 					x="Savings";
 				writer.WriteElementString("AccountType",x);
 				// Amount is written only when an account type is set.
 				if(x!=""){
-					writer.WriteElementString("Amount",Parte3[20]);
+					writer.WriteElementString("Amount",fCorta3[20]);
 				}
 				writer.WriteElementString("TransId","");
 				writer.WriteElementString("RecId","");

@@ -36,13 +36,13 @@ namespace automlib
                 }
                 if (datas == null)
                     datas = DatosVacio;
-                string[] Datosdif;
+                string[] configuracion;
                 // Preparer details come from the setup record; indexes 1, 2, 6 and 7 form the
                 // name, 5 the phone, 9 the email and 12 the TIN, and the same values fill the
                 // specialist fields later.
-                Datosdif = c.BinRecordLectorI(SetupyConfig, "");
-                if (Datosdif == null)
-                    Datosdif = DatosVacio;
+                configuracion = c.BinRecordLectorI(SetupyConfig, "");
+                if (configuracion == null)
+                    configuracion = DatosVacio;
 
                 string Respuesta = "";
                 // The file is written as UTF-16 and overwritten if it exists. If an exception
@@ -62,10 +62,10 @@ namespace automlib
                 xWriter.WriteStartElement("FileHeader");
 
                 xWriter.WriteStartElement("Preparer");
-                xWriter.WriteElementString("PreparerName", (Datosdif[1] + " " + Datosdif[2]) + " " + Datosdif[6] + " " + Datosdif[7]);
-                xWriter.WriteElementString("PreparerTIN", Datosdif[12]);
-                xWriter.WriteElementString("PreparerPhone", Datosdif[5]);
-                xWriter.WriteElementString("PreparerEmailAddress", Datosdif[9]);
+                xWriter.WriteElementString("PreparerName", (configuracion[1] + " " + configuracion[2]) + " " + configuracion[6] + " " + configuracion[7]);
+                xWriter.WriteElementString("PreparerTIN", configuracion[12]);
+                xWriter.WriteElementString("PreparerPhone", configuracion[5]);
+                xWriter.WriteElementString("PreparerEmailAddress", configuracion[9]);
                 xWriter.WriteEndElement();
                 xWriter.WriteElementString("DateReceived", fc.fechahuy());
                 xWriter.WriteElementString("FilingType", "SingleReg");
@@ -83,11 +83,11 @@ namespace automlib
                 // Date parts are joined without padding or separators, so different dates can
                 // give the same text. For example, day 1 of month 12 and day 11 of month 2 both
                 // start "112".
-                string account = cal.GetDayOfMonth(DiaObtenido).ToString() + cal.GetMonth(DiaObtenido).ToString() + cal.GetYear(DiaObtenido).ToString();
-                xWriter.WriteAttributeString("TransmissionId", "CQI" + account + "AO" + Serialn);
+                string fecha = cal.GetDayOfMonth(DiaObtenido).ToString() + cal.GetMonth(DiaObtenido).ToString() + cal.GetYear(DiaObtenido).ToString();
+                xWriter.WriteAttributeString("TransmissionId", "CQI" + fecha + "AO" + Serialn);
                 xWriter.WriteEndElement();
                 xWriter.WriteStartElement("DocumentReference");
-                xWriter.WriteAttributeString("DocumentId", "CQI" + account + "AO" + Serialn);
+                xWriter.WriteAttributeString("DocumentId", "CQI" + fecha + "AO" + Serialn);
                 xWriter.WriteEndElement();
 
                 xWriter.WriteEndElement();
@@ -96,7 +96,7 @@ namespace automlib
 
                 xWriter.WriteStartElement("Form");
                 xWriter.WriteStartElement("ElectronicReturn");
-                xWriter.WriteElementString("ReferenceDocumentId", "CQI" + account + "AO" + Serialn);
+                xWriter.WriteElementString("ReferenceDocumentId", "CQI" + fecha + "AO" + Serialn);
                 xWriter.WriteElementString("TaxEntityId", "00");
                 // Plan types 1 and 3 build the merchant name from four separate name parts; any
                 // other type uses the single name in Heading[37]. The same split picks the SSN or
@@ -141,10 +141,10 @@ namespace automlib
                 xWriter.WriteElementString("Day", datas[19]);
                 xWriter.WriteElementString("Month", datas[22]);
                 xWriter.WriteElementString("Year", datas[17]);
-                xWriter.WriteElementString("SpecialistName", (Datosdif[1] + " " + Datosdif[2]) + " " + Datosdif[6] + " " + Datosdif[7]);
-                xWriter.WriteElementString("RegistrationNo", Datosdif[12]);
+                xWriter.WriteElementString("SpecialistName", (configuracion[1] + " " + configuracion[2]) + " " + configuracion[6] + " " + configuracion[7]);
+                xWriter.WriteElementString("RegistrationNo", configuracion[12]);
                 // Amounts pass through c.tranformatode before writing; the bank routing, name and
-                // account values further down use the same conversion.
+                // fecha values further down use the same conversion.
                 xWriter.WriteElementString("TotalSales", c.tranformatode(datas[ 1]));
                 xWriter.WriteElementString("ExemptSales", c.tranformatode( datas[ 2]));
                 xWriter.WriteElementString("DeductionForReturns", c.tranformatode(datas[ 3]));
