@@ -9,12 +9,12 @@ namespace Garmebex
 		{
 			get{return tipoplanilla;}set{tipoplanilla=value;}
 		}
-		string servr="";
+		string servidor="";
 		automlib.Classfechas1 fc = new automlib.Classfechas1();
 		automlib.Cautom c = new automlib.Cautom();
 		public string Servidor
 		{
-			get{return servr;}set{servr=value;}
+			get{return servidor;}set{servidor=value;}
 		}
 		
 

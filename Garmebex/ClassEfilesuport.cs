@@ -4,27 +4,27 @@ namespace Garmebex
 {
 	public class ClassEfilesuport
 	{
-		bool valbool = false;
-		bool valff = false;
-		string valboo = "";
-		bool valbool80 = false;
-		bool valbool83 = false;
-		int nnnn = 0;
-		string clien = "";
+		bool activado = false;
+		bool vercionestudiantyl = false;
+		string pdfgenerado = "";
+		bool efileConfirmado = false;
+		bool efiletienedata = false;
+		int comopaga = 0;
+		string clientid = "";
 		automlib.Cautom c = new automlib.Cautom();
 		automlib.Clasedata dt = new automlib.Clasedata();
-		string c3p0 = "";
-		string servr = "";
-		string valbool81 = "";
-		string valbool82 = "";
-		string valbool89 = "";
-		string valbool82m = "";
-		string valool82m = "";
-		string[] c3p01 = new string[10];
-		string mmm = "";
-		string mmmm = "";
-		string mmmm1 = "";
-		string mmmm3 = "";
+		string direcion_Generar_pdf = "";
+		string servidor = "";
+		string confirmacionnum = "";
+		string confecha = "";
+		string horarad = "";
+		string ultimomensaje = "";
+		string tipoforma = "";
+		string[] datadecrearusuario = new string[10];
+		string cantidadaReint = "";
+		string fechapago = "";
+		string pagoelectronico = "";
+		string balancependdePago = "";
 		public ClassEfilesuport(string Servi,string Clien)
 		{
 			Servidor=Servi;
@@ -35,88 +35,88 @@ namespace Garmebex
 		{}
 		public bool datasalidasyactivado
 		{
-			get{return valbool;}set{valbool=value;}
+			get{return activado;}set{activado=value;}
 		}
 		public bool Vercionestudiantyl
 		{
-			get{return valff;}set{valff=value;}
+			get{return vercionestudiantyl;}set{vercionestudiantyl=value;}
 		}
 		public string pdf_generado
 		{
-			get{return valboo;}set{valboo=value;}
+			get{return pdfgenerado;}set{pdfgenerado=value;}
 		}
 		public string Clientid
 		{
-			get{return clien;}set{clien=value;}
+			get{return clientid;}set{clientid=value;}
 		}
 		public string Direcion_Generar_pdf
 		{
-			get{return c3p0;}set{c3p0=value;}
+			get{return direcion_Generar_pdf;}set{direcion_Generar_pdf=value;}
 		}
 		public string Servidor
 		{
-			get{return servr;}set{servr=value;}
+			get{return servidor;}set{servidor=value;}
 		}
 		public string Eileconfirmacionnum
 		{
-			get{return valbool81;}set{valbool81=value;}
+			get{return confirmacionnum;}set{confirmacionnum=value;}
 		}
 		public string Eileconfecha
 		{
-			get{return valbool82;}set{valbool82=value;}
+			get{return confecha;}set{confecha=value;}
 		}
 		public string EileHorarad
 		{
-			get{return valbool89;}set{valbool89=value;}
+			get{return horarad;}set{horarad=value;}
 		}
 		public bool EfileConfirmado
 		{
-			get{return valbool80;}set{valbool80=value;}
+			get{return efileConfirmado;}set{efileConfirmado=value;}
 		}
 		public bool Efiletienedata
 		{
-			get{return valbool83;}set{valbool83=value;}
+			get{return efiletienedata;}set{efiletienedata=value;}
 		}
 		public string EileUltimomensaje
 		{
-			get{return valbool82m;}set{valbool82m=value;}
+			get{return ultimomensaje;}set{ultimomensaje=value;}
 		}
 		public string EileTipoforma
 		{
-			get{return valool82m;}set{valool82m=value;}
+			get{return tipoforma;}set{tipoforma=value;}
 		}
 		public int Comopaga
 		{
-			get{return nnnn;}set{nnnn=value;}
+			get{return comopaga;}set{comopaga=value;}
 		}
 		public string [] DATADECREARUSUARIO
 		{
-			get{return c3p01;}set{c3p01=value;}
+			get{return datadecrearusuario;}set{datadecrearusuario=value;}
 		}
 
 	public string CantidadaReint
 	{
-		get{return mmm;}set{mmm=value;}
+		get{return cantidadaReint;}set{cantidadaReint=value;}
 	}
 	public	string fechapagoarealisar
 	{
-		get{return mmmm;}set{mmmm=value;}
+		get{return fechapago;}set{fechapago=value;}
 	}
 	public	string pagoaefectuarElectr
 	{
-		get{return mmmm1;}set{mmmm1=value;}
+		get{return pagoelectronico;}set{pagoelectronico=value;}
 	}
 
 	public	string BalancependdePago
 	{
-		get{return mmmm3;}set{mmmm3=value;}
+		get{return balancependdePago;}set{balancependdePago=value;}
 	}
 
 
 
 
 		/// <summary>
-		/// Uses the field clien, the same value Clientid returns.
+		/// Uses the field clientid, the same value Clientid returns.
 		/// </summary>
 		protected internal void cargavaloresefile()
 		{
@@ -125,40 +125,40 @@ namespace Garmebex
 				// date, time, form type and last message, 10 the confirmed flag, 12 the payment
 				// method, 15-18 refund, payment date, payment and balance. guardavalorefile writes
 				// the same slots, so both methods must change together.
-				string[] tikypro=	c.BinRecordLectorI(clien+dt.Efile1,Servidor);
-					if(tikypro!=null)
+				string[] efile1=	c.BinRecordLectorI(clientid+dt.Efile1,Servidor);
+					if(efile1!=null)
 					{
 						Efiletienedata=true;
-						Eileconfirmacionnum=tikypro[1];
-						Eileconfecha=tikypro[2];
-						EileHorarad=tikypro[3];
-						EileTipoforma=tikypro[4];
-						EileUltimomensaje=tikypro[5];
+						Eileconfirmacionnum=efile1[1];
+						Eileconfecha=efile1[2];
+						EileHorarad=efile1[3];
+						EileTipoforma=efile1[4];
+						EileUltimomensaje=efile1[5];
 						// Only "1" or "0" change the flag; any other value leaves EfileConfirmado
 						// as it was.
-						if(tikypro[10]=="1")
+						if(efile1[10]=="1")
 						{
 							EfileConfirmado=true;
 						}
-						if(tikypro[10]=="0")
+						if(efile1[10]=="0")
 						{
 							EfileConfirmado=false;
 						}
-						Comopaga=c.tranformacadeainte(tikypro[12]);
+						Comopaga=c.tranformacadeainte(efile1[12]);
 
 
-						CantidadaReint=tikypro[15];
-						fechapagoarealisar=tikypro[16];
-						pagoaefectuarElectr=tikypro[17];
-						BalancependdePago=tikypro[18];
+						CantidadaReint=efile1[15];
+						fechapagoarealisar=efile1[16];
+						pagoaefectuarElectr=efile1[17];
+						BalancependdePago=efile1[18];
 
 					}
 				// The account-creation record is separate; when it is null, DATADECREARUSUARIO
 				// keeps its ten empty slots.
-				string[] tikypro2=	c.BinRecordLectorI(clien+dt.Efile2,Servidor);
-				if(tikypro2!=null)
+				string[] efile2=	c.BinRecordLectorI(clientid+dt.Efile2,Servidor);
+				if(efile2!=null)
 				{
-					DATADECREARUSUARIO=tikypro2;
+					DATADECREARUSUARIO=efile2;
 				}
 
 
@@ -223,7 +223,7 @@ namespace Garmebex
 
 		private void validar()
 		{
-			automlib.xlmvalidator t22 = new automlib.xlmvalidator();
+			automlib.xlmvalidator validador = new automlib.xlmvalidator();
 		}
 
 	}

@@ -7,43 +7,43 @@ namespace Garmebex
 {
     public class ClassXLMLARGA : Clasedata
     {
-        private string marf = "";
+        private string fechapago = "";
         public string fechapagoarealisar
         {
 
             set
             {
-                marf = value;
+                fechapago = value;
 
             }
             get
             {
-                return marf;
+                return fechapago;
             }
         }
-        private string marf1 = "";
+        private string pagoelectronico = "";
         public string pagoaefectuarElectr
         {
 
             set {
-                marf1 = value;
+                pagoelectronico = value;
             }
             get
             {
-                return marf1;
+                return pagoelectronico;
             }
         }
-        private string servr = "";
+        private string servidor = "";
         public string Servidor {
             set
             {
-                servr = value;
+                servidor = value;
 
             }
 
             get
             {
-                return servr;
+                return servidor;
             }
         }		
 	 
@@ -64,397 +64,397 @@ namespace Garmebex
         }
          
        
-        private string mmm = "";
+        private string cantidadaReint = "";
         public string CantidadaReint
         {
             set
             {
-                mmm = value;
+                cantidadaReint = value;
             }
             get
             {
-                return mmm;
+                return cantidadaReint;
             }
         }
-        private bool lla1;
+        private bool tipoAnejA;
         public bool TipoAnejA
         {
             get
             {
-                return lla1;
+                return tipoAnejA;
             }
             set
             {
-                lla1 = value;
+                tipoAnejA = value;
             }
         }
 
-        private bool lla2;
+        private bool tipoAnejA1;
         public bool TipoAnejA1
         {
             set
             {
-                lla2 = value;
+                tipoAnejA1 = value;
 
             }
             get
             {
-                return lla2;
+                return tipoAnejA1;
             }
         }
-        private bool lla3;
+        private bool tipoAnejB;
         public bool TipoAnejB
         {
 
             get
             {
-                return lla3;
+                return tipoAnejB;
             }
             set
             {
-                lla3 = value;
+                tipoAnejB = value;
             }
             
 
 
         }
-        private bool lla4;
+        private bool tipoAnejC;
         public bool TipoAnejC
         {
             set
             {
-                lla4 = value;
+                tipoAnejC = value;
 
             }
             get
             {
-                return lla4;
+                return tipoAnejC;
             }
         }
-        private bool lla41;
+        private bool tipoAnejD;
         public bool TipoAnejD
         {
             set
             {
-                lla41 = value;
+                tipoAnejD = value;
 
             }
             get
             {
-                return lla41;
+                return tipoAnejD;
             }
         }
-        private bool lla412;
+        private bool tipoAnejD1;
         public bool TipoAnejD1
         {
             set
             {
-                lla412 = value;
+                tipoAnejD1 = value;
             }
             get
             {
-                return lla412;
+                return tipoAnejD1;
             }
         }
-        private bool lla412ee;
+        private bool tipoAnejD2;
         public bool TipoAnejD2
         {
             set
             {
-                lla412ee = value;
+                tipoAnejD2 = value;
             }
             get
             {
-                return lla412ee;
+                return tipoAnejD2;
             }
         }
-        private bool lla412f;
+        private bool tipoAnejF;
         public bool TipoAnejF
         {
             set{
-                lla412f = value;
+                tipoAnejF = value;
 
             }
             get
             {
-                return lla412f;
+                return tipoAnejF;
             }
         }
-        private bool lla4122;
+        private bool tipoAnejG;
         public bool TipoAnejG
         {
 
             set {
-                lla4122 = value;
+                tipoAnejG = value;
             }
             get
             {
-                return lla4122;
+                return tipoAnejG;
             }
         }
-        private bool lla8;
+        private bool tipoAnejCH;
         public bool TipoAnejCH
         {
             set
             {
-                lla8 = value;
+                tipoAnejCH = value;
             }
             get
             {
-                return lla8;
+                return tipoAnejCH;
             }
 
 
         }
-        private bool lla411;
+        private bool tipoAnejE;
         public bool TipoAnejE
         {
         set{
-                lla411 = value;
+                tipoAnejE = value;
             }
             get{
-                return lla411;
+                return tipoAnejE;
             }
         }
-        private bool lla6;
+        private bool tipoAnejCO;
         public bool TipoAnejCO
         {
         set{
-                lla6 = value;
+                tipoAnejCO = value;
             }
             get{
-                return lla6;
+                return tipoAnejCO;
             }
         }
-        private bool lla5;
+        private bool tipoAnejI;
         public bool TipoAnejI
         {
             set
             {
-                lla5 = value;
+                tipoAnejI = value;
             }
             get
             {
-                return lla5;
+                return tipoAnejI;
 
             }
 
 
         }
-        private bool lla5k;
+        private bool tipoAnejK;
         public bool TipoAnejK
         {
             set
             {
-                lla5k = value;
+                tipoAnejK = value;
             }
             get
             {
-                return lla5k;
+                return tipoAnejK;
             }
         }
-        private bool lla5l;
+        private bool tipoAnejL;
         public bool TipoAnejL
         {
             get
             {
-                return lla5l;
+                return tipoAnejL;
             }
             set
             {
-                lla5l = value;
+                tipoAnejL = value;
             }
         }
-        private bool lla5m;
+        private bool tipoAnejM;
         public bool TipoAnejM
         {
             set
             {
-                lla5m = value;
+                tipoAnejM = value;
             }
             get
             {
-                return lla5m;
+                return tipoAnejM;
             }
         }
-        private bool lla5n;
+        private bool tipoAnejN;
         public bool TipoAnejN
         {
             set
             {
-                lla5n = value;
+                tipoAnejN = value;
             }
             get
             {
-                return lla5n;
+                return tipoAnejN;
             }
         }
-        private bool lla5o;
+        private bool tipoAnejO;
         public bool TipoAnejO
         {
             set
             {
-                lla5o = value;
+                tipoAnejO = value;
             }
             get
             {
-                return lla5o;
+                return tipoAnejO;
             }
         }
-        private bool lla5p;
+        private bool tipoAnejP;
         public bool TipoAnejP
         {
             set
             {
-                lla5p = value;
+                tipoAnejP = value;
             }
             get
             {
-                return lla5p;
+                return tipoAnejP;
             }
         }
-        private bool lla5r;
+        private bool tipoAnejR;
         public bool TipoAnejR
         {
             set
             {
-                lla5r = value;
+                tipoAnejR = value;
             }
             get
             {
-                return lla5r;
+                return tipoAnejR;
             }
         }
-        private bool lla7;
+        private bool tipoAnejH;
         public bool TipoAnejH
         {
             set
             {
-                lla7 = value;
+                tipoAnejH = value;
             }
             get
             {
-                return lla7;
+                return tipoAnejH;
             }
         }
 
-        private bool lla7j;
+        private bool tipoAnejJ;
         public bool TipoAnejJ
         {
             set
             {
-                lla7j = value;
+                tipoAnejJ = value;
             }
             get
             {
-                return lla7j;
+                return tipoAnejJ;
             }
         }
-        private bool lla7jt;
+        private bool tipoAnejT;
         public bool TipoAnejT
         {
             set
             {
-                lla7jt = value;
+                tipoAnejT = value;
             }
             get
             {
-                return lla7jt;
+                return tipoAnejT;
             }
         }
-        private bool valbool79;
+        private bool efileChek2008;
         public bool EfileChek2008
         {
             set
             {
-                valbool79 = value;
+                efileChek2008 = value;
             }
             get
             {
-                return valbool79;
+                return efileChek2008;
             }
         }
-        private bool valbool79sp;
+        private bool anejoSerPro;
         public bool AnejoSerPro
         {
             set
             {
-                valbool79sp = value;
+                anejoSerPro = value;
             }
             get
             {
-                return valbool79sp;
+                return anejoSerPro;
             }
         }
         private automlib.Classfechas1 fc = new Classfechas1();
         private automlib.Cautom  c = new Cautom();
-        private bool lla18;
+        private bool tipoW2;
         public bool TipoW2
         {
             set
             {
-                lla18 = value;
+                tipoW2 = value;
             }
             get
             {
-                return lla18;
+                return tipoW2;
             }
         }
-        private bool lla1811;
+        private bool xmlvacio;
         public bool emtyxml
         {
             set
             {
-                lla1811 = value;
+                xmlvacio = value;
             }
             get
             {
-                return lla1811;
+                return xmlvacio;
             }
         }
-        private bool lla18pru;
+        private bool prueva;
         public bool Prueva
         {
             set
             {
-                lla18pru = value;
+                prueva = value;
             }
             get
             {
-                return lla18pru;
+                return prueva;
             }
         }
-        private string valbool82;
+        private string confecha;
         public string Eileconfecha {
             set
             {
-                valbool82 = value;
+                confecha = value;
             }
             get
             {
-                return valbool82;
+                return confecha;
             }
         }
-        private string mmmm3 = "";
+        private string balancependdePago = "";
          public string BalancependdePago {
             set{
-                mmmm3 = value;
+                balancependdePago = value;
 
             }
             get {
-                return mmmm3;
+                return balancependdePago;
             }
         }		
 	 
-       private string mmm1 = "Yes";
+       private string verciongratis = "Yes";
         public string Verciongratis {
             set
             {
-                mmm1 = value;
+                verciongratis = value;
             }
             get
             {
-                return mmm1;
+                return verciongratis;
             }
 
         }

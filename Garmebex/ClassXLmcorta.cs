@@ -11,24 +11,24 @@ namespace Garmebex
     /// </summary>
     public class ClassXLmcorta : Clasedata
     {
-        private bool lla1 = false;
-        private bool lla18 = false;
-        private bool lla18pru = false;
-        private bool lla2 = false;
-        private bool lla3 = false;
-        private bool lla4 = false;
-        private bool lla5 = false;
-        private bool lla6 = false;
-        private bool lla7 = false;
-        private bool lla8 = false;
-        private string marf = "";
-        private string marf1 = "";
-        private string mmm = "";
-        private string mmmm3 = "";
-        private string servr = "";
+        private bool tipoAnejA = false;
+        private bool tipoW2 = false;
+        private bool prueva = false;
+        private bool tipoAnejA1 = false;
+        private bool tipoAnejB = false;
+        private bool tipoAnejC = false;
+        private bool tipoAnejI = false;
+        private bool tipoAnejCO = false;
+        private bool tipoAnejH = false;
+        private bool tipoAnejCH = false;
+        private string fechapago = "";
+        private string pagoelectronico = "";
+        private string cantidadaReint = "";
+        private string balancependdePago = "";
+        private string servidor = "";
         private int tipoplanilla = 0;
-        private bool valbool79 = false;
-        private string valbool82 = null;
+        private bool efileChek2008 = false;
+        private string confecha = null;
         private Classfechas1 fc = new Classfechas1();
         private Cautom c = new Cautom();
    
@@ -41,11 +41,11 @@ namespace Garmebex
         {
             get
             {
-                return this.mmm;
+                return this.cantidadaReint;
             }
             set
             {
-                this.mmm = value;
+                this.cantidadaReint = value;
             }
         }
 
@@ -56,11 +56,11 @@ namespace Garmebex
         {
             get
             {
-                return this.valbool79;
+                return this.efileChek2008;
             }
             set
             {
-                this.valbool79 = value;
+                this.efileChek2008 = value;
             }
         }
 
@@ -71,11 +71,11 @@ namespace Garmebex
         {
             get
             {
-                return this.valbool82;
+                return this.confecha;
             }
             set
             {
-                this.valbool82 = value;
+                this.confecha = value;
             }
         }
 
@@ -86,11 +86,11 @@ namespace Garmebex
         {
             get
             {
-                return this.marf;
+                return this.fechapago;
             }
             set
             {
-                this.marf = value;
+                this.fechapago = value;
             }
         }
 
@@ -1665,11 +1665,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla18pru;
+                return this.prueva;
             }
             set
             {
-                this.lla18pru = value;
+                this.prueva = value;
             }
         }
 
@@ -1680,11 +1680,11 @@ namespace Garmebex
         {
             get
             {
-                return this.marf1;
+                return this.pagoelectronico;
             }
             set
             {
-                this.marf1 = value;
+                this.pagoelectronico = value;
             }
         }
 
@@ -1695,11 +1695,11 @@ namespace Garmebex
         {
             get
             {
-                return this.servr;
+                return this.servidor;
             }
             set
             {
-                this.servr = value;
+                this.servidor = value;
             }
         }
 
@@ -1726,11 +1726,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla1;
+                return this.tipoAnejA;
             }
             set
             {
-                this.lla1 = value;
+                this.tipoAnejA = value;
             }
         }
 
@@ -1741,11 +1741,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla2;
+                return this.tipoAnejA1;
             }
             set
             {
-                this.lla2 = value;
+                this.tipoAnejA1 = value;
             }
         }
 
@@ -1753,11 +1753,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla3;
+                return this.tipoAnejB;
             }
             set
             {
-                this.lla3 = value;
+                this.tipoAnejB = value;
             }
         }
 
@@ -1765,11 +1765,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla4;
+                return this.tipoAnejC;
             }
             set
             {
-                this.lla4 = value;
+                this.tipoAnejC = value;
             }
         }
 
@@ -1780,11 +1780,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla8;
+                return this.tipoAnejCH;
             }
             set
             {
-                this.lla8 = value;
+                this.tipoAnejCH = value;
             }
         }
 
@@ -1796,11 +1796,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla6;
+                return this.tipoAnejCO;
             }
             set
             {
-                this.lla6 = value;
+                this.tipoAnejCO = value;
             }
         }
 
@@ -1812,11 +1812,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla7;
+                return this.tipoAnejH;
             }
             set
             {
-                this.lla7 = value;
+                this.tipoAnejH = value;
             }
         }
 
@@ -1827,11 +1827,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla5;
+                return this.tipoAnejI;
             }
             set
             {
-                this.lla5 = value;
+                this.tipoAnejI = value;
             }
         }
 
@@ -1842,11 +1842,11 @@ namespace Garmebex
         {
             get
             {
-                return this.lla18;
+                return this.tipoW2;
             }
             set
             {
-                this.lla18 = value;
+                this.tipoW2 = value;
             }
         }
 
@@ -1857,11 +1857,11 @@ namespace Garmebex
         {
             get
             {
-                return this.mmmm3;
+                return this.balancependdePago;
             }
             set
             {
-                this.mmmm3 = value;
+                this.balancependdePago = value;
             }
         }
     }

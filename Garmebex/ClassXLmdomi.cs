@@ -16,7 +16,7 @@ namespace Garmebex
     public class ClassXLmdomi
     {
         private int tipoplanilla;
-        private string servr = "";
+        private string servidor = "";
         Classfechas1 fc = new Classfechas1();
         Cautom c = new Cautom();
         public ClassXLmdomi()
@@ -29,8 +29,8 @@ namespace Garmebex
         }
         public string Servidor
         {
-            get { return servr; }
-            set { servr = value; }
+            get { return servidor; }
+            set { servidor = value; }
         }
         /// <summary>
         /// Returns true only when every file was written and the launch of the MIME text file

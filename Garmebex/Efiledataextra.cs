@@ -7,25 +7,25 @@ namespace Garmebex
 {
     public class Efiledataextra
     {
-        private string clien = "";
+        private string clientid = "";
         private automlib.Cautom c = new automlib.Cautom();
         private automlib.Clasedata dt = new automlib.Clasedata();
-        private string servr = "";
-        private bool valbool;
-        private bool valff;
-        private string valboo;
+        private string servidor = "";
+        private bool activado;
+        private bool vercionestudiantyl;
+        private string pdfgenerado;
         //estas variables son para guardar la data de los usuarios
-        private string mmm = "";
-        private string mmm1 = "";
-        private string mmm2 = "";
-        private string mmm3 = "";
-        private string mmm4 = "";
-        private string mmm5 = "";
-        private string mmm6 = "";
-        private string mmm7 = "";
-        private string mmm8 = "";
-        private string mmm9 = "";
-        private string mmm10 = "";
+        private string datad = "";
+        private string datad1 = "";
+        private string datad2 = "";
+        private string datad3 = "";
+        private string datad4 = "";
+        private string datad5 = "";
+        private string datad6 = "";
+        private string datad7 = "";
+        private string datad8 = "";
+        private string datad9 = "";
+        private string datad10 = "";
 
         /// <summary>
         /// Servidor and Clientid are set before carga, because carga builds the record name from
@@ -48,95 +48,95 @@ namespace Garmebex
 
         public bool datasalidasyactivado
         {
-            get { return valbool; }
-            set { valbool = value; }
+            get { return activado; }
+            set { activado = value; }
         }
 
         public bool Vercionestudiantyl
         {
-            get { return valff; }
-            set { valff = value; }
+            get { return vercionestudiantyl; }
+            set { vercionestudiantyl = value; }
         }
 
         public string pdf_generado
         {
-            get { return valboo; }
-            set { valboo = value; }
+            get { return pdfgenerado; }
+            set { pdfgenerado = value; }
         }
 
         public string Clientid
         {
-            get { return clien; }
-            set { clien = value; }
+            get { return clientid; }
+            set { clientid = value; }
         }
 
         public string Servidor
         {
-            get { return servr; }
-            set { servr = value; }
+            get { return servidor; }
+            set { servidor = value; }
         }
      
         public string DATAD
         {
-            get { return mmm; }
-            set { mmm = value; }
+            get { return datad; }
+            set { datad = value; }
         }
 
         public string DATAD1
         {
-            get { return mmm1; }
-            set { mmm1 = value; }
+            get { return datad1; }
+            set { datad1 = value; }
         }
         public string DATAD2
         {
-            get { return mmm2; }
-            set { mmm2 = value; }
+            get { return datad2; }
+            set { datad2 = value; }
         }
 
 
         public string DATAD3
         {
-            get { return mmm3; }
-            set { mmm3 = value; }
+            get { return datad3; }
+            set { datad3 = value; }
         }
         public string DATAD4
         {
-            get { return mmm4; }
-            set { mmm4 = value; }
+            get { return datad4; }
+            set { datad4 = value; }
         }
 
         public string DATAD5
         {
-            get { return mmm5; }
-            set { mmm5 = value; }
+            get { return datad5; }
+            set { datad5 = value; }
         }
         public string DATAD6
         {
-            get { return mmm6; }
-            set { mmm6 = value; }
+            get { return datad6; }
+            set { datad6 = value; }
         }
 
         public string DATAD7
         {
-            get { return mmm7; }
-            set { mmm7 = value; }
+            get { return datad7; }
+            set { datad7 = value; }
         }
         public string DATAD8
         {
-            get { return mmm8; }
-            set { mmm8 = value; }
+            get { return datad8; }
+            set { datad8 = value; }
         }
         public string DATAD9
         {
-            get { return mmm9; }
-            set { mmm9 = value; }
+            get { return datad9; }
+            set { datad9 = value; }
         }
 
 
         public string DATAD10
         {
-            get { return mmm10; }
-            set { mmm10 = value; }
+            get { return datad10; }
+            set { datad10 = value; }
         }
 
         public void carga()
@@ -145,7 +145,7 @@ namespace Garmebex
             {
                 // The record name is the client id followed by dt.Efile3, so it must match the
                 // name guarde builds from Clientid, or a save will not be read back.
-                string[] sc = c.BinRecordLectorI(clien + dt.Efile3, Servidor);
+                string[] sc = c.BinRecordLectorI(clientid + dt.Efile3, Servidor);
                 // A null result leaves every DATAD field as it was, so a missing record keeps the
                 // empty-string defaults.
                 if (sc != null)
