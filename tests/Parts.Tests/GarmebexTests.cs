@@ -111,8 +111,8 @@ namespace Parts.Tests
 
         private ClassXLmcorta Corta(string reintegro)
         {
-            c.GuardadatabinI(Registro(60, 0x14, "75", 0x15, reintegro), "9" + d.FCorta3, Servidor);
-            c.GuardadatabinI(Registro(120, 0, d.DSP, 18, "LUIS", 0x27, "ORTIZ", 2, "25,000.40", 60, d.DSP, 78, "ROSA"), "9" + d.W2data, Servidor);
+            c.GuardadatabinI(Registro(60, 20, "75", 21, reintegro), "9" + d.FCorta3, Servidor);
+            c.GuardadatabinI(Registro(120, 0, d.DSP, 18, "LUIS", 39, "ORTIZ", 2, "25,000.40", 60, d.DSP, 78, "ROSA"), "9" + d.W2data, Servidor);
             c.GuardadatabinI(Registro(30, 8, "66-1234567", 11, "PONCE"), d.SetupyConfig, "");
             ClassXLmcorta x = new ClassXLmcorta();
             x.Servidor = Servidor;
@@ -127,7 +127,7 @@ namespace Parts.Tests
         {
             ClassXLmcorta x = Corta("300");
             x.Prueva = true;
-            string[] heding = Registro(200, 38, "1", 36, "1", 0x1c, "581-00-1234");
+            string[] heding = Registro(200, 38, "1", 36, "1", 28, "581-00-1234");
             Assert.True(x.Guarda_Formacortaxlm(Archivo("corta.xml"), "9", heding));
 
             XmlDocument doc = Carga("corta.xml");
