@@ -47,8 +47,8 @@ namespace Garmebex
                 // The setup record supplies the preparer: indices 1, 2, 6 and 7 form the name, 12
                 // the TIN, 5 the phone and 9 the email. The same name and TIN are repeated as
                 // SpecialistName and RegistrationNo.
-                string[] datasetupef = c.BinRecordLectorI(dt.SetupyConfig,"");
-                if (datasetupef == null) { datasetupef = data; }
+                string[] configuracion = c.BinRecordLectorI(dt.SetupyConfig,"");
+                if (configuracion == null) { configuracion = data; }
                 string t = "";
 
 
@@ -72,10 +72,10 @@ namespace Garmebex
 
 
                 writer.WriteStartElement("Preparer");
-                writer.WriteElementString("PreparerName", datasetupef[1] + " " + datasetupef[2] + " " + datasetupef[6] + " " + datasetupef[7]);
-                writer.WriteElementString("PreparerTIN", datasetupef[12]);
-                writer.WriteElementString("PreparerPhone", datasetupef[5]);
-                writer.WriteElementString("PreparerEmailAddress", datasetupef[9]);
+                writer.WriteElementString("PreparerName", configuracion[1] + " " + configuracion[2] + " " + configuracion[6] + " " + configuracion[7]);
+                writer.WriteElementString("PreparerTIN", configuracion[12]);
+                writer.WriteElementString("PreparerPhone", configuracion[5]);
+                writer.WriteElementString("PreparerEmailAddress", configuracion[9]);
 
                 writer.WriteEndElement();
 
@@ -90,24 +90,24 @@ namespace Garmebex
 
                 automlib.Classeencriptaydecripta clabaseautentificar = new automlib.Classeencriptaydecripta();
                 string serialauto = clabaseautentificar.GeneraSerial("zalvivia ");
-                System.DateTime daatemarc;
-                daatemarc = System.DateTime.Now;
+                System.DateTime diaObtenido;
+                diaObtenido = System.DateTime.Now;
 
-                System.Globalization.GregorianCalendar JL;
-                JL = new System.Globalization.GregorianCalendar();
+                System.Globalization.GregorianCalendar cal;
+                cal = new System.Globalization.GregorianCalendar();
 
                 // Day, month and year are concatenated with no padding or separators, so different
                 // dates can produce the same text, for example 1/11 and 11/1 in the same year both
                 // give "111" followed by the year.
-                string datamarcalabase = JL.GetDayOfMonth(daatemarc).ToString() + JL.GetMonth(daatemarc).ToString() + JL.GetYear(daatemarc).ToString();
+                string fecha = cal.GetDayOfMonth(diaObtenido).ToString() + cal.GetMonth(diaObtenido).ToString() + cal.GetYear(diaObtenido).ToString();
                 // The same "CQI" + date + "AO" + serial value is written as TransmissionId,
                 // DocumentId and ReferenceDocumentId, so all three must keep matching if the
                 // format changes.
-                writer.WriteAttributeString("TransmissionId", "CQI" + datamarcalabase + "AO" + serialauto);
+                writer.WriteAttributeString("TransmissionId", "CQI" + fecha + "AO" + serialauto);
                 writer.WriteEndElement();
 
                 writer.WriteStartElement("DocumentReference");
-                writer.WriteAttributeString("DocumentId", "CQI" + datamarcalabase + "AO" + serialauto);
+                writer.WriteAttributeString("DocumentId", "CQI" + fecha + "AO" + serialauto);
                 writer.WriteEndElement();
                 writer.WriteEndElement();
 
@@ -116,7 +116,7 @@ namespace Garmebex
                 writer.WriteStartElement("Form");
 
                 writer.WriteStartElement("ElectronicReturn");
-                writer.WriteElementString("ReferenceDocumentId", "CQI" + datamarcalabase + "AO" + serialauto);
+                writer.WriteElementString("ReferenceDocumentId", "CQI" + fecha + "AO" + serialauto);
                 writer.WriteElementString("TaxEntityId", "00");
                 // Planilla types 1 and 3 build the merchant name from four Heading parts and use
                 // Heading[28] as the SS/employer number. Any other type takes the name from
@@ -147,8 +147,8 @@ namespace Garmebex
                 writer.WriteElementString("Month",datas[22]);
                 // Year is the period's year, datas[17]; TotalPaymentAmount reads datas[21].
                 writer.WriteElementString("Year", datas[17]);
-                writer.WriteElementString("SpecialistName",datasetupef[1] + " " + datasetupef[2] + " " + datasetupef[6] + " " + datasetupef[7]);
-                writer.WriteElementString("RegistrationNo", datasetupef[12]);
+                writer.WriteElementString("SpecialistName",configuracion[1] + " " + configuracion[2] + " " + configuracion[6] + " " + configuracion[7]);
+                writer.WriteElementString("RegistrationNo", configuracion[12]);
 
                 // datas[1] through datas[13] map in order to the return's amount lines and are
                 // written as given, with no numeric formatting or validation.
