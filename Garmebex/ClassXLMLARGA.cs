@@ -471,64 +471,64 @@ namespace Garmebex
             // Shared fallback of 200 empty strings, used for every record that reads back as null.
             // Any index of 200 or more on a missing record therefore throws and ends the run with
             // false.
-            String[] a = new string[200];
-            for (i = 0; i < a.Length; i++)
+            String[] vacio = new string[200];
+            for (i = 0; i < vacio.Length; i++)
             {
-                a[i] = "";
-                a[i].Trim();
+                vacio[i] = "";
+                vacio[i].Trim();
 
             }
             try
             {
 
-                string[] d = new string[170];
+                string[] fLarga = new string[170];
                 // Each record is keyed by the client id plus a fixed suffix from the base class
                 // and read from Servidor. A null result means there is no record, and the fallback
                 // array takes its place so that empty values get written.
-                d = c.BinRecordLectorI(clienteid + FLarga, Servidor);
-                if (d == null) { d = a; }
-                for (ix = 0; ix < d.Length; ix++)
+                fLarga = c.BinRecordLectorI(clienteid + FLarga, Servidor);
+                if (fLarga == null) { fLarga = vacio; }
+                for (ix = 0; ix < fLarga.Length; ix++)
                 {
-                    d[ix].Trim();
+                    fLarga[ix].Trim();
                 }
-                string[] d2 = new string[170];
-                d2 = c.BinRecordLectorI(clienteid + FLarga2, Servidor);
-                if (d2 == null) { d2 = a; }
-                string[] dc = new string[170];
-                dc = c.BinRecordLectorI(clienteid + FLargaco, Servidor);
+                string[] fLarga2 = new string[170];
+                fLarga2 = c.BinRecordLectorI(clienteid + FLarga2, Servidor);
+                if (fLarga2 == null) { fLarga2 = vacio; }
+                string[] fLargaco = new string[170];
+                fLargaco = c.BinRecordLectorI(clienteid + FLargaco, Servidor);
 
-                if (dc == null) { dc = a; }
-                string[] dc2 = new string[170];
-                dc2 = c.BinRecordLectorI(clienteid + FLargaco2, Servidor);
-                if (dc2 == null) { dc2 = a; }
-                string[] Fan1b = new string[170];
-                Fan1b = c.BinRecordLectorI(clienteid + AnejoFcb, Servidor);
-                if (Fan1b == null) { Fan1b = a; }
-                string[] dp3 = new string[170];
-                dp3 = c.BinRecordLectorI(clienteid + AnejoFp3, Servidor);
-                if (dp3 == null) { dp3 = a; }
-                string[] cO = new string[170];
-                cO = c.BinRecordLectorI(clienteid + AnejoO, Servidor);
-                if (cO == null) { cO = a; }
-                string[] cP = new string[170];
-                cP = c.BinRecordLectorI(clienteid + AnejoP, Servidor);
-                if (cP == null) { cP = a; }
+                if (fLargaco == null) { fLargaco = vacio; }
+                string[] fLargaco2 = new string[170];
+                fLargaco2 = c.BinRecordLectorI(clienteid + FLargaco2, Servidor);
+                if (fLargaco2 == null) { fLargaco2 = vacio; }
+                string[] anejoFcb = new string[170];
+                anejoFcb = c.BinRecordLectorI(clienteid + AnejoFcb, Servidor);
+                if (anejoFcb == null) { anejoFcb = vacio; }
+                string[] anejoFp3 = new string[170];
+                anejoFp3 = c.BinRecordLectorI(clienteid + AnejoFp3, Servidor);
+                if (anejoFp3 == null) { anejoFp3 = vacio; }
+                string[] anejoO = new string[170];
+                anejoO = c.BinRecordLectorI(clienteid + AnejoO, Servidor);
+                if (anejoO == null) { anejoO = vacio; }
+                string[] anejoP = new string[170];
+                anejoP = c.BinRecordLectorI(clienteid + AnejoP, Servidor);
+                if (anejoP == null) { anejoP = vacio; }
 
 
 
 
                 // The setup record is read with an empty server name, not with Servidor. Its
                 // fields fill the preparer block in Part5.
-                string[] CO = c.BinRecordLectorI(SetupyConfig, "");
+                string[] configuracion = c.BinRecordLectorI(SetupyConfig, "");
 
-                if (CO == null)
+                if (configuracion == null)
                 {
 
 
-                    CO = a;
+                    configuracion = vacio;
                 }
 
-                string dia = "";
+                string valor = "";
 
                 // Tab indent, "\n" line ends and one attribute per line shape only the text
                 // layout. None of these settings changes the XML content.
@@ -556,29 +556,29 @@ namespace Garmebex
                 // branch writes the flag alone.
                 if (heding[38] == "1")
                 {
-                    dia = "Yes";
-                    x.WriteElementString("DeseasedDuringTheYear", dia);
+                    valor = "Yes";
+                    x.WriteElementString("DeseasedDuringTheYear", valor);
                     // The date is joined in the order 54-53-52 before FormatDat formats it. Keep
                     // this order if the header layout changes.
                     x.WriteElementString("DeseasedDate", fc.FormatDat(heding[54] + "-" + heding[53] + "-" + heding[52]));
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
 
-                    x.WriteElementString("DeseasedDuringTheYear", dia);
+                    x.WriteElementString("DeseasedDuringTheYear", valor);
                 }
                 if (heding[36] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
 
-                    x.WriteElementString("Amended", dia);
+                    x.WriteElementString("Amended", valor);
 
                 }
                 else
                 {
-                    dia = "N";
-                    x.WriteElementString("Amended", dia);
+                    valor = "N";
+                    x.WriteElementString("Amended", valor);
                 }
                 x.WriteElementString("FirstName", heding[24]);
                 x.WriteElementString("Initial", heding[23]);
@@ -596,13 +596,13 @@ namespace Garmebex
                 x.WriteElementString("DateBirth", fc.FormatDat(heding[42] + "-" + heding[41] + "-" + heding[40]));
                 if (heding[51] == "1")
                 {
-                    dia = "m";
+                    valor = "m";
                 }
                 else
                 {
-                    dia = "f";
+                    valor = "f";
                 }
-                x.WriteElementString("Sex", dia);
+                x.WriteElementString("Sex", valor);
                 x.WriteElementString("SpouseSocialSecurityNo", heding[46].Replace("-", ""));
                 // SpouseDateBirth is left out entirely when heding[49] is empty, rather than
                 // written with an empty date.
@@ -615,13 +615,13 @@ namespace Garmebex
                 x.WriteElementString("OfficeTelephone", heding[26] + "-" + heding[2]);
                 if (heding[30] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
                 }
-                x.WriteElementString("ChangeOfAddress", dia);
+                x.WriteElementString("ChangeOfAddress", valor);
                 x.WriteElementString("SpouseFirstName", heding[43]);
                 x.WriteElementString("SpouseInitial", heding[59]);
                 x.WriteElementString("SpouseLastName", heding[44]);
@@ -636,145 +636,145 @@ namespace Garmebex
                 x.WriteEndElement();
 
                 x.WriteStartElement("Part1");
-                dia = "";
-                if (d[1] == "1")
+                valor = "";
+                if (fLarga[1] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
                 }
-                x.WriteElementString("USCitizen", dia);
-                dia = "";
-                if (d[2] == "1")
+                x.WriteElementString("USCitizen", valor);
+                valor = "";
+                if (fLarga[2] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
                 }
-                x.WriteElementString("PRResident", dia);
-                dia = "";
-                if (d[3] == "1")
+                x.WriteElementString("PRResident", valor);
+                valor = "";
+                if (fLarga[3] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
                 }
-                x.WriteElementString("LoteryIncome", dia);
-                dia = "";
-                if (d[4] == "1")
+                x.WriteElementString("LoteryIncome", valor);
+                valor = "";
+                if (fLarga[4] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
                 }
-                x.WriteElementString("RaceTrackWinnings", dia);
+                x.WriteElementString("RaceTrackWinnings", valor);
 
-                dia = "";
-                if (d[5] == "1")
+                valor = "";
+                if (fLarga[5] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
                 }
-                x.WriteElementString("OtherExempt", dia);
+                x.WriteElementString("OtherExempt", valor);
 
-                if (d[6] == "1")
+                if (fLarga[6] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
                 }
-                x.WriteElementString("AsumePayment", dia);
-                dia = "";
-                // The checks run in order, so the last flag set to "1" wins. If d[12] and d[16]
+                x.WriteElementString("AsumePayment", valor);
+                valor = "";
+                // The checks run in order, so the last flag set to "1" wins. If fLarga[12] and fLarga[16]
                 // are both set, the result is "K". If no flag is set, the element is written
                 // empty.
-                if (d[12] == "1")
+                if (fLarga[12] == "1")
                 {
-                    dia = "G";
+                    valor = "G";
                 }
-                if (d[13] == "1")
+                if (fLarga[13] == "1")
                 {
-                    dia = "H";
+                    valor = "H";
                 }
-                if (d[14] == "1")
+                if (fLarga[14] == "1")
                 {
-                    dia = "I";
+                    valor = "I";
                 }
-                if (d[15] == "1")
+                if (fLarga[15] == "1")
                 {
-                    dia = "J";
+                    valor = "J";
                 }
-                if (d[16] == "1")
+                if (fLarga[16] == "1")
                 {
-                    dia = "K";
+                    valor = "K";
                 }
-                x.WriteElementString("HighestSourceOfIncome", dia);
-                x.WriteElementString("TaxpayerOcupation", d[52]);
-                x.WriteElementString("SpouseOcupation", d[51]);
-                dia = "";
-                // Filing status follows the same rule: the last set flag among d[7] to d[11] wins,
+                x.WriteElementString("HighestSourceOfIncome", valor);
+                x.WriteElementString("TaxpayerOcupation", fLarga[52]);
+                x.WriteElementString("SpouseOcupation", fLarga[51]);
+                valor = "";
+                // Filing status follows the same rule: the last set flag among fLarga[7] to fLarga[11] wins,
                 // giving "1" to "5", and none set writes it empty.
-                if (d[7] == "1")
+                if (fLarga[7] == "1")
                 {
-                    dia = "1";
+                    valor = "1";
                 }
-                if (d[8] == "1")
+                if (fLarga[8] == "1")
                 {
-                    dia = "2";
+                    valor = "2";
                 }
-                if (d[9] == "1")
+                if (fLarga[9] == "1")
                 {
-                    dia = "3";
+                    valor = "3";
                 }
-                if (d[10] == "1")
+                if (fLarga[10] == "1")
                 {
-                    dia = "4";
+                    valor = "4";
                 }
-                if (d[11] == "1")
+                if (fLarga[11] == "1")
                 {
-                    dia = "5";
+                    valor = "5";
                 }
-                x.WriteElementString("FillingStatus", dia);
-                dia = "";
-                if (d[17] == "1")
+                x.WriteElementString("FillingStatus", valor);
+                valor = "";
+                if (fLarga[17] == "1")
                 {
-                    dia = "Taxpayer";
+                    valor = "Taxpayer";
                 }
-                if (d[18] == "1")
+                if (fLarga[18] == "1")
                 {
-                    dia = "Spouse";
+                    valor = "Spouse";
                 }
                 // Placed after the two single checks so that both flags together override either
                 // one alone.
-                if (d[18] == "1" && d[17] == "1")
+                if (fLarga[18] == "1" && fLarga[17] == "1")
                 {
-                    dia = "Taxpayer and spouse";
+                    valor = "Taxpayer and spouse";
                 }
-                x.WriteElementString("GovernmentContract", dia);
+                x.WriteElementString("GovernmentContract", valor);
 
-                dia = "";
+                valor = "";
                 // This value is always replaced or left unused. ReturnLanguage is written only
                 // inside the next block.
                 if (heding[2] == "1")
                 {
-                    dia = "S";
+                    valor = "S";
                 }
                 else
                 {
-                    dia = "E";
+                    valor = "E";
                 }
 
                 // ReturnLanguage is written only when heding[32] is non-empty. An empty field
@@ -784,54 +784,54 @@ namespace Garmebex
 
                     if (heding[32] == "1")
                     {
-                        dia = "S";
+                        valor = "S";
                     }
                     else
                     {
-                        dia = "E";
+                        valor = "E";
                     }
-                    x.WriteElementString("ReturnLanguage", dia);
+                    x.WriteElementString("ReturnLanguage", valor);
                 }
 
-                dia = "";
-                if (d[61] == "1")
+                valor = "";
+                if (fLarga[61] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
                 }
 
-                x.WriteElementString("FillInScheduleCO", dia);
+                x.WriteElementString("FillInScheduleCO", valor);
 
 
                 x.WriteEndElement();
                 x.WriteStartElement("Part2");
                 x.WriteStartElement("WagesCommAllowTips");
-                x.WriteAttributeString("NumberOfWitholdings", c.Formatint(d[21]));
-                x.WriteAttributeString("TotalIncomeTaxWithheld", c.Formatint(d[24]));
-                x.WriteAttributeString("TotalWagesCommAllowTips", c.Formatint(d[23]));
-                x.WriteAttributeString("IncomeTaxWithheld", c.Formatint(d[22]));
-                x.WriteAttributeString("FederalWages", c.Formatint(d[25]));
+                x.WriteAttributeString("NumberOfWitholdings", c.Formatint(fLarga[21]));
+                x.WriteAttributeString("TotalIncomeTaxWithheld", c.Formatint(fLarga[24]));
+                x.WriteAttributeString("TotalWagesCommAllowTips", c.Formatint(fLarga[23]));
+                x.WriteAttributeString("IncomeTaxWithheld", c.Formatint(fLarga[22]));
+                x.WriteAttributeString("FederalWages", c.Formatint(fLarga[25]));
 
-                // Writes withholding and wage pairs in an interleaved order: dc[i] is written, i
-                // is incremented, then dc2[i] is written. The break at i >= 4 limits this to
-                // dc[0..3] and dc2[1..4]. Empty entries are skipped.
+                // Writes withholding and wage pairs in an interleaved order: fLargaco[i] is written, i
+                // is incremented, then fLargaco2[i] is written. The break at i >= 4 limits this to
+                // fLargaco[0..3] and fLargaco2[1..4]. Empty entries are skipped.
                 i = 0;
-                while (dc.Length > i)
+                while (fLargaco.Length > i)
                 {
-                    if (dc[i] != "")
+                    if (fLargaco[i] != "")
                     {
 
-                        x.WriteElementString("IncomeTaxWithheld", c.Formatint(dc[i]));
+                        x.WriteElementString("IncomeTaxWithheld", c.Formatint(fLargaco[i]));
                     }
                     i++;
-                    if (dc2.Length > i)
+                    if (fLargaco2.Length > i)
                     {
-                        if (dc2[i] != "")
+                        if (fLargaco2[i] != "")
                         {
-                            x.WriteElementString("WagesCommAllowTips", c.Formatint(dc2[i]));
+                            x.WriteElementString("WagesCommAllowTips", c.Formatint(fLargaco2[i]));
                         }
                     }
                     // Caps the list at four pairs whatever the record length.
@@ -848,388 +848,388 @@ namespace Garmebex
 
 
                 x.WriteStartElement("OtherIncomeOrLosses");
-                x.WriteElementString("InterestIncome", c.Formatint(d[26]));
-                x.WriteElementString("DistributableSharePartnershipProfits", c.Formatint(d[27]));
-                x.WriteElementString("DistributableSharePartnershipLosses", c.Formatint(d[28]));
-                x.WriteElementString("DividentsSubjectWithholding", c.Formatint(d[29]));
-                x.WriteElementString("DividentsNotSubjectWithholding", c.Formatint(d[30]));
-                x.WriteElementString("DistributableShareProfit", c.Formatint(d[31]));
-                x.WriteElementString("DistributionsFromGovermentalPlans", c.Formatint(d[48]));
-                x.WriteElementString("MiscelaneousIncome", c.Formatint(d[32]));
-                x.WriteElementString("DistributionsIndividualRetirementAccounts", c.Formatint(d[33]));
-                x.WriteElementString("DividentsCapitalInvestment", c.Formatint(d[34]));
-                x.WriteElementString("IncomeAnnutiesAndPensions", c.Formatint(d[35]));
-                x.WriteElementString("AlimonyReceived", c.Formatint(d[36]));
-                x.WriteElementString("PayersSocialSecurityNo", d[47].Replace("-", ""));
-                x.WriteElementString("GainLossIndustryBusiness", c.Formatint(d[37]));
-                x.WriteElementString("GainLossFarming", c.Formatint(d[38]));
-                x.WriteElementString("GainLossProfessionsCommissions", c.Formatint(d[39]));
-                x.WriteElementString("GainLossRentalBusiness", c.Formatint(d[40]));
-                x.WriteElementString("GainLossSaleExchangeCapitalAssets", c.Formatint(d[41]));
-                x.WriteElementString("QualifiedPlansAnContractAnnuities", c.Formatint(d[53]));
-                x.WriteElementString("NetLongTermCapitalGainInvestmentFunds", c.Formatint(d[42]));
+                x.WriteElementString("InterestIncome", c.Formatint(fLarga[26]));
+                x.WriteElementString("DistributableSharePartnershipProfits", c.Formatint(fLarga[27]));
+                x.WriteElementString("DistributableSharePartnershipLosses", c.Formatint(fLarga[28]));
+                x.WriteElementString("DividentsSubjectWithholding", c.Formatint(fLarga[29]));
+                x.WriteElementString("DividentsNotSubjectWithholding", c.Formatint(fLarga[30]));
+                x.WriteElementString("DistributableShareProfit", c.Formatint(fLarga[31]));
+                x.WriteElementString("DistributionsFromGovermentalPlans", c.Formatint(fLarga[48]));
+                x.WriteElementString("MiscelaneousIncome", c.Formatint(fLarga[32]));
+                x.WriteElementString("DistributionsIndividualRetirementAccounts", c.Formatint(fLarga[33]));
+                x.WriteElementString("DividentsCapitalInvestment", c.Formatint(fLarga[34]));
+                x.WriteElementString("IncomeAnnutiesAndPensions", c.Formatint(fLarga[35]));
+                x.WriteElementString("AlimonyReceived", c.Formatint(fLarga[36]));
+                x.WriteElementString("PayersSocialSecurityNo", fLarga[47].Replace("-", ""));
+                x.WriteElementString("GainLossIndustryBusiness", c.Formatint(fLarga[37]));
+                x.WriteElementString("GainLossFarming", c.Formatint(fLarga[38]));
+                x.WriteElementString("GainLossProfessionsCommissions", c.Formatint(fLarga[39]));
+                x.WriteElementString("GainLossRentalBusiness", c.Formatint(fLarga[40]));
+                x.WriteElementString("GainLossSaleExchangeCapitalAssets", c.Formatint(fLarga[41]));
+                x.WriteElementString("QualifiedPlansAnContractAnnuities", c.Formatint(fLarga[53]));
+                x.WriteElementString("NetLongTermCapitalGainInvestmentFunds", c.Formatint(fLarga[42]));
                 x.WriteEndElement();
-                x.WriteElementString("TotalGrossIncome", c.Formatint(d[43]));
-                x.WriteElementString("AlimonyPaid", c.Formatint(d[44]));
-                x.WriteElementString("RecipientSocialSecurityNo", d[46].Replace("-", ""));
-                x.WriteElementString("JudgmentNo", d[50]);
-                x.WriteElementString("AdjustedGrossIncome", c.Formatint(d[45]));
+                x.WriteElementString("TotalGrossIncome", c.Formatint(fLarga[43]));
+                x.WriteElementString("AlimonyPaid", c.Formatint(fLarga[44]));
+                x.WriteElementString("RecipientSocialSecurityNo", fLarga[46].Replace("-", ""));
+                x.WriteElementString("JudgmentNo", fLarga[50]);
+                x.WriteElementString("AdjustedGrossIncome", c.Formatint(fLarga[45]));
 
 
 
 
                 x.WriteEndElement();
                 x.WriteStartElement("Part3");
-                x.WriteElementString("AdjustedGrossIncome", c.Formatint(d[45]));
-                x.WriteElementString("StandardDeduction", c.Formatint(d2[2]));
+                x.WriteElementString("AdjustedGrossIncome", c.Formatint(fLarga[45]));
+                x.WriteElementString("StandardDeduction", c.Formatint(fLarga2[2]));
 
-                x.WriteElementString("TotalItemizedDeductions", c.Formatint(d2[3]));
-                x.WriteElementString("StandarditemizedDeductions", c.Formatint(d2[4]));
+                x.WriteElementString("TotalItemizedDeductions", c.Formatint(fLarga2[3]));
+                x.WriteElementString("StandarditemizedDeductions", c.Formatint(fLarga2[4]));
 
-                x.WriteElementString("TotalAdditionalDeductions", c.Formatint(d2[5]));
-                x.WriteElementString("TelephoneServicePayment", c.Formatint(d2[6]));
-                x.WriteElementString("PersonalExemption", c.Formatint(d2[7]));
+                x.WriteElementString("TotalAdditionalDeductions", c.Formatint(fLarga2[5]));
+                x.WriteElementString("TelephoneServicePayment", c.Formatint(fLarga2[6]));
+                x.WriteElementString("PersonalExemption", c.Formatint(fLarga2[7]));
 
                 x.WriteStartElement("ExemptionDependents");
                 x.WriteStartElement("NonUniversity");
-                x.WriteElementString("AmountDependent", d2[8]);
-                x.WriteElementString("Amount", c.Formatint(d2[10]));
+                x.WriteElementString("AmountDependent", fLarga2[8]);
+                x.WriteElementString("Amount", c.Formatint(fLarga2[10]));
                 x.WriteEndElement();
                 x.WriteStartElement("University");
-                x.WriteElementString("AmountDependent", c.Formatint(d2[9]));
-                x.WriteElementString("Amount", c.Formatint(d2[11]));
+                x.WriteElementString("AmountDependent", c.Formatint(fLarga2[9]));
+                x.WriteElementString("Amount", c.Formatint(fLarga2[11]));
                 x.WriteEndElement();
                 x.WriteStartElement("Disabled");
-                x.WriteElementString("AmountDependent", c.Formatint(d2[12]));
-                x.WriteElementString("Amount", c.Formatint(d2[13]));
+                x.WriteElementString("AmountDependent", c.Formatint(fLarga2[12]));
+                x.WriteElementString("Amount", c.Formatint(fLarga2[13]));
                 x.WriteEndElement();
-                x.WriteElementString("TotalExeptions", c.Formatint(d2[14]));
+                x.WriteElementString("TotalExeptions", c.Formatint(fLarga2[14]));
                 x.WriteEndElement();
 
-                x.WriteElementString("TotalDeductionsExeptions", c.Formatint(d2[15]));
-                x.WriteElementString("NetTaxableIncome", c.Formatint(d2[16]));
+                x.WriteElementString("TotalDeductionsExeptions", c.Formatint(fLarga2[15]));
+                x.WriteElementString("NetTaxableIncome", c.Formatint(fLarga2[16]));
                 x.WriteEndElement();
                 x.WriteStartElement("Part4");
                 x.WriteStartElement("TaxAsPer");
-                dia = "";
-                if (d[81] == "1")
+                valor = "";
+                if (fLarga[81] == "1")
                 {
-                    dia = "TaxTable";
+                    valor = "TaxTable";
                 }
-                if (d[82] == "1")
+                if (fLarga[82] == "1")
                 {
-                    dia = "SpecialTaxCapitalGains";
+                    valor = "SpecialTaxCapitalGains";
                 }
-                if (d[83] == "1")
+                if (fLarga[83] == "1")
                 {
-                    dia = "NonResidentAlien";
+                    valor = "NonResidentAlien";
                 }
-                x.WriteElementString("Choice", dia);
-                x.WriteElementString("Amount", c.Formatint(d2[17]));
+                x.WriteElementString("Choice", valor);
+                x.WriteElementString("Amount", c.Formatint(fLarga2[17]));
                 x.WriteEndElement();
-                x.WriteElementString("GradualAdjustmentAmount", c.Formatint(d2[18]));
-                x.WriteElementString("ExcessAlternateBasicTax", c.Formatint(d2[19]));
-                x.WriteElementString("TaxOnInterest", c.Formatint(d2[20]));
-                x.WriteElementString("SpecialTaxOnCorporate", c.Formatint(d2[21]));
-                x.WriteElementString("TaxOnDividentsFromCapital", c.Formatint(d2[22]));
-                x.WriteElementString("TaxIRAEducationalDistribution", c.Formatint(d2[23]));
-                x.WriteElementString("TaxIRADistributionsGovernment", c.Formatint(d2[24]));
-                x.WriteElementString("TaxDistributionsAndTransferGovernmentalPlans", c.Formatint(d2[25]));
-                x.WriteElementString("SpecialTaxNetIncome", c.Formatint(d2[26]));
-                x.WriteElementString("IncomeTaxMajorLeague", c.Formatint(d2[52]));
-                x.WriteElementString("TotalTaxDetermined", c.Formatint(d2[27]));
-                x.WriteElementString("RecaptureCreditClaimedExcess", c.Formatint(d2[28]));
-                x.WriteElementString("CreditSalariedTaxpayers", c.Formatint(d2[29]));
-                x.WriteElementString("TaxCredits", c.Formatint(d2[30]));
-                x.WriteElementString("TaxLiability", c.Formatint(d2[31]));
+                x.WriteElementString("GradualAdjustmentAmount", c.Formatint(fLarga2[18]));
+                x.WriteElementString("ExcessAlternateBasicTax", c.Formatint(fLarga2[19]));
+                x.WriteElementString("TaxOnInterest", c.Formatint(fLarga2[20]));
+                x.WriteElementString("SpecialTaxOnCorporate", c.Formatint(fLarga2[21]));
+                x.WriteElementString("TaxOnDividentsFromCapital", c.Formatint(fLarga2[22]));
+                x.WriteElementString("TaxIRAEducationalDistribution", c.Formatint(fLarga2[23]));
+                x.WriteElementString("TaxIRADistributionsGovernment", c.Formatint(fLarga2[24]));
+                x.WriteElementString("TaxDistributionsAndTransferGovernmentalPlans", c.Formatint(fLarga2[25]));
+                x.WriteElementString("SpecialTaxNetIncome", c.Formatint(fLarga2[26]));
+                x.WriteElementString("IncomeTaxMajorLeague", c.Formatint(fLarga2[52]));
+                x.WriteElementString("TotalTaxDetermined", c.Formatint(fLarga2[27]));
+                x.WriteElementString("RecaptureCreditClaimedExcess", c.Formatint(fLarga2[28]));
+                x.WriteElementString("CreditSalariedTaxpayers", c.Formatint(fLarga2[29]));
+                x.WriteElementString("TaxCredits", c.Formatint(fLarga2[30]));
+                x.WriteElementString("TaxLiability", c.Formatint(fLarga2[31]));
 
                 x.WriteStartElement("TaxWithheldOrPaid");
-                x.WriteElementString("TaxWithheldOnWages", c.Formatint(d2[33]));
-                x.WriteElementString("TaxWithheldOnAnnuitiesAndPensions", c.Formatint(d2[34]));
-                x.WriteElementString("OtherPaymentsWithholdings", c.Formatint(d2[35]));
-                x.WriteElementString("CreditPensionLowIncome", c.Formatint(d2[58]));
-                x.WriteElementString("CreditForWork", c.Formatint(d2[55]));
-                x.WriteElementString("TotalTaxWithheldOrPaid", c.Formatint(d2[36]));
+                x.WriteElementString("TaxWithheldOnWages", c.Formatint(fLarga2[33]));
+                x.WriteElementString("TaxWithheldOnAnnuitiesAndPensions", c.Formatint(fLarga2[34]));
+                x.WriteElementString("OtherPaymentsWithholdings", c.Formatint(fLarga2[35]));
+                x.WriteElementString("CreditPensionLowIncome", c.Formatint(fLarga2[58]));
+                x.WriteElementString("CreditForWork", c.Formatint(fLarga2[55]));
+                x.WriteElementString("TotalTaxWithheldOrPaid", c.Formatint(fLarga2[36]));
                 x.WriteEndElement();
-                x.WriteElementString("AmountTaxDue", c.Formatint(d2[37]));
-                x.WriteElementString("LessAmountPaidAutomaticExtension", c.Formatint(d2[38]));
-                x.WriteElementString("BalanceTaxDueLine34", c.Formatint(d2[39]));
-                x.WriteElementString("AdditionTaxForFailurePayEstimatedTax", c.Formatint(d2[32]));
+                x.WriteElementString("AmountTaxDue", c.Formatint(fLarga2[37]));
+                x.WriteElementString("LessAmountPaidAutomaticExtension", c.Formatint(fLarga2[38]));
+                x.WriteElementString("BalanceTaxDueLine34", c.Formatint(fLarga2[39]));
+                x.WriteElementString("AdditionTaxForFailurePayEstimatedTax", c.Formatint(fLarga2[32]));
                 x.WriteElementString("AdditionalTax", c.Formatint("0"));
-                x.WriteElementString("LessExcessTaxWithheldOrPaid", c.Formatint(d2[51]));
+                x.WriteElementString("LessExcessTaxWithheldOrPaid", c.Formatint(fLarga2[51]));
 
 
                 x.WriteStartElement("LessAmountPaid");
-                x.WriteElementString("WithReturnOrElectronicTransfer", d2[40]);
+                x.WriteElementString("WithReturnOrElectronicTransfer", fLarga2[40]);
 
                 x.WriteStartElement("OtherElectronicTransfer");
-                x.WriteElementString("TransactionNo", d2[42]);
-                x.WriteElementString("Amount", c.Formatint(d2[41]));
+                x.WriteElementString("TransactionNo", fLarga2[42]);
+                x.WriteElementString("Amount", c.Formatint(fLarga2[41]));
                 x.WriteEndElement();
-                x.WriteElementString("Interest", c.Formatint(d2[43]));
+                x.WriteElementString("Interest", c.Formatint(fLarga2[43]));
 
 
                 x.WriteStartElement("SurchargeAndPenalties");
-                x.WriteElementString("Surcharges", c.Formatint(d2[44]));
-                x.WriteElementString("Penalties", c.Formatint(d2[45]));
-                x.WriteElementString("Amount", c.Formatint(d2[46]));
+                x.WriteElementString("Surcharges", c.Formatint(fLarga2[44]));
+                x.WriteElementString("Penalties", c.Formatint(fLarga2[45]));
+                x.WriteElementString("Amount", c.Formatint(fLarga2[46]));
                 x.WriteEndElement();
 
                 x.WriteEndElement();
 
-                x.WriteElementString("BalanceTaxDueLine38", c.Formatint(d2[47]));
+                x.WriteElementString("BalanceTaxDueLine38", c.Formatint(fLarga2[47]));
                 // Exposes the balance due as stored text for the caller after saving. It is not
                 // passed through Formatint.
-                BalancependdePago = d2[47];
+                BalancependdePago = fLarga2[47];
 
-                x.WriteElementString("AmountOverPaid", c.Formatint(d2[48]));
-                x.WriteElementString("ToBeCredited", c.Formatint(d2[49]));
+                x.WriteElementString("AmountOverPaid", c.Formatint(fLarga2[48]));
+                x.WriteElementString("ToBeCredited", c.Formatint(fLarga2[49]));
                 x.WriteElementString("SpecialContribution", c.Formatint("0"));
-                x.WriteElementString("ToBeRefunded", c.Formatint(d2[50]));
+                x.WriteElementString("ToBeRefunded", c.Formatint(fLarga2[50]));
 
                 // Exposes the refund amount to the caller in the same way.
-                CantidadaReint = d2[50];
+                CantidadaReint = fLarga2[50];
 
 
                 x.WriteEndElement();
 
-                // Savings is the default account type when neither d2[85] nor d2[86] is "1". When
+                // Savings is the default account type when neither fLarga2[85] nor fLarga2[86] is "1". When
                 // both are set, Savings wins because it is checked last.
-                dia = "Checks";
-                dia = "Savings";
+                valor = "Checks";
+                valor = "Savings";
                 x.WriteStartElement("Part5");
-                if (d2[85] == "1")
+                if (fLarga2[85] == "1")
                 {
-                    dia = "Checks";
+                    valor = "Checks";
                 }
-                if (d2[86] == "1")
+                if (fLarga2[86] == "1")
                 {
-                    dia = "Savings";
+                    valor = "Savings";
                 }
-                x.WriteElementString("TypeOfAccount", dia);
-                x.WriteElementString("RouteTransitNo", d2[53]);
-                x.WriteElementString("AccountNo", d2[54]);
-                x.WriteElementString("AccountInTheNameOf", d2[56]);
-                x.WriteElementString("And", d2[57]);
-                // Preparer fields come from the setup record CO, not from the client records.
-                x.WriteElementString("SpecializedName", CO[1] + " " + CO[2] + " " + CO[6]);
-                x.WriteElementString("NameFirmOrBusiness", CO[3]);
-                x.WriteElementString("Address", CO[4] + " " + CO[10]);
-                x.WriteElementString("Address2", CO[0]);
-                x.WriteElementString("City", CO[11]);
-                x.WriteElementString("State", CO[13]);
-                x.WriteElementString("ZipCode", c.FormatZZ(CO[14] + "-" + CO[21]));
-                x.WriteElementString("RegistrationNo", CO[12]);
-                x.WriteElementString("EmployersIndentificationNo", CO[8]);
-                // The one flag CO[16] fills both SelfEmployed and TaxReturnPrepPayment.
-                if (CO[16] == "1")
+                x.WriteElementString("TypeOfAccount", valor);
+                x.WriteElementString("RouteTransitNo", fLarga2[53]);
+                x.WriteElementString("AccountNo", fLarga2[54]);
+                x.WriteElementString("AccountInTheNameOf", fLarga2[56]);
+                x.WriteElementString("And", fLarga2[57]);
+                // Preparer fields come from the setup record configuracion, not from the client records.
+                x.WriteElementString("SpecializedName", configuracion[1] + " " + configuracion[2] + " " + configuracion[6]);
+                x.WriteElementString("NameFirmOrBusiness", configuracion[3]);
+                x.WriteElementString("Address", configuracion[4] + " " + configuracion[10]);
+                x.WriteElementString("Address2", configuracion[0]);
+                x.WriteElementString("City", configuracion[11]);
+                x.WriteElementString("State", configuracion[13]);
+                x.WriteElementString("ZipCode", c.FormatZZ(configuracion[14] + "-" + configuracion[21]));
+                x.WriteElementString("RegistrationNo", configuracion[12]);
+                x.WriteElementString("EmployersIndentificationNo", configuracion[8]);
+                // The one flag configuracion[16] fills both SelfEmployed and TaxReturnPrepPayment.
+                if (configuracion[16] == "1")
                 {
-                    dia = "Y";
+                    valor = "Y";
                 }
                 else
                 {
-                    dia = "N";
+                    valor = "N";
                 }
-                x.WriteElementString("SelfEmployed", dia);
-                x.WriteElementString("TaxReturnPrepPayment", dia);
+                x.WriteElementString("SelfEmployed", valor);
+                x.WriteElementString("TaxReturnPrepPayment", valor);
                 x.WriteEndElement();
                 // Each schedule is written only when its Tipo flag is set by the caller. The
                 // schedules are written in the order of these blocks.
                 if (TipoAnejA)
                 {
-                    string[] ha = new string[200];
-                    ha = c.BinRecordLectorI(clienteid + AnejA, Servidor);
+                    string[] anejA = new string[200];
+                    anejA = c.BinRecordLectorI(clienteid + AnejA, Servidor);
 
-                    if (ha == null) { ha = a; }
+                    if (anejA == null) { anejA = vacio; }
                     x.WriteStartElement("ScheduleA");
                     x.WriteStartElement("Part1");
                     x.WriteStartElement("HomeMortgageInterest");
                     x.WriteStartElement("PrincipalResidence");
                     // The trimmed value is stored back into the array before the test. For a
                     // missing record, this array is the shared fallback.
-                    ha[0] = ha[0].Trim();
+                    anejA[0] = anejA[0].Trim();
                     // Each mortgage line is written only when its key field is non-empty. Fields
                     // for line n sit at offsets n+1, n+5, n+9 and n+13.
-                    if (ha[0] != "")
+                    if (anejA[0] != "")
                     {
-                        x.WriteElementString("NameOfEntity", ha[1]);
+                        x.WriteElementString("NameOfEntity", anejA[1]);
                         x.WriteElementString("Mortage", "First");
-                        x.WriteElementString("LoanNumber", ha[5]);
-                        x.WriteElementString("EmpoyersIdentificationNo", ha[9]);
-                        x.WriteElementString("Amount", c.Formatint(ha[13]));
+                        x.WriteElementString("LoanNumber", anejA[5]);
+                        x.WriteElementString("EmpoyersIdentificationNo", anejA[9]);
+                        x.WriteElementString("Amount", c.Formatint(anejA[13]));
                     }
-                    ha[1] = ha[1].Trim();
-                    if (ha[1] != "")
+                    anejA[1] = anejA[1].Trim();
+                    if (anejA[1] != "")
                     {
-                        x.WriteElementString("NameOfEntity", ha[2]);
+                        x.WriteElementString("NameOfEntity", anejA[2]);
                         x.WriteElementString("Mortage", "Second");
-                        x.WriteElementString("LoanNumber", ha[6]);
-                        x.WriteElementString("EmpoyersIdentificationNo", ha[10]);
-                        x.WriteElementString("Amount", c.Formatint(ha[14]));
+                        x.WriteElementString("LoanNumber", anejA[6]);
+                        x.WriteElementString("EmpoyersIdentificationNo", anejA[10]);
+                        x.WriteElementString("Amount", c.Formatint(anejA[14]));
                     }
                     x.WriteEndElement();
                     x.WriteStartElement("SecondResidence");
-                    ha[2] = ha[2].Trim();
-                    if (ha[2] != "")
+                    anejA[2] = anejA[2].Trim();
+                    if (anejA[2] != "")
                     {
-                        x.WriteElementString("NameOfEntity", ha[3]);
+                        x.WriteElementString("NameOfEntity", anejA[3]);
                         x.WriteElementString("Mortage", "First");
-                        x.WriteElementString("LoanNumber", ha[7]);
-                        x.WriteElementString("EmpoyersIdentificationNo", ha[11]);
-                        x.WriteElementString("Amount", c.Formatint(ha[15]));
+                        x.WriteElementString("LoanNumber", anejA[7]);
+                        x.WriteElementString("EmpoyersIdentificationNo", anejA[11]);
+                        x.WriteElementString("Amount", c.Formatint(anejA[15]));
                     }
-                    ha[3] = ha[3].Trim();
-                    if (ha[3] != "")
+                    anejA[3] = anejA[3].Trim();
+                    if (anejA[3] != "")
                     {
-                        x.WriteElementString("NameOfEntity", ha[4]);
+                        x.WriteElementString("NameOfEntity", anejA[4]);
                         x.WriteElementString("Mortage", "Second");
-                        x.WriteElementString("LoanNumber", ha[8]);
-                        x.WriteElementString("EmpoyersIdentificationNo", ha[12]);
-                        x.WriteElementString("Amount", c.Formatint(ha[16]));
+                        x.WriteElementString("LoanNumber", anejA[8]);
+                        x.WriteElementString("EmpoyersIdentificationNo", anejA[12]);
+                        x.WriteElementString("Amount", c.Formatint(anejA[16]));
                     }
                     x.WriteEndElement();
-                    x.WriteElementString("LoanOriginationFees", c.Formatint(ha[17]));
-                    x.WriteElementString("LoanDiscount", c.Formatint(ha[18]));
-                    x.WriteElementString("TotalHomeMortgageInterestPaid", c.Formatint(ha[19]));
+                    x.WriteElementString("LoanOriginationFees", c.Formatint(anejA[17]));
+                    x.WriteElementString("LoanDiscount", c.Formatint(anejA[18]));
+                    x.WriteElementString("TotalHomeMortgageInterestPaid", c.Formatint(anejA[19]));
                     x.WriteEndElement();
-                    x.WriteElementString("LicencePlatesPaid", c.Formatint(ha[20]));
-                    x.WriteElementString("ChildCareExpenses", c.Formatint(ha[21]));
-                    x.WriteElementString("ExpensesInCareElderlyPersons", c.Formatint(ha[68]));
+                    x.WriteElementString("LicencePlatesPaid", c.Formatint(anejA[20]));
+                    x.WriteElementString("ChildCareExpenses", c.Formatint(anejA[21]));
+                    x.WriteElementString("ExpensesInCareElderlyPersons", c.Formatint(anejA[68]));
                     x.WriteStartElement("RentPaid");
-                    x.WriteElementString("LandLordSocialSecurityNo", ha[22].Replace("-", ""));
-                    x.WriteElementString("Amount", c.Formatint(ha[23]));
+                    x.WriteElementString("LandLordSocialSecurityNo", anejA[22].Replace("-", ""));
+                    x.WriteElementString("Amount", c.Formatint(anejA[23]));
                     x.WriteEndElement();
-                    x.WriteElementString("PropertyTaxPrincipalResidence", c.Formatint(ha[24]));
-                    x.WriteElementString("CasualtyLossPrincipalResidence", c.Formatint(ha[25]));
-                    x.WriteElementString("MedicalExpenses", c.Formatint(ha[26]));
-                    x.WriteElementString("CharitableContributions", c.Formatint(ha[27]));
+                    x.WriteElementString("PropertyTaxPrincipalResidence", c.Formatint(anejA[24]));
+                    x.WriteElementString("CasualtyLossPrincipalResidence", c.Formatint(anejA[25]));
+                    x.WriteElementString("MedicalExpenses", c.Formatint(anejA[26]));
+                    x.WriteElementString("CharitableContributions", c.Formatint(anejA[27]));
 
-                    x.WriteElementString("LossOfPersonalPoperty", c.Formatint(ha[28]));
-                    x.WriteElementString("WindmillsExpenses", c.Formatint(ha[29]));
+                    x.WriteElementString("LossOfPersonalPoperty", c.Formatint(anejA[28]));
+                    x.WriteElementString("WindmillsExpenses", c.Formatint(anejA[29]));
                     x.WriteStartElement("ExpensesTechnologicalAssistantHandicapedPersons");
 
                     // Defaults to TaxPayer. When several flags are set, the last one wins: Other
                     // over Wife over TaxPayer.
-                    dia = "TaxPayer";
-                    if (ha[81] == "1")
+                    valor = "TaxPayer";
+                    if (anejA[81] == "1")
                     {
-                        dia = "TaxPayer";
+                        valor = "TaxPayer";
                     }
-                    if (ha[82] == "1")
+                    if (anejA[82] == "1")
                     {
-                        dia = "Wife";
+                        valor = "Wife";
                     }
-                    if (ha[83] == "1")
+                    if (anejA[83] == "1")
                     {
-                        dia = "Other";
+                        valor = "Other";
                     }
-                    x.WriteElementString("FillIn", dia);
-                    dia = "";
-                    x.WriteElementString("Amount", c.Formatint(ha[30]));
+                    x.WriteElementString("FillIn", valor);
+                    valor = "";
+                    x.WriteElementString("Amount", c.Formatint(anejA[30]));
                     x.WriteEndElement();
-                    x.WriteElementString("DependentsEducationExpenses", c.Formatint(ha[31]));
-                    x.WriteElementString("SolarEquipmentExpenses", c.Formatint(ha[32]));
+                    x.WriteElementString("DependentsEducationExpenses", c.Formatint(anejA[31]));
+                    x.WriteElementString("SolarEquipmentExpenses", c.Formatint(anejA[32]));
                     x.WriteStartElement("InterestPaidOnStudentsLoans");
                     x.WriteStartElement("Loans");
-                    ha[33] = ha[33].Trim();
-                    if (ha[33] != "")
+                    anejA[33] = anejA[33].Trim();
+                    if (anejA[33] != "")
                     {
-                        x.WriteElementString("FinancialInst", ha[33]);
-                        x.WriteElementString("LoanNo", ha[34]);
-                        x.WriteElementString("EmployersIdentNo", ha[35]);
-                        x.WriteElementString("Amount", c.Formatint(ha[36]));
+                        x.WriteElementString("FinancialInst", anejA[33]);
+                        x.WriteElementString("LoanNo", anejA[34]);
+                        x.WriteElementString("EmployersIdentNo", anejA[35]);
+                        x.WriteElementString("Amount", c.Formatint(anejA[36]));
                     }
-                    if (ha[37].Trim() != "")
+                    if (anejA[37].Trim() != "")
                     {
-                        x.WriteElementString("FinancialInst", ha[37]);
-                        x.WriteElementString("LoanNo", ha[38]);
-                        x.WriteElementString("EmployersIdentNo", ha[39]);
-                        x.WriteElementString("Amount", c.Formatint(ha[40]));
+                        x.WriteElementString("FinancialInst", anejA[37]);
+                        x.WriteElementString("LoanNo", anejA[38]);
+                        x.WriteElementString("EmployersIdentNo", anejA[39]);
+                        x.WriteElementString("Amount", c.Formatint(anejA[40]));
                     }
                     x.WriteEndElement();
-                    x.WriteElementString("TotalInterestPaidLoans", c.Formatint(ha[41]));
+                    x.WriteElementString("TotalInterestPaidLoans", c.Formatint(anejA[41]));
 
 
 
                     x.WriteEndElement();
-                    x.WriteElementString("ContributionFundCatastrophicDiseases", c.Formatint(ha[42]));
-                    x.WriteElementString("TotalItemizedDeductions", c.Formatint(ha[43]));
+                    x.WriteElementString("ContributionFundCatastrophicDiseases", c.Formatint(anejA[42]));
+                    x.WriteElementString("TotalItemizedDeductions", c.Formatint(anejA[43]));
                     x.WriteEndElement();
                     x.WriteStartElement("Part2");
                     x.WriteStartElement("ContributionIndividualRetirementAccount");
                     x.WriteStartElement("RetirementAccounts");
-                    ha[45] = ha[45].Trim();
-                    if (ha[45] != "")
+                    anejA[45] = anejA[45].Trim();
+                    if (anejA[45] != "")
                     {
-                        x.WriteElementString("FinancialInst", ha[45]);
-                        x.WriteElementString("AccountNo", ha[46]);
-                        x.WriteElementString("EmployersIdentNo", ha[47]);
-                        x.WriteElementString("Amount", c.Formatint(ha[48]));
+                        x.WriteElementString("FinancialInst", anejA[45]);
+                        x.WriteElementString("AccountNo", anejA[46]);
+                        x.WriteElementString("EmployersIdentNo", anejA[47]);
+                        x.WriteElementString("Amount", c.Formatint(anejA[48]));
                     }
-                    if (ha[49] != "")
+                    if (anejA[49] != "")
                     {
-                        x.WriteElementString("FinancialInst", ha[49]);
-                        x.WriteElementString("AccountNo", ha[50]);
-                        x.WriteElementString("EmployersIdentNo", ha[51]);
-                        x.WriteElementString("Amount", c.Formatint(ha[52]));
+                        x.WriteElementString("FinancialInst", anejA[49]);
+                        x.WriteElementString("AccountNo", anejA[50]);
+                        x.WriteElementString("EmployersIdentNo", anejA[51]);
+                        x.WriteElementString("Amount", c.Formatint(anejA[52]));
                     }
 
-                    if (ha[53] != "")
+                    if (anejA[53] != "")
                     {
-                        x.WriteElementString("FinancialInst", ha[53]);
-                        x.WriteElementString("AccountNo", ha[54]);
-                        x.WriteElementString("EmployersIdentNo", ha[55]);
-                        x.WriteElementString("Amount", c.Formatint(ha[56]));
+                        x.WriteElementString("FinancialInst", anejA[53]);
+                        x.WriteElementString("AccountNo", anejA[54]);
+                        x.WriteElementString("EmployersIdentNo", anejA[55]);
+                        x.WriteElementString("Amount", c.Formatint(anejA[56]));
                     }
                     x.WriteEndElement();
 
-                    x.WriteElementString("TotalContributionspaidIndRetirement", c.Formatint(ha[57]));
+                    x.WriteElementString("TotalContributionspaidIndRetirement", c.Formatint(anejA[57]));
                     x.WriteEndElement();
 
                     x.WriteStartElement("HealthPlanContributions");
                     x.WriteStartElement("Detail");
                     // A health plan detail is written only when its employer id is present.
-                    if ("" != ha[71])
+                    if ("" != anejA[71])
                     {
 
-                        x.WriteElementString("EmployersIdNo", ha[71].Replace("-", ""));
-                        x.WriteElementString("Amount", c.Formatint(ha[72]));
-                        x.WriteElementString("Institution", ha[73]);
-                        x.WriteElementString("Account", c.Formatint(ha[74]));
+                        x.WriteElementString("EmployersIdNo", anejA[71].Replace("-", ""));
+                        x.WriteElementString("Amount", c.Formatint(anejA[72]));
+                        x.WriteElementString("Institution", anejA[73]);
+                        x.WriteElementString("Account", c.Formatint(anejA[74]));
 
-                        x.WriteElementString("Deductible", c.Formatint(ha[75]));
-                        x.WriteElementString("Type", ha[93]);
+                        x.WriteElementString("Deductible", c.Formatint(anejA[75]));
+                        x.WriteElementString("Type", anejA[93]);
                     }
-                    if ("" != ha[76])
+                    if ("" != anejA[76])
                     {
 
-                        x.WriteElementString("EmployersIdNo", ha[76].Replace("-", ""));
-                        x.WriteElementString("Amount", c.Formatint(ha[77]));
-                        x.WriteElementString("Institution", ha[78]);
-                        x.WriteElementString("Account", ha[79]);
+                        x.WriteElementString("EmployersIdNo", anejA[76].Replace("-", ""));
+                        x.WriteElementString("Amount", c.Formatint(anejA[77]));
+                        x.WriteElementString("Institution", anejA[78]);
+                        x.WriteElementString("Account", anejA[79]);
 
-                        x.WriteElementString("Deductible", c.Formatint(ha[80]));
-                        x.WriteElementString("Type", ha[94]);
+                        x.WriteElementString("Deductible", c.Formatint(anejA[80]));
+                        x.WriteElementString("Type", anejA[94]);
                     }
                     x.WriteEndElement();
-                    x.WriteElementString("TotalContribution", c.Formatint(ha[91]));
+                    x.WriteElementString("TotalContribution", c.Formatint(anejA[91]));
                     x.WriteEndElement();
-                    x.WriteElementString("ContGovernmentalPensionRetirementSystems", c.Formatint(ha[69]));
-                    x.WriteElementString("DeductionVeterans", c.Formatint(ha[59]));
-                    x.WriteElementString("OrdinaryNecessaryExpenses", c.Formatint(ha[60]));
+                    x.WriteElementString("ContGovernmentalPensionRetirementSystems", c.Formatint(anejA[69]));
+                    x.WriteElementString("DeductionVeterans", c.Formatint(anejA[59]));
+                    x.WriteElementString("OrdinaryNecessaryExpenses", c.Formatint(anejA[60]));
                     x.WriteStartElement("AutomobileLoan");
-                    x.WriteElementString("Bank", ha[61]);
-                    x.WriteElementString("LoanNo", ha[63]);
-                    x.WriteElementString("EmployersIdentificationNo", ha[62]);
-                    x.WriteElementString("Amount", c.Formatint(ha[64]));
+                    x.WriteElementString("Bank", anejA[61]);
+                    x.WriteElementString("LoanNo", anejA[63]);
+                    x.WriteElementString("EmployersIdentificationNo", anejA[62]);
+                    x.WriteElementString("Amount", c.Formatint(anejA[64]));
                     x.WriteEndElement();
-                    x.WriteElementString("YoungPeopleWork", c.Formatint(ha[70]));
-                    x.WriteElementString("EducationalContributionAccount", c.Formatint(ha[65]));
-                    x.WriteElementString("AcquisitionInstallationPersonalComputer", c.Formatint(ha[66]));
-                    x.WriteElementString("UniversityOfPuertoRicoFund", c.Formatint(ha[44]));
-                    x.WriteElementString("DeductionBothSpousesWork", c.Formatint(ha[58]));
+                    x.WriteElementString("YoungPeopleWork", c.Formatint(anejA[70]));
+                    x.WriteElementString("EducationalContributionAccount", c.Formatint(anejA[65]));
+                    x.WriteElementString("AcquisitionInstallationPersonalComputer", c.Formatint(anejA[66]));
+                    x.WriteElementString("UniversityOfPuertoRicoFund", c.Formatint(anejA[44]));
+                    x.WriteElementString("DeductionBothSpousesWork", c.Formatint(anejA[58]));
 
-                    x.WriteElementString("TotalAdditionalDeductions", c.Formatint(ha[67]));
+                    x.WriteElementString("TotalAdditionalDeductions", c.Formatint(anejA[67]));
 
                     x.WriteEndElement();
                     x.WriteEndElement();
@@ -1462,15 +1462,15 @@ namespace Garmebex
                     b = c.BinRecordLectorI(clienteid + AnejoB, Servidor);
                     // A missing B record falls back to empty values, so Schedule B is still
                     // written with blank fields.
-                    if (b == null) { b = a; }
+                    if (b == null) { b = vacio; }
                     b2 = c.BinRecordLectorI(clienteid + AnejoBcb, Servidor);
 
-                    if (b2 == null) { b2 = a; }
+                    if (b2 == null) { b2 = vacio; }
                     x.WriteStartElement("ScheduleB");
                     x.WriteStartElement("Part1");
                     x.WriteStartElement("RecaptureInvestmentCredits");
                     x.WriteStartElement("ColumnA");
-                    dia = "";
+                    valor = "";
                     x.WriteElementString("NameOfEntity", b[1]);
                     x.WriteElementString("EmployersIDNo", b[4]);
                     // Columns A, B and C read checkbox flags in steps of three. Column A uses
@@ -1478,286 +1478,286 @@ namespace Garmebex
                     // b2[6].
                     if (b2[1] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("TourismDevelopment", dia);
+                    x.WriteElementString("TourismDevelopment", valor);
                     if (b2[4] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("SolidWasteDisposal", dia);
+                    x.WriteElementString("SolidWasteDisposal", valor);
                     if (b2[7] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("AgriculturalIncentives", dia);
+                    x.WriteElementString("AgriculturalIncentives", valor);
                     if (b2[10] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("CapitalInvestmentFunds", dia);
+                    x.WriteElementString("CapitalInvestmentFunds", valor);
                     if (b2[13] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("TheatricalDistrictOfSanturce", dia);
+                    x.WriteElementString("TheatricalDistrictOfSanturce", valor);
                     if (b2[16] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("FilmIndustryDevelopment", dia);
+                    x.WriteElementString("FilmIndustryDevelopment", valor);
                     if (b2[19] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("HousingInfraestructure", dia);
+                    x.WriteElementString("HousingInfraestructure", valor);
                     if (b2[22] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("ConstructionReabilitationRental", dia);
+                    x.WriteElementString("ConstructionReabilitationRental", valor);
                     if (b2[28] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("AcquisitionExemptBusinessClosingOperPR", dia);
+                    x.WriteElementString("AcquisitionExemptBusinessClosingOperPR", valor);
                     if (b2[35] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("ConservationEasement", dia);
+                    x.WriteElementString("ConservationEasement", valor);
                     x.WriteElementString("Other", b[7]);
                     x.WriteEndElement();
                     x.WriteStartElement("ColumnB");
-                    dia = "";
+                    valor = "";
                     x.WriteElementString("NameOfEntity", b[2]);
                     x.WriteElementString("EmployersIDNo", c.formatear_seguro_sexsualPatron(b[5]));
                     if (b2[2] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("TourismDevelopment", dia);
+                    x.WriteElementString("TourismDevelopment", valor);
                     if (b2[5] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("SolidWasteDisposal", dia);
+                    x.WriteElementString("SolidWasteDisposal", valor);
                     if (b2[8] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("AgriculturalIncentives", dia);
+                    x.WriteElementString("AgriculturalIncentives", valor);
                     if (b2[11] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("CapitalInvestmentFunds", dia);
+                    x.WriteElementString("CapitalInvestmentFunds", valor);
                     if (b2[14] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("TheatricalDistrictOfSanturce", dia);
+                    x.WriteElementString("TheatricalDistrictOfSanturce", valor);
                     if (b2[17] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("FilmIndustryDevelopment", dia);
+                    x.WriteElementString("FilmIndustryDevelopment", valor);
                     if (b2[20] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("HousingInfraestructure", dia);
+                    x.WriteElementString("HousingInfraestructure", valor);
                     if (b2[23] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("ConstructionReabilitationRental", dia);
+                    x.WriteElementString("ConstructionReabilitationRental", valor);
                     if (b2[29] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("AcquisitionExemptBusinessClosingOperPR", dia);
+                    x.WriteElementString("AcquisitionExemptBusinessClosingOperPR", valor);
                     if (b2[36] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("ConservationEasement", dia);
+                    x.WriteElementString("ConservationEasement", valor);
                     x.WriteElementString("Other", b[7]);
                     x.WriteEndElement();
                     x.WriteStartElement("ColumnC");
-                    dia = "";
+                    valor = "";
                     x.WriteElementString("NameOfEntity", b[3]);
                     x.WriteElementString("EmployersIDNo", c.formatear_seguro_sexsualPatron(b[6]));
                     if (b2[3] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("TourismDevelopment", dia);
+                    x.WriteElementString("TourismDevelopment", valor);
                     if (b2[6] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("SolidWasteDisposal", dia);
+                    x.WriteElementString("SolidWasteDisposal", valor);
                     if (b2[9] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("AgriculturalIncentives", dia);
+                    x.WriteElementString("AgriculturalIncentives", valor);
                     if (b2[12] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("CapitalInvestmentFunds", dia);
+                    x.WriteElementString("CapitalInvestmentFunds", valor);
                     if (b2[15] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("TheatricalDistrictOfSanturce", dia);
+                    x.WriteElementString("TheatricalDistrictOfSanturce", valor);
                     if (b2[18] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("FilmIndustryDevelopment", dia);
+                    x.WriteElementString("FilmIndustryDevelopment", valor);
                     if (b2[21] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("HousingInfraestructure", dia);
+                    x.WriteElementString("HousingInfraestructure", valor);
                     if (b2[24] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("ConstructionReabilitationRental", dia);
+                    x.WriteElementString("ConstructionReabilitationRental", valor);
                     if (b2[30] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("AcquisitionExemptBusinessClosingOperPR", dia);
+                    x.WriteElementString("AcquisitionExemptBusinessClosingOperPR", valor);
                     if (b2[37] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
                     else
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("ConservationEasement", dia);
+                    x.WriteElementString("ConservationEasement", valor);
                     x.WriteElementString("Other", b[7]);
                     x.WriteEndElement();
                     x.WriteElementString("TotalCreditClaimedExcess", c.Formatint(b[8]));
@@ -1770,20 +1770,20 @@ namespace Garmebex
                     x.WriteEndElement();
 
                     x.WriteStartElement("Part2");
-                    dia = "";
+                    valor = "";
                     x.WriteElementString("CreditForTaxPaidUS", c.Formatint(b[12]));
                     x.WriteStartElement("CreditFor");
                     // When both section flags are set, Section3B wins because it is checked last.
-                    if (b2[31] == "1") { dia = "Section4A"; }
-                    if (b2[32] == "1") { dia = "Section3B"; }
-                    x.WriteElementString("Section", dia);
+                    if (b2[31] == "1") { valor = "Section4A"; }
+                    if (b2[32] == "1") { valor = "Section3B"; }
+                    x.WriteElementString("Section", valor);
                     x.WriteElementString("Amount", c.Formatint(b[13]));
                     x.WriteEndElement();
                     // This element is empty if neither b2[33] nor b2[34] is "1".
-                    dia = "";
-                    if (b2[33] == "1") { dia = "1"; }
-                    if (b2[34] == "1") { dia = "2"; }
-                    x.WriteElementString("CreditForInvestmentActNo362Choice", dia);
+                    valor = "";
+                    if (b2[33] == "1") { valor = "1"; }
+                    if (b2[34] == "1") { valor = "2"; }
+                    x.WriteElementString("CreditForInvestmentActNo362Choice", valor);
                     x.WriteElementString("CreditForInvestmentActNo362", c.Formatint(b[14]));
                     x.WriteElementString("CreditForInvestmentIncapital", c.Formatint(b[15]));
                     x.WriteElementString("CreditAttributableToLooses", c.Formatint(b[16]));
@@ -1812,10 +1812,10 @@ namespace Garmebex
                     x.WriteEndElement();
                     string[] B2, B2c;
                     B2 = c.BinRecordLectorI(clienteid + AnejoB2, Servidor);
-                    if (B2 == null) { B2 = a; }
+                    if (B2 == null) { B2 = vacio; }
                     B2c = c.BinRecordLectorI(clienteid + AnejoB2cb, Servidor);
 
-                    if (B2c == null) { B2c = a; }
+                    if (B2c == null) { B2c = vacio; }
                     x.WriteStartElement("Part3");
 
                     x.WriteElementString("EstimatedTaxPayment", c.Formatint(B2[1]));
@@ -1823,14 +1823,14 @@ namespace Garmebex
                     x.WriteElementString("TaxWithheldNonResidents", c.Formatint(B2[3]));
                     x.WriteElementString("TaxWithheldOnInterest", c.Formatint(B2[4]));
                     x.WriteElementString("DividentsFromCorporationsOrDistPartnShedF", c.Formatint(B2[5]));
-                    dia = "";
+                    valor = "";
                     x.WriteStartElement("DividentsCorpDistriFromPartnActNo8");
                     // Maps the three checkboxes to a percent. When several are set, the last one
                     // wins, so "2" overrides "5" and "10".
-                    if (B2c[1] == "1") { dia = "10"; }
-                    if (B2c[2] == "1") { dia = "5"; }
-                    if (B2c[3] == "1") { dia = "2"; }
-                    x.WriteElementString("Percent", dia);
+                    if (B2c[1] == "1") { valor = "10"; }
+                    if (B2c[2] == "1") { valor = "5"; }
+                    if (B2c[3] == "1") { valor = "2"; }
+                    x.WriteElementString("Percent", valor);
                     x.WriteElementString("Amount", c.Formatint(B2[6]));
                     x.WriteEndElement();
 
@@ -1878,42 +1878,42 @@ namespace Garmebex
 
                 if (TipoAnejC)
                 {
-                    string[] c1 = c.BinRecordLectorI(clienteid + AnejoC, Servidor);
+                    string[] anejoC = c.BinRecordLectorI(clienteid + AnejoC, Servidor);
 
-                    if (c1 == null) { c1 = a; }
+                    if (anejoC == null) { anejoC = vacio; }
                     x.WriteStartElement("ScheduleC");
                     x.WriteStartElement("Part1");
-                    x.WriteElementString("AdjustedGrossIncomeFromSourcesOutsidePR", c.Formatint(c1[1]));
-                    x.WriteElementString("OptionalStandardItemizedDeductions", c.Formatint(c1[2]));
-                    x.WriteElementString("AdjustedGrossIncomeOutsidePR", c.Formatint(c1[3]));
-                    x.WriteElementString("AdjustedGrossIncomefromAllSources", c.Formatint(c1[4]));
-                    x.WriteElementString("DivideLine3by4", c.Formatint(c1[5]));
-                    x.WriteElementString("MultiplyLine2by5", c.Formatint(c1[6]));
-                    x.WriteElementString("NetIncomeFromSources", c.Formatint(c1[7]));
+                    x.WriteElementString("AdjustedGrossIncomeFromSourcesOutsidePR", c.Formatint(anejoC[1]));
+                    x.WriteElementString("OptionalStandardItemizedDeductions", c.Formatint(anejoC[2]));
+                    x.WriteElementString("AdjustedGrossIncomeOutsidePR", c.Formatint(anejoC[3]));
+                    x.WriteElementString("AdjustedGrossIncomefromAllSources", c.Formatint(anejoC[4]));
+                    x.WriteElementString("DivideLine3by4", c.Formatint(anejoC[5]));
+                    x.WriteElementString("MultiplyLine2by5", c.Formatint(anejoC[6]));
+                    x.WriteElementString("NetIncomeFromSources", c.Formatint(anejoC[7]));
                     x.WriteEndElement();
                     x.WriteStartElement("Part2");
-                    x.WriteElementString("AdjustedGrossIncomeFromSources", c.Formatint(c1[8]));
-                    x.WriteElementString("OptionalStandardItemized", c.Formatint(c1[9]));
-                    x.WriteElementString("NetIncomeFromAllSources", c.Formatint(c1[10]));
+                    x.WriteElementString("AdjustedGrossIncomeFromSources", c.Formatint(anejoC[8]));
+                    x.WriteElementString("OptionalStandardItemized", c.Formatint(anejoC[9]));
+                    x.WriteElementString("NetIncomeFromAllSources", c.Formatint(anejoC[10]));
                     x.WriteEndElement();
                     x.WriteStartElement("Part3");
                     // If neither flag is set, the element is empty.
-                    dia = "";
-                    if (c1[21] == "1") { dia = "Paid"; }
-                    if (c1[22] == "1") { dia = "Accrued"; }
-                    x.WriteElementString("CreditClaimedForTaxes", dia);
-                    x.WriteElementString("DatepaidAccrued", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(c1[11])));
+                    valor = "";
+                    if (anejoC[21] == "1") { valor = "Paid"; }
+                    if (anejoC[22] == "1") { valor = "Accrued"; }
+                    x.WriteElementString("CreditClaimedForTaxes", valor);
+                    x.WriteElementString("DatepaidAccrued", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(anejoC[11])));
 
-                    x.WriteElementString("TaxesPaidAccrued", c.Formatint(c1[12]));
+                    x.WriteElementString("TaxesPaidAccrued", c.Formatint(anejoC[12]));
                     x.WriteEndElement();
                     x.WriteStartElement("Part4");
-                    x.WriteElementString("NetIncomeFromSourcesOutPR", c.Formatint(c1[13]));
-                    x.WriteElementString("NetIncomeFromAllSources", c.Formatint(c1[14]));
-                    x.WriteElementString("TaxesToBePaidInPR", c.Formatint(c1[15]));
-                    x.WriteElementString("DivideLine1By2", c.Formatint(c1[16]));
-                    x.WriteElementString("Credit", c.Formatint(c1[17]));
-                    x.WriteElementString("TaxesPaidToTheUS", c.Formatint(c1[18]));
-                    x.WriteElementString("CreditToBeClaimed", c.Formatint(c1[19]));
+                    x.WriteElementString("NetIncomeFromSourcesOutPR", c.Formatint(anejoC[13]));
+                    x.WriteElementString("NetIncomeFromAllSources", c.Formatint(anejoC[14]));
+                    x.WriteElementString("TaxesToBePaidInPR", c.Formatint(anejoC[15]));
+                    x.WriteElementString("DivideLine1By2", c.Formatint(anejoC[16]));
+                    x.WriteElementString("Credit", c.Formatint(anejoC[17]));
+                    x.WriteElementString("TaxesPaidToTheUS", c.Formatint(anejoC[18]));
+                    x.WriteElementString("CreditToBeClaimed", c.Formatint(anejoC[19]));
                     x.WriteEndElement();
                     x.WriteEndElement();
 
@@ -1922,126 +1922,126 @@ namespace Garmebex
                 if (TipoAnejE)
                 {
 
-                    string[] c1 = c.BinRecordLectorI(clienteid + AnejoE, Servidor);
+                    string[] anejoE = c.BinRecordLectorI(clienteid + AnejoE, Servidor);
 
-                    if (c1 == null) { c1 = a; }
-                    // Each index of c1 that holds the DSP marker is the offset of one block. A
-                    // match needs at least 124 fields after it in c1.
-                    for (x1 = 0; x1 < c1.Length; x1++)
+                    if (anejoE == null) { anejoE = vacio; }
+                    // Each index of anejoE that holds the DSP marker is the offset of one block. A
+                    // match needs at least 124 fields after it in anejoE.
+                    for (x1 = 0; x1 < anejoE.Length; x1++)
                     {
-                        if (DSP == c1[x1])
+                        if (DSP == anejoE[x1])
                         {
                             x.WriteStartElement("ScheduleE");
                             x.WriteStartElement("CurrentDepreciation");
                             // TotalEstimated and TotalDepreciation both take the same field.
-                            x.WriteAttributeString("TotalEstimated", c1[25 + x1]);
-                            x.WriteAttributeString("TotalDepreciation", c1[25 + x1]);
+                            x.WriteAttributeString("TotalEstimated", anejoE[25 + x1]);
+                            x.WriteAttributeString("TotalDepreciation", anejoE[25 + x1]);
                             x.WriteStartElement("Table");
-                            x.WriteElementString("TypeOfProperty", c1[1 + x1]);
-                            x.WriteElementString("DateAcquired", c1[5 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[9 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[13 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[17 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[21 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[1 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[5 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[9 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[13 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[17 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[21 + x1]);
 
-                            x.WriteElementString("TypeOfProperty", c1[2 + x1]);
-                            x.WriteElementString("DateAcquired", c1[6 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[10 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[14 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[18 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[22 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[2 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[6 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[10 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[14 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[18 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[22 + x1]);
 
-                            x.WriteElementString("TypeOfProperty", c1[3 + x1]);
-                            x.WriteElementString("DateAcquired", c1[7 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[11 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[15 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[19 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[23 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[3 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[7 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[11 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[15 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[19 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[23 + x1]);
 
                             x.WriteEndElement();
                             x.WriteEndElement();
                             x.WriteStartElement("AcceleratedDepreciation");
-                            x.WriteAttributeString("TotalEstimated", c1[75 + x1]);
-                            x.WriteAttributeString("TotalDepreciation", c1[75 + x1]);
+                            x.WriteAttributeString("TotalEstimated", anejoE[75 + x1]);
+                            x.WriteAttributeString("TotalDepreciation", anejoE[75 + x1]);
                             x.WriteStartElement("Table");
-                            x.WriteElementString("TypeOfProperty", c1[28 + x1]);
-                            x.WriteElementString("DateAcquired", c1[32 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[36 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[40 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[44 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[48 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[28 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[32 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[36 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[40 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[44 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[48 + x1]);
 
-                            x.WriteElementString("TypeOfProperty", c1[29 + x1]);
-                            x.WriteElementString("DateAcquired", c1[33 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[37 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[41 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[45 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[49 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[29 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[33 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[37 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[41 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[45 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[49 + x1]);
 
-                            x.WriteElementString("TypeOfProperty", c1[51 + x1]);
-                            x.WriteElementString("DateAcquired", c1[55 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[59 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[63 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[67 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[71 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[51 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[55 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[59 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[63 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[67 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[71 + x1]);
 
                             x.WriteEndElement();
                             x.WriteEndElement();
                             x.WriteStartElement("ImprovementsDepreciation");
-                            x.WriteAttributeString("TotalEstimated", c1[100 + x1]);
-                            x.WriteAttributeString("TotalDepreciation", c1[100 + x1]);
+                            x.WriteAttributeString("TotalEstimated", anejoE[100 + x1]);
+                            x.WriteAttributeString("TotalDepreciation", anejoE[100 + x1]);
                             x.WriteStartElement("Table");
-                            x.WriteElementString("TypeOfProperty", c1[52 + x1]);
-                            x.WriteElementString("DateAcquired", c1[56 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[60 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[64 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[68 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[72 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[52 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[56 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[60 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[64 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[68 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[72 + x1]);
 
-                            x.WriteElementString("TypeOfProperty", c1[53 + x1]);
-                            x.WriteElementString("DateAcquired", c1[57 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[61 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[65 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[69 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[73 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[53 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[57 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[61 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[65 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[69 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[73 + x1]);
 
-                            x.WriteElementString("TypeOfProperty", c1[54 + x1]);
-                            x.WriteElementString("DateAcquired", c1[58 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[62 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[66 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[70 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[74 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[54 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[58 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[62 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[66 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[70 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[74 + x1]);
 
                             x.WriteEndElement();
                             x.WriteEndElement();
                             x.WriteStartElement("Amortization");
-                            x.WriteAttributeString("TotalEstimated", c1[102 + x1]);
-                            x.WriteAttributeString("TotalDepreciation", c1[102 + x1]);
+                            x.WriteAttributeString("TotalEstimated", anejoE[102 + x1]);
+                            x.WriteAttributeString("TotalDepreciation", anejoE[102 + x1]);
                             x.WriteStartElement("Table");
-                            x.WriteElementString("TypeOfProperty", c1[78 + x1]);
-                            x.WriteElementString("DateAcquired", c1[82 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[86 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[90 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[94 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[98 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[78 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[82 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[86 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[90 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[94 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[98 + x1]);
 
-                            x.WriteElementString("TypeOfProperty", c1[79 + x1]);
-                            x.WriteElementString("DateAcquired", c1[83 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[87 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[91 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[95 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[99 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[79 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[83 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[87 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[91 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[95 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[99 + x1]);
 
-                            x.WriteElementString("TypeOfProperty", c1[123 + x1]);
-                            x.WriteElementString("DateAcquired", c1[119 + x1]);
-                            x.WriteElementString("OriginalCostOrOtherBasis", c1[115 + x1]);
-                            x.WriteElementString("DepreciationClaimedPriorYears", c1[111 + x1]);
-                            x.WriteElementString("EstimatedUsefullLife", c1[107 + x1]);
-                            x.WriteElementString("DepreciationClaimed", c1[103 + x1]);
+                            x.WriteElementString("TypeOfProperty", anejoE[123 + x1]);
+                            x.WriteElementString("DateAcquired", anejoE[119 + x1]);
+                            x.WriteElementString("OriginalCostOrOtherBasis", anejoE[115 + x1]);
+                            x.WriteElementString("DepreciationClaimedPriorYears", anejoE[111 + x1]);
+                            x.WriteElementString("EstimatedUsefullLife", anejoE[107 + x1]);
+                            x.WriteElementString("DepreciationClaimed", anejoE[103 + x1]);
 
                             x.WriteEndElement();
                             x.WriteEndElement();
-                            x.WriteElementString("TotalDepreciation", c1[101 + x1]);
+                            x.WriteElementString("TotalDepreciation", anejoE[101 + x1]);
 
                             x.WriteEndElement();
 
@@ -2052,77 +2052,77 @@ namespace Garmebex
                 if (TipoAnejCH)
                 {
 
-                    string[] fa = new string[35];
-                    fa = c.BinRecordLectorI(clienteid + AnejoCH, Servidor);
+                    string[] anejoCH = new string[35];
+                    anejoCH = c.BinRecordLectorI(clienteid + AnejoCH, Servidor);
                     // A missing CH record skips the schedule entirely.
-                    if (fa != null)
+                    if (anejoCH != null)
                     {
                         x.WriteStartElement("ScheduleCH");
                         x.WriteStartElement("Part1");
-                        x.WriteElementString("NameParent", fa[1]);
+                        x.WriteElementString("NameParent", anejoCH[1]);
 
-                        if (fa[2] != "")
+                        if (anejoCH[2] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[2]);
+                            x.WriteElementString("NameOfChild", anejoCH[2]);
 
                         }
-                        if (fa[3] != "")
+                        if (anejoCH[3] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[3]);
+                            x.WriteElementString("NameOfChild", anejoCH[3]);
 
                         }
-                        if (fa[4] != "")
+                        if (anejoCH[4] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[4]);
+                            x.WriteElementString("NameOfChild", anejoCH[4]);
 
                         }
-                        if (fa[5] != "")
+                        if (anejoCH[5] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[5]);
+                            x.WriteElementString("NameOfChild", anejoCH[5]);
 
                         }
-                        if (fa[6] != "")
+                        if (anejoCH[6] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[6]);
+                            x.WriteElementString("NameOfChild", anejoCH[6]);
 
                         }
 
-                        x.WriteElementString("SocialSecurityNo", fa[7].Replace("-", ""));
+                        x.WriteElementString("SocialSecurityNo", anejoCH[7].Replace("-", ""));
 
-                        x.WriteElementString("Date", fc.FormatDat(fa[19] + "-" + fa[8] + "-" + fa[18]));
+                        x.WriteElementString("Date", fc.FormatDat(anejoCH[19] + "-" + anejoCH[8] + "-" + anejoCH[18]));
                         x.WriteEndElement();
                         x.WriteStartElement("Part2");
 
-                        x.WriteElementString("NameParent", fa[9]);
-                        x.WriteElementString("TaxableYearsSpecify", fa[10]);
-                        if (fa[11] != "")
+                        x.WriteElementString("NameParent", anejoCH[9]);
+                        x.WriteElementString("TaxableYearsSpecify", anejoCH[10]);
+                        if (anejoCH[11] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[11]);
+                            x.WriteElementString("NameOfChild", anejoCH[11]);
 
                         }
-                        if (fa[12] != "")
+                        if (anejoCH[12] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[12]);
+                            x.WriteElementString("NameOfChild", anejoCH[12]);
 
                         }
-                        if (fa[13] != "")
+                        if (anejoCH[13] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[13]);
+                            x.WriteElementString("NameOfChild", anejoCH[13]);
 
                         }
-                        if (fa[14] != "")
+                        if (anejoCH[14] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[14]);
+                            x.WriteElementString("NameOfChild", anejoCH[14]);
 
                         }
-                        if (fa[15] != "")
+                        if (anejoCH[15] != "")
                         {
-                            x.WriteElementString("NameOfChild", fa[15]);
+                            x.WriteElementString("NameOfChild", anejoCH[15]);
 
                         }
-                        x.WriteElementString("SocialSecurityNo", fa[16].Replace("-", ""));
+                        x.WriteElementString("SocialSecurityNo", anejoCH[16].Replace("-", ""));
                         // Part2's date is joined raw without FormatDat, unlike Part1's date.
-                        x.WriteElementString("Date", fa[21] + "-" + fa[17] + "-" + fa[20]);
+                        x.WriteElementString("Date", anejoCH[21] + "-" + anejoCH[17] + "-" + anejoCH[20]);
                         x.WriteEndElement();
 
                         x.WriteEndElement();
@@ -2137,13 +2137,13 @@ namespace Garmebex
                 {
                     string[] d11, d1cb, dp3d, dp4;
                     d11 = c.BinRecordLectorI(clienteid + AnejoD, Servidor);
-                    if (d11 == null) { d11 = a; }
+                    if (d11 == null) { d11 = vacio; }
                     d1cb = c.BinRecordLectorI(clienteid + AnejoDcb, Servidor);
-                    if (d1cb == null) { d1cb = a; }
+                    if (d1cb == null) { d1cb = vacio; }
                     dp3d = c.BinRecordLectorI(clienteid + AnejoDp3, Servidor);
-                    if (dp3d == null) { dp3d = a; }
+                    if (dp3d == null) { dp3d = vacio; }
                     dp4 = c.BinRecordLectorI(clienteid + AnejoDp4, Servidor);
-                    if (dp4 == null) { dp4 = a; }
+                    if (dp4 == null) { dp4 = vacio; }
 
                     x.WriteStartElement("ScheduleD");
 
@@ -2203,13 +2203,13 @@ namespace Garmebex
                     {
                         if (d1cb[1] == "1")
                         {
-                            dia = "Y";
+                            valor = "Y";
                         }
                         else
                         {
-                            dia = "N";
+                            valor = "N";
                         }
-                        x.WriteElementString("FillInIfYouPrepaid", dia);
+                        x.WriteElementString("FillInIfYouPrepaid", valor);
                         x.WriteElementString("DescriptionAndLocationOfProperty", d11[33]);
                         x.WriteElementString("DateAcquired", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(d11[34])));
                         x.WriteElementString("DateSold", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(d11[35])));
@@ -2224,13 +2224,13 @@ namespace Garmebex
                     {
                         if (d1cb[2] == "1")
                         {
-                            dia = "Y";
+                            valor = "Y";
                         }
                         else
                         {
-                            dia = "N";
+                            valor = "N";
                         }
-                        x.WriteElementString("FillInIfYouPrepaid", dia);
+                        x.WriteElementString("FillInIfYouPrepaid", valor);
                         x.WriteElementString("DescriptionAndLocationOfProperty", d11[40]);
                         x.WriteElementString("DateAcquired", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(d11[41])));
                         x.WriteElementString("DateSold", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(d11[42])));
@@ -2246,13 +2246,13 @@ namespace Garmebex
                     {
                         if (d1cb[3] == "1")
                         {
-                            dia = "Y";
+                            valor = "Y";
                         }
                         else
                         {
-                            dia = "N";
+                            valor = "N";
                         }
-                        x.WriteElementString("FillInIfYouPrepaid", dia);
+                        x.WriteElementString("FillInIfYouPrepaid", valor);
                         x.WriteElementString("DescriptionAndLocationOfProperty", d11[47]);
                         x.WriteElementString("DateAcquired", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(d11[48])));
                         x.WriteElementString("DateSold", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(d11[49])));
@@ -2299,9 +2299,9 @@ namespace Garmebex
                     x.WriteStartElement("LongTermCapitalAssetsGainsAndLooses");
                     x.WriteElementString("DescriptionAndLocationOfProperty", d11[72]);
                     if (dp4[4] == "1")
-                    { dia = "Y"; }
-                    else { dia = "N"; }
-                    x.WriteElementString("CheckIfYouPrePaid", dia);
+                    { valor = "Y"; }
+                    else { valor = "N"; }
+                    x.WriteElementString("CheckIfYouPrePaid", valor);
                     x.WriteElementString("DateAcquired", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(d11[71])));
                     x.WriteElementString("DateSold", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(dp3d[73])));
                     x.WriteElementString("SalePrice", c.Formatint(d11[70]));
@@ -2326,9 +2326,9 @@ namespace Garmebex
                     // prepaid flags come from dp3d[41] to dp3d[44].
                     if (dp3d[1] != "")
                     {
-                        dia = "";
-                        if (dp3d[41] == "1") { dia = "Y"; } else { dia = "N"; }
-                        x.WriteElementString("FillIfyouPrepaid", dia);
+                        valor = "";
+                        if (dp3d[41] == "1") { valor = "Y"; } else { valor = "N"; }
+                        x.WriteElementString("FillIfyouPrepaid", valor);
                         x.WriteElementString("DistributionDate", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(dp3d[1])));
                         x.WriteElementString("TotalDistribution", c.Formatint(dp3d[2]));
                         x.WriteElementString("Base", c.Formatint(dp3d[3]));
@@ -2339,9 +2339,9 @@ namespace Garmebex
                     x.WriteStartElement("TaxableAt20Spouse");
                     if (dp3d[6] != "")
                     {
-                        dia = "";
-                        if (dp3d[42] == "1") { dia = "Y"; } else { dia = "N"; }
-                        x.WriteElementString("FillIfyouPrepaid", dia);
+                        valor = "";
+                        if (dp3d[42] == "1") { valor = "Y"; } else { valor = "N"; }
+                        x.WriteElementString("FillIfyouPrepaid", valor);
 
                         x.WriteElementString("DistributionDate", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(dp3d[5])));
                         x.WriteElementString("TotalDistribution", c.Formatint(dp3d[6]));
@@ -2354,9 +2354,9 @@ namespace Garmebex
                     x.WriteStartElement("TaxableAt10Taxpayer");
                     if (dp3d[10] != "")
                     {
-                        dia = "";
-                        if (dp3d[43] == "1") { dia = "Y"; } else { dia = "N"; }
-                        x.WriteElementString("FillIfyouPrepaid", dia);
+                        valor = "";
+                        if (dp3d[43] == "1") { valor = "Y"; } else { valor = "N"; }
+                        x.WriteElementString("FillIfyouPrepaid", valor);
 
                         x.WriteElementString("DistributionDate", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(dp3d[9])));
                         x.WriteElementString("TotalDistribution", c.Formatint(dp3d[10]));
@@ -2368,9 +2368,9 @@ namespace Garmebex
                     x.WriteStartElement("TaxableAt10Spouse");
                     if (dp3d[14] != "")
                     {
-                        dia = "";
-                        if (dp3d[44] == "1") { dia = "Y"; } else { dia = "N"; }
-                        x.WriteElementString("FillIfyouPrepaid", dia);
+                        valor = "";
+                        if (dp3d[44] == "1") { valor = "Y"; } else { valor = "N"; }
+                        x.WriteElementString("FillIfyouPrepaid", valor);
 
                         x.WriteElementString("DistributionDate", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(dp3d[13])));
                         x.WriteElementString("TotalDistribution", c.Formatint(dp3d[14]));
@@ -2442,77 +2442,77 @@ namespace Garmebex
                     // null read falls back to empty values instead of throwing.
                     x.WriteStartElement("ScheduleD1");
                     d1 = c.BinRecordLectorI(clienteid + AnejoD1, Servidor);
-                    if (d1 == null) { d1 = a; }
+                    if (d1 == null) { d1 = vacio; }
                     d1cb = c.BinRecordLectorI(clienteid + AnejoD1cb, Servidor);
-                    if (d1cb == null) { d1cb = a; }
+                    if (d1cb == null) { d1cb = vacio; }
                     x.WriteStartElement("Part1");
                     // This date and the later D1 dates are joined raw, without FormatDat.
                     x.WriteElementString("DateInWithTheOldResidence", d1[23] + "-" + d1[22] + "-" + d1[1]);
                     x.WriteStartElement("WhereFundsFromIndividuals");
-                    dia = "";
+                    valor = "";
                     // For yes/no pairs, "N" is checked last, so it wins when both boxes are set.
                     // If neither is set, the element is empty.
-                    if (d1cb[2] == "1") { dia = "Y"; }
-                    if (d1cb[1] == "1") { dia = "N"; }
-                    x.WriteElementString("Yes-NO", dia);
+                    if (d1cb[2] == "1") { valor = "Y"; }
+                    if (d1cb[1] == "1") { valor = "N"; }
+                    x.WriteElementString("Yes-NO", valor);
                     x.WriteElementString("Amount", d1[2]);
                     x.WriteEndElement();
                     x.WriteStartElement("HaveYouBoughtNewResidence");
-                    dia = "";
-                    if (d1cb[4] == "1") { dia = "Y"; }
-                    if (d1cb[3] == "1") { dia = "N"; }
-                    x.WriteElementString("Bought", dia);
-                    dia = "";
-                    if (d1cb[6] == "1") { dia = "Y"; }
-                    if (d1cb[5] == "1") { dia = "N"; }
-                    x.WriteElementString("Build", dia);
+                    valor = "";
+                    if (d1cb[4] == "1") { valor = "Y"; }
+                    if (d1cb[3] == "1") { valor = "N"; }
+                    x.WriteElementString("Bought", valor);
+                    valor = "";
+                    if (d1cb[6] == "1") { valor = "Y"; }
+                    if (d1cb[5] == "1") { valor = "N"; }
+                    x.WriteElementString("Build", valor);
                     x.WriteElementString("Date", d1[25] + "-" + d1[24] + "-" + d1[3]);
                     x.WriteEndElement();
                     x.WriteElementString("SellingPriceOldResidence", d1[4]);
                     x.WriteElementString("SellingExenses", d1[5]);
                     x.WriteElementString("TotalRealized", d1[6]);
                     x.WriteElementString("AdjustedBasisOfResidenceSold", d1[7]);
-                    dia = "";
+                    valor = "";
                     if (d1cb[25] == "1")
-                    { dia = "Y"; }
-                    if (d1cb[26] == "1") { dia = "N"; }
-                    x.WriteElementString("IncludesPrepayment", dia);
+                    { valor = "Y"; }
+                    if (d1cb[26] == "1") { valor = "N"; }
+                    x.WriteElementString("IncludesPrepayment", valor);
                     x.WriteElementString("GainRealizedOnSale", d1[8]);
-                    dia = "";
-                    if (d1cb[8] == "1") { dia = "Y"; }
-                    if (d1cb[7] == "1") { dia = "N"; }
-                    x.WriteElementString("IfYouHaveNoReplacedYourResidence", dia);
+                    valor = "";
+                    if (d1cb[8] == "1") { valor = "Y"; }
+                    if (d1cb[7] == "1") { valor = "N"; }
+                    x.WriteElementString("IfYouHaveNoReplacedYourResidence", valor);
                     x.WriteEndElement();
 
                     x.WriteStartElement("Part2");
-                    dia = "";
-                    if (d1cb[16] == "1") { dia = "TaxPayer"; }
-                    if (d1cb[17] == "1") { dia = "Spouse"; }
-                    if (d1cb[18] == "1") { dia = "Both"; }
-                    x.WriteElementString("AtTheTimeOfSale", dia);
+                    valor = "";
+                    if (d1cb[16] == "1") { valor = "TaxPayer"; }
+                    if (d1cb[17] == "1") { valor = "Spouse"; }
+                    if (d1cb[18] == "1") { valor = "Both"; }
+                    x.WriteElementString("AtTheTimeOfSale", valor);
 
-                    dia = "";
-                    if (d1cb[9] == "1") { dia = "TaxPayer"; }
-                    if (d1cb[10] == "1") { dia = "Spouse"; }
-                    if (d1cb[11] == "1") { dia = "Both"; }
-                    x.WriteElementString("WhoWasAge60", dia);
-                    dia = "";
-                    if (d1cb[13] == "1") { dia = "Y"; }
-                    if (d1cb[12] == "1") { dia = "N"; }
-                    x.WriteElementString("DidPersonWhoWasAge60", dia);
-                    dia = "";
-                    if (d1cb[15] == "1") { dia = "Y"; }
-                    if (d1cb[14] == "1") { dia = "N"; }
-                    x.WriteElementString("IfLine12IsYes", dia);
+                    valor = "";
+                    if (d1cb[9] == "1") { valor = "TaxPayer"; }
+                    if (d1cb[10] == "1") { valor = "Spouse"; }
+                    if (d1cb[11] == "1") { valor = "Both"; }
+                    x.WriteElementString("WhoWasAge60", valor);
+                    valor = "";
+                    if (d1cb[13] == "1") { valor = "Y"; }
+                    if (d1cb[12] == "1") { valor = "N"; }
+                    x.WriteElementString("DidPersonWhoWasAge60", valor);
+                    valor = "";
+                    if (d1cb[15] == "1") { valor = "Y"; }
+                    if (d1cb[14] == "1") { valor = "N"; }
+                    x.WriteElementString("IfLine12IsYes", valor);
                     x.WriteElementString("Exclusion", d1[9]);
                     x.WriteEndElement();
 
                     x.WriteStartElement("Part3");
                     x.WriteStartElement("RecognizeGain");
-                    dia = "";
-                    if (d1cb[19] == "1") { dia = "ShortTerm"; }
-                    if (d1cb[20] == "1") { dia = "Longterm"; }
-                    x.WriteElementString("ifLine15MoreThanZero", dia);
+                    valor = "";
+                    if (d1cb[19] == "1") { valor = "ShortTerm"; }
+                    if (d1cb[20] == "1") { valor = "Longterm"; }
+                    x.WriteElementString("ifLine15MoreThanZero", valor);
 
                     x.WriteElementString("Part2Line13", d1[10]);
                     x.WriteEndElement();
@@ -2525,11 +2525,11 @@ namespace Garmebex
                     x.WriteEndElement();
                     x.WriteElementString("SubtractLine19BfromLine18", d1[16]);
                     x.WriteStartElement("TaxableGain");
-                    dia = "";
+                    valor = "";
 
-                    if (d1cb[22] == "1") { dia = "ShortTerm"; }
-                    if (d1cb[23] == "1") { dia = "Longterm"; }
-                    x.WriteElementString("Ifitsagain", dia);
+                    if (d1cb[22] == "1") { valor = "ShortTerm"; }
+                    if (d1cb[23] == "1") { valor = "Longterm"; }
+                    x.WriteElementString("Ifitsagain", valor);
                     x.WriteElementString("Amount", d1[17]);
                     x.WriteEndElement();
 
@@ -2548,42 +2548,42 @@ namespace Garmebex
                 if (TipoAnejG)
                 {
 
-                    string[] Dan = new string[36];
-                    string[] Dan6 = new string[36];
+                    string[] anejoG = new string[36];
+                    string[] anejoGcb = new string[36];
 
-                    Dan = c.BinRecordLectorI(clienteid + AnejoG, Servidor);
-                    if (Dan == null) { Dan = a; }
-                    Dan6 = c.BinRecordLectorI(clienteid + AnejoGcb, Servidor);
+                    anejoG = c.BinRecordLectorI(clienteid + AnejoG, Servidor);
+                    if (anejoG == null) { anejoG = vacio; }
+                    anejoGcb = c.BinRecordLectorI(clienteid + AnejoGcb, Servidor);
 
-                    if (Dan6 == null) { Dan6 = a; }
+                    if (anejoGcb == null) { anejoGcb = vacio; }
 
 
 
 
                     x.WriteStartElement("ScheduleG");
                     x.WriteStartElement("Part1");
-                    dia = "";
+                    valor = "";
                     x.WriteStartElement("DidYouElectToDeferTheGain");
-                    if (Dan6[1] == "1") { dia = "Y"; }
-                    if (Dan6[2] == "1") { dia = "N"; }
-                    x.WriteElementString("YesNo", dia);
-                    x.WriteElementString("TaxableYear", Dan[1]);
-                    x.WriteElementString("AmountOfDeferrerGain", c.Formatint(Dan[2]));
+                    if (anejoGcb[1] == "1") { valor = "Y"; }
+                    if (anejoGcb[2] == "1") { valor = "N"; }
+                    x.WriteElementString("YesNo", valor);
+                    x.WriteElementString("TaxableYear", anejoG[1]);
+                    x.WriteElementString("AmountOfDeferrerGain", c.Formatint(anejoG[2]));
                     x.WriteEndElement();
-                    x.WriteElementString("AdjustedBasis", c.Formatint(Dan[3]));
-                    dia = "";
-                    if (Dan6[3] == "1") { dia = "Y"; }
-                    if (Dan6[4] == "1") { dia = "N"; }
-                    x.WriteElementString("DidYourSellYourSole", dia);
+                    x.WriteElementString("AdjustedBasis", c.Formatint(anejoG[3]));
+                    valor = "";
+                    if (anejoGcb[3] == "1") { valor = "Y"; }
+                    if (anejoGcb[4] == "1") { valor = "N"; }
+                    x.WriteElementString("DidYourSellYourSole", valor);
 
-                    x.WriteElementString("DateInWhichTheFirstSolePropietary", Dan[4] + "-" + Dan[22] + "-" + Dan[21]);
+                    x.WriteElementString("DateInWhichTheFirstSolePropietary", anejoG[4] + "-" + anejoG[22] + "-" + anejoG[21]);
 
                     x.WriteStartElement("DidYouBuyANewSole");
-                    dia = "";
-                    if (Dan6[5] == "1") { dia = "Y"; }
-                    if (Dan6[6] == "1") { dia = "N"; }
-                    x.WriteElementString("YesNo", dia);
-                    x.WriteElementString("Date", Dan[5] + "-" + Dan[26] + "-" + Dan[25]);
+                    valor = "";
+                    if (anejoGcb[5] == "1") { valor = "Y"; }
+                    if (anejoGcb[6] == "1") { valor = "N"; }
+                    x.WriteElementString("YesNo", valor);
+                    x.WriteElementString("Date", anejoG[5] + "-" + anejoG[26] + "-" + anejoG[25]);
                     x.WriteEndElement();
                     x.WriteEndElement();
 
@@ -2591,48 +2591,48 @@ namespace Garmebex
 
 
                     x.WriteStartElement("Part2");
-                    x.WriteElementString("SellingPrice", c.Formatint(Dan[6]));
-                    x.WriteElementString("ExpensesofSale", c.Formatint(Dan[7]));
-                    x.WriteElementString("TotalRealized", c.Formatint(Dan[8]));
-                    x.WriteElementString("AdjustedBasis", c.Formatint(Dan[9]));
-                    dia = "";
+                    x.WriteElementString("SellingPrice", c.Formatint(anejoG[6]));
+                    x.WriteElementString("ExpensesofSale", c.Formatint(anejoG[7]));
+                    x.WriteElementString("TotalRealized", c.Formatint(anejoG[8]));
+                    x.WriteElementString("AdjustedBasis", c.Formatint(anejoG[9]));
+                    valor = "";
                     // Index 14 stands for yes and index 11 for no here. This breaks the paired
                     // order used by the other G flags.
-                    if (Dan6[14] == "1") { dia = "Y"; }
-                    if (Dan6[11] == "1") { dia = "N"; }
-                    x.WriteElementString("IncludesPrepayment", dia);
-                    x.WriteElementString("GainRealizedOnSale", c.Formatint(Dan[10]));
-                    dia = "";
-                    if (Dan6[7] == "1") { dia = "Y"; }
-                    if (Dan6[8] == "1") { dia = "N"; }
-                    x.WriteElementString("IfYouHaventReplacedYourFirstSole", dia);
+                    if (anejoGcb[14] == "1") { valor = "Y"; }
+                    if (anejoGcb[11] == "1") { valor = "N"; }
+                    x.WriteElementString("IncludesPrepayment", valor);
+                    x.WriteElementString("GainRealizedOnSale", c.Formatint(anejoG[10]));
+                    valor = "";
+                    if (anejoGcb[7] == "1") { valor = "Y"; }
+                    if (anejoGcb[8] == "1") { valor = "N"; }
+                    x.WriteElementString("IfYouHaventReplacedYourFirstSole", valor);
                     x.WriteEndElement();
 
                     x.WriteStartElement("Part3");
                     x.WriteStartElement("RecognizedGain");
-                    dia = "";
-                    if (Dan6[9] == "1") { dia = "ShortTerm"; }
-                    if (Dan6[10] == "1") { dia = "LongTerm"; }
-                    x.WriteElementString("IfLine12IsMoreThanZero", dia);
-                    x.WriteElementString("Amount", c.Formatint(Dan[11]));
+                    valor = "";
+                    if (anejoGcb[9] == "1") { valor = "ShortTerm"; }
+                    if (anejoGcb[10] == "1") { valor = "LongTerm"; }
+                    x.WriteElementString("IfLine12IsMoreThanZero", valor);
+                    x.WriteElementString("Amount", c.Formatint(anejoG[11]));
                     x.WriteEndElement();
-                    x.WriteElementString("SellingPrice", c.Formatint(Dan[12]));
+                    x.WriteElementString("SellingPrice", c.Formatint(anejoG[12]));
                     x.WriteStartElement("EnterTheDateYouAcquiredTheNewSole");
-                    x.WriteElementString("Date", Dan[24] + "-" + Dan[23] + "-" + Dan[13]);
-                    x.WriteElementString("CostOfNewSole", c.Formatint(Dan[14]));
+                    x.WriteElementString("Date", anejoG[24] + "-" + anejoG[23] + "-" + anejoG[13]);
+                    x.WriteElementString("CostOfNewSole", c.Formatint(anejoG[14]));
                     x.WriteEndElement();
-                    x.WriteElementString("PurchasingCommissions", c.Formatint(Dan[15]));
-                    x.WriteElementString("ReinvestedTotal", c.Formatint(Dan[16]));
-                    x.WriteElementString("SubtracLine16", c.Formatint(Dan[17]));
+                    x.WriteElementString("PurchasingCommissions", c.Formatint(anejoG[15]));
+                    x.WriteElementString("ReinvestedTotal", c.Formatint(anejoG[16]));
+                    x.WriteElementString("SubtracLine16", c.Formatint(anejoG[17]));
                     x.WriteStartElement("TaxableGain");
-                    dia = "";
-                    if (Dan6[9] == "1") { dia = "ShortTerm"; }
-                    if (Dan6[10] == "1") { dia = "LongTerm"; }
-                    x.WriteElementString("IfItAGain", dia);
-                    x.WriteElementString("Amount", c.Formatint(Dan[18]));
+                    valor = "";
+                    if (anejoGcb[9] == "1") { valor = "ShortTerm"; }
+                    if (anejoGcb[10] == "1") { valor = "LongTerm"; }
+                    x.WriteElementString("IfItAGain", valor);
+                    x.WriteElementString("Amount", c.Formatint(anejoG[18]));
                     x.WriteEndElement();
-                    x.WriteElementString("PostponedGain", c.Formatint(Dan[19]));
-                    x.WriteElementString("AdjustedBasis", c.Formatint(Dan[20]));
+                    x.WriteElementString("PostponedGain", c.Formatint(anejoG[19]));
+                    x.WriteElementString("AdjustedBasis", c.Formatint(anejoG[20]));
                     x.WriteEndElement();
 
 
@@ -2646,64 +2646,64 @@ namespace Garmebex
 
                 if (TipoAnejD2)
                 {
-                    string[] d2e;
-                    d2e = c.BinRecordLectorI(clienteid + AnejoD2, Servidor);
+                    string[] anejoD2;
+                    anejoD2 = c.BinRecordLectorI(clienteid + AnejoD2, Servidor);
                     // A missing D2 record skips the schedule entirely.
-                    if (d2e != null)
+                    if (anejoD2 != null)
                     {
 
                         // Runs at most twice: xe is 0 for the first set of fields and 70 for the
-                        // second. For example, AdjustedGrossIncome reads d2e[1] and then d2e[71].
+                        // second. For example, AdjustedGrossIncome reads anejoD2[1] and then anejoD2[71].
                         // The next step of 140 ends the loop.
                         for (int xe = 0; xe <= 75; xe = xe + 70)
                         {
                             x.WriteStartElement("ScheduleD2");
 
-                            dia = "";
-                            if (d2e[51 + xe] == "1") { dia = "Taxpayer"; }
-                            if (d2e[52 + xe] == "1") { dia = "Spouse"; }
+                            valor = "";
+                            if (anejoD2[51 + xe] == "1") { valor = "Taxpayer"; }
+                            if (anejoD2[52 + xe] == "1") { valor = "Spouse"; }
                             // "Both" can be set only on the first pass.
-                            if (d2e[53 + xe] == "1" && xe == 0) { dia = "Both"; }
-                            x.WriteElementString("FillIn", dia);
+                            if (anejoD2[53 + xe] == "1" && xe == 0) { valor = "Both"; }
+                            x.WriteElementString("FillIn", valor);
                             x.WriteStartElement("Part1");
-                            x.WriteElementString("AdjustedGrossIncome", c.Formatint(d2e[1 + xe]));
+                            x.WriteElementString("AdjustedGrossIncome", c.Formatint(anejoD2[1 + xe]));
                             x.WriteStartElement("Less");
-                            x.WriteElementString("ExcessOfNetLongTermCapitalGainOvertheNetShortTerm", c.Formatint(d2e[2 + xe]));
-                            x.WriteElementString("LumpSumDistributionsFromQualifiedPensionPlansLine22Line23", c.Formatint(d2e[4 + xe]));
-                            x.WriteElementString("LumpSumDistributionsFromQualifiedPensionPlansLine24Line25", c.Formatint(d2e[5 + xe]));
-                            x.WriteElementString("LumpSumDistributionsFromQualifiedPensionPlansLine27Line28", c.Formatint(d2e[7 + xe]));
-                            x.WriteElementString("ExcessOfNetLongTermCapitalLine2", c.Formatint(d2e[9 + xe]));
-                            x.WriteElementString("ExcessOfNetLongTermCapitalLineAttributableToTheSales", c.Formatint(d2e[10 + xe]));
-                            x.WriteElementString("Total", c.Formatint(d2e[11 + xe]));
+                            x.WriteElementString("ExcessOfNetLongTermCapitalGainOvertheNetShortTerm", c.Formatint(anejoD2[2 + xe]));
+                            x.WriteElementString("LumpSumDistributionsFromQualifiedPensionPlansLine22Line23", c.Formatint(anejoD2[4 + xe]));
+                            x.WriteElementString("LumpSumDistributionsFromQualifiedPensionPlansLine24Line25", c.Formatint(anejoD2[5 + xe]));
+                            x.WriteElementString("LumpSumDistributionsFromQualifiedPensionPlansLine27Line28", c.Formatint(anejoD2[7 + xe]));
+                            x.WriteElementString("ExcessOfNetLongTermCapitalLine2", c.Formatint(anejoD2[9 + xe]));
+                            x.WriteElementString("ExcessOfNetLongTermCapitalLineAttributableToTheSales", c.Formatint(anejoD2[10 + xe]));
+                            x.WriteElementString("Total", c.Formatint(anejoD2[11 + xe]));
                             x.WriteEndElement();
-                            x.WriteElementString("AdjustedGrossIncomeSubtractLine2iFromLine1", c.Formatint(d2e[12 + xe]));
+                            x.WriteElementString("AdjustedGrossIncomeSubtractLine2iFromLine1", c.Formatint(anejoD2[12 + xe]));
                             x.WriteStartElement("DeductionsAndExemptions");
-                            x.WriteElementString("EnterTheLargerOfStandard", c.Formatint(d2e[13 + xe]));
-                            x.WriteElementString("TotalAdditionalDeductions", c.Formatint(d2e[14 + xe]));
-                            x.WriteElementString("PersonalExemption", c.Formatint(d2e[15 + xe]));
-                            x.WriteElementString("TotalExemptionForDependants", c.Formatint(d2e[16 + xe]));
-                            x.WriteElementString("TotalDeductionsAndExemptions", c.Formatint(d2e[17 + xe]));
+                            x.WriteElementString("EnterTheLargerOfStandard", c.Formatint(anejoD2[13 + xe]));
+                            x.WriteElementString("TotalAdditionalDeductions", c.Formatint(anejoD2[14 + xe]));
+                            x.WriteElementString("PersonalExemption", c.Formatint(anejoD2[15 + xe]));
+                            x.WriteElementString("TotalExemptionForDependants", c.Formatint(anejoD2[16 + xe]));
+                            x.WriteElementString("TotalDeductionsAndExemptions", c.Formatint(anejoD2[17 + xe]));
                             x.WriteEndElement();
-                            x.WriteElementString("NetTaxableIncome", c.Formatint(d2e[18 + xe]));
-                            x.WriteElementString("DetermineTheTaxUpon", c.Formatint(d2e[19 + xe]));
-                            x.WriteElementString("MultiplyTheSumLine2CBy20Percent", c.Formatint(d2e[20 + xe]));
-                            x.WriteElementString("MultiplyLine2fBy10Percent", c.Formatint(d2e[21 + xe]));
+                            x.WriteElementString("NetTaxableIncome", c.Formatint(anejoD2[18 + xe]));
+                            x.WriteElementString("DetermineTheTaxUpon", c.Formatint(anejoD2[19 + xe]));
+                            x.WriteElementString("MultiplyTheSumLine2CBy20Percent", c.Formatint(anejoD2[20 + xe]));
+                            x.WriteElementString("MultiplyLine2fBy10Percent", c.Formatint(anejoD2[21 + xe]));
                             x.WriteStartElement("MultiplyLine2iByApprovedPercent");
-                            x.WriteElementString("ApprovedPercent", c.Formatint(d2e[33 + xe]));
-                            x.WriteElementString("Amount", c.Formatint(d2e[23 + xe]));
+                            x.WriteElementString("ApprovedPercent", c.Formatint(anejoD2[33 + xe]));
+                            x.WriteElementString("Amount", c.Formatint(anejoD2[23 + xe]));
                             x.WriteEndElement();
-                            x.WriteElementString("TotalTaxUnderAlternateMethod", c.Formatint(d2e[24 + xe]));
+                            x.WriteElementString("TotalTaxUnderAlternateMethod", c.Formatint(anejoD2[24 + xe]));
                             x.WriteEndElement();
                             x.WriteStartElement("Part2");
-                            x.WriteElementString("NetTaxableIncome", c.Formatint(d2e[25 + xe]));
-                            x.WriteElementString("TaxOnTheAmount", c.Formatint(d2e[26 + xe]));
-                            x.WriteElementString("DeterminedTax", c.Formatint(d2e[28 + xe]));
+                            x.WriteElementString("NetTaxableIncome", c.Formatint(anejoD2[25 + xe]));
+                            x.WriteElementString("TaxOnTheAmount", c.Formatint(anejoD2[26 + xe]));
+                            x.WriteElementString("DeterminedTax", c.Formatint(anejoD2[28 + xe]));
                             x.WriteEndElement();
                             x.WriteEndElement();
 
                             // When the first pass is marked Both, the second ScheduleD2 is not
                             // written.
-                            if (d2e[53 + xe] == "1" && xe == 0) { break; }
+                            if (anejoD2[53 + xe] == "1" && xe == 0) { break; }
                         }
                     }
                 }
@@ -2712,9 +2712,9 @@ namespace Garmebex
                 {
                     String[] f, f2;
                     f = c.BinRecordLectorI(clienteid + AnejoF, Servidor);
-                    if (f == null) { f = a; }
+                    if (f == null) { f = vacio; }
                     f2 = c.BinRecordLectorI(clienteid + AnejoFp2, Servidor);
-                    if (f2 == null) { f2 = a; }
+                    if (f2 == null) { f2 = vacio; }
                     // A single ScheduleF element wraps every Part written for each DSP marker
                     // found in f and f2.
                     x.WriteStartElement("ScheduleF");
@@ -2723,21 +2723,21 @@ namespace Garmebex
 
                         if (f[x1] == DSP)
                         {
-                            dia = "";
+                            valor = "";
                             if (f[4 + x1] == "1")
                             {
-                                dia = "Taxpayer";
+                                valor = "Taxpayer";
                             }
                             if (f[5 + x1] == "1")
                             {
-                                dia = "Spouse";
+                                valor = "Spouse";
                             }
                             // Checked last, so Both wins over Taxpayer and Spouse.
                             if (f[6 + x1] == "1")
                             {
-                                dia = "Both";
+                                valor = "Both";
                             }
-                            x.WriteElementString("FillIn", dia);
+                            x.WriteElementString("FillIn", valor);
 
                             x.WriteStartElement("Part1");
                             x.WriteStartElement("Interest");
@@ -2998,18 +2998,18 @@ namespace Garmebex
                             x.WriteEndElement();
                             x.WriteStartElement("Part5");
                             x.WriteStartElement("TaxableOrOrdinaryIncome");
-                            dia = "";
+                            valor = "";
                             // Only "1" and "0" map to Y and N. Any other value writes an empty
                             // flag.
                             if (f2[x1 + 91] == "1")
                             {
-                                dia = "Y";
+                                valor = "Y";
                             }
                             if (f2[x1 + 91] == "0")
                             {
-                                dia = "N";
+                                valor = "N";
                             }
-                            x.WriteElementString("FillIfYouPrepaid", dia);
+                            x.WriteElementString("FillIfYouPrepaid", valor);
                             x.WriteElementString("DateOfDistributions", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(f2[x1 + 70])));
                             x.WriteElementString("ColumnA", c.Formatint(f2[x1 + 71]));
                             x.WriteElementString("ColumnB", c.Formatint(f2[x1 + 72]));
@@ -3017,16 +3017,16 @@ namespace Garmebex
                             x.WriteElementString("ColumnD", c.Formatint(f2[x1 + 74]));
                             x.WriteEndElement();
                             x.WriteStartElement("TaxableAt10Percent");
-                            dia = "";
+                            valor = "";
                             if (f2[x1 + 92] == "1")
                             {
-                                dia = "Y";
+                                valor = "Y";
                             }
                             if (f2[x1 + 92] == "0")
                             {
-                                dia = "N";
+                                valor = "N";
                             }
-                            x.WriteElementString("FillIfYouPrepaid", dia);
+                            x.WriteElementString("FillIfYouPrepaid", valor);
                             x.WriteElementString("DateOfDistributions", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(f2[x1 + 75])));
                             x.WriteElementString("ColumnA", c.Formatint(f2[x1 + 76]));
                             x.WriteElementString("ColumnB", c.Formatint(f2[x1 + 77]));
@@ -3039,40 +3039,40 @@ namespace Garmebex
                         }
                     }
 
-                    // Parts 6 to 9 read dp3, which is loaded once at the top of the method whether
+                    // Parts 6 to 9 read anejoFp3, which is loaded once at the top of the method whether
                     // or not Schedule F is requested.
                     x.WriteStartElement("Part6");
                     x.WriteStartElement("MiscelaneousIncome");
-                    if (dp3[1] != "")
+                    if (anejoFp3[1] != "")
                     {
-                        x.WriteElementString("PayersName", dp3[1]);
-                        x.WriteElementString("EmployersIdentificationNo", dp3[2]);
-                        x.WriteElementString("AccountNo", dp3[3]);
-                        x.WriteElementString("MiscellaneousIncome", c.Formatint(dp3[4]));
-                        x.WriteElementString("JudicialOrExtrajudicial", c.Formatint(dp3[5]));
-                        x.WriteElementString("IncomeFromPrizes", c.Formatint(dp3[6]));
-                        x.WriteElementString("IncomeFromMajorLeaguebaseball", c.Formatint(dp3[7]));
+                        x.WriteElementString("PayersName", anejoFp3[1]);
+                        x.WriteElementString("EmployersIdentificationNo", anejoFp3[2]);
+                        x.WriteElementString("AccountNo", anejoFp3[3]);
+                        x.WriteElementString("MiscellaneousIncome", c.Formatint(anejoFp3[4]));
+                        x.WriteElementString("JudicialOrExtrajudicial", c.Formatint(anejoFp3[5]));
+                        x.WriteElementString("IncomeFromPrizes", c.Formatint(anejoFp3[6]));
+                        x.WriteElementString("IncomeFromMajorLeaguebaseball", c.Formatint(anejoFp3[7]));
                     }
-                    if (dp3[8] != "")
+                    if (anejoFp3[8] != "")
                     {
-                        x.WriteElementString("PayersName", dp3[8]);
-                        x.WriteElementString("EmployersIdentificationNo", dp3[9]);
-                        x.WriteElementString("AccountNo", dp3[10]);
-                        x.WriteElementString("MiscellaneousIncome", c.Formatint(dp3[11]));
-                        x.WriteElementString("JudicialOrExtrajudicial", c.Formatint(dp3[12]));
-                        x.WriteElementString("IncomeFromPrizes", c.Formatint(dp3[13]));
-                        x.WriteElementString("IncomeFromMajorLeaguebaseball", c.Formatint(dp3[14]));
+                        x.WriteElementString("PayersName", anejoFp3[8]);
+                        x.WriteElementString("EmployersIdentificationNo", anejoFp3[9]);
+                        x.WriteElementString("AccountNo", anejoFp3[10]);
+                        x.WriteElementString("MiscellaneousIncome", c.Formatint(anejoFp3[11]));
+                        x.WriteElementString("JudicialOrExtrajudicial", c.Formatint(anejoFp3[12]));
+                        x.WriteElementString("IncomeFromPrizes", c.Formatint(anejoFp3[13]));
+                        x.WriteElementString("IncomeFromMajorLeaguebaseball", c.Formatint(anejoFp3[14]));
 
                     }
-                    if (dp3[15] != "")
+                    if (anejoFp3[15] != "")
                     {
-                        x.WriteElementString("PayersName", dp3[15]);
-                        x.WriteElementString("EmployersIdentificationNo", dp3[16]);
-                        x.WriteElementString("AccountNo", dp3[17]);
-                        x.WriteElementString("MiscellaneousIncome", c.Formatint(dp3[18]));
-                        x.WriteElementString("JudicialOrExtrajudicial", c.Formatint(dp3[19]));
-                        x.WriteElementString("IncomeFromPrizes", c.Formatint(dp3[20]));
-                        x.WriteElementString("IncomeFromMajorLeaguebaseball", c.Formatint(dp3[21]));
+                        x.WriteElementString("PayersName", anejoFp3[15]);
+                        x.WriteElementString("EmployersIdentificationNo", anejoFp3[16]);
+                        x.WriteElementString("AccountNo", anejoFp3[17]);
+                        x.WriteElementString("MiscellaneousIncome", c.Formatint(anejoFp3[18]));
+                        x.WriteElementString("JudicialOrExtrajudicial", c.Formatint(anejoFp3[19]));
+                        x.WriteElementString("IncomeFromPrizes", c.Formatint(anejoFp3[20]));
+                        x.WriteElementString("IncomeFromMajorLeaguebaseball", c.Formatint(anejoFp3[21]));
 
                     }
 
@@ -3080,188 +3080,188 @@ namespace Garmebex
                     x.WriteEndElement();
 
 
-                    x.WriteElementString("TotalMiscellaneousIncome", dp3[22]);
-                    x.WriteElementString("TotalJudicialOrExtrajudicial", dp3[23]);
-                    x.WriteElementString("TotalIncomeFromPrizes", dp3[24]);
-                    x.WriteElementString("TotalIncomeFromMajorLeaguebaseball", dp3[25]);
-                    x.WriteElementString("TaxOnIncomeMajorLeagueBaseball", dp3[26]);
-                    x.WriteElementString("TotalMiscellaneousIncomeSumABC", dp3[27]);
+                    x.WriteElementString("TotalMiscellaneousIncome", anejoFp3[22]);
+                    x.WriteElementString("TotalJudicialOrExtrajudicial", anejoFp3[23]);
+                    x.WriteElementString("TotalIncomeFromPrizes", anejoFp3[24]);
+                    x.WriteElementString("TotalIncomeFromMajorLeaguebaseball", anejoFp3[25]);
+                    x.WriteElementString("TaxOnIncomeMajorLeagueBaseball", anejoFp3[26]);
+                    x.WriteElementString("TotalMiscellaneousIncomeSumABC", anejoFp3[27]);
 
                     x.WriteEndElement();
                     x.WriteStartElement("Part7");
 
                     x.WriteStartElement("DistributionsFromIndividualsRetirement");
 
-                    if ((dp3[28] != ""))
+                    if ((anejoFp3[28] != ""))
                     {
-                        x.WriteElementString("PayersName", dp3[28]);
-                        x.WriteElementString("EmployersIdentificationNo", dp3[29]);
-                        x.WriteElementString("AccountNo", dp3[30]);
-                        dia = "";
+                        x.WriteElementString("PayersName", anejoFp3[28]);
+                        x.WriteElementString("EmployersIdentificationNo", anejoFp3[29]);
+                        x.WriteElementString("AccountNo", anejoFp3[30]);
+                        valor = "";
 
-                        if (dp3[112] == "1")
+                        if (anejoFp3[112] == "1")
                         {
-                            dia = "Y";
+                            valor = "Y";
                         }
                         else
                         {
-                            dia = "N";
+                            valor = "N";
                         }
 
 
-                        x.WriteElementString("FillIfYouPrepaid", dia);
-                        x.WriteElementString("ColumnA", c.Formatint(dp3[79]));
-                        x.WriteElementString("ColumnB", c.Formatint(dp3[80]));
-                        x.WriteElementString("ColumnC", c.Formatint(dp3[31]));
-                        x.WriteElementString("ColumnD", c.Formatint(dp3[32]));
-                        x.WriteElementString("ColumnE", c.Formatint(dp3[33]));
+                        x.WriteElementString("FillIfYouPrepaid", valor);
+                        x.WriteElementString("ColumnA", c.Formatint(anejoFp3[79]));
+                        x.WriteElementString("ColumnB", c.Formatint(anejoFp3[80]));
+                        x.WriteElementString("ColumnC", c.Formatint(anejoFp3[31]));
+                        x.WriteElementString("ColumnD", c.Formatint(anejoFp3[32]));
+                        x.WriteElementString("ColumnE", c.Formatint(anejoFp3[33]));
 
                     }
 
-                    if (dp3[35] != "")
+                    if (anejoFp3[35] != "")
                     {
-                        x.WriteElementString("PayersName", dp3[35]);
-                        x.WriteElementString("EmployersIdentificationNo", dp3[36]);
-                        x.WriteElementString("AccountNo", dp3[37]);
-                        dia = "";
-                        if (dp3[113] == "1")
+                        x.WriteElementString("PayersName", anejoFp3[35]);
+                        x.WriteElementString("EmployersIdentificationNo", anejoFp3[36]);
+                        x.WriteElementString("AccountNo", anejoFp3[37]);
+                        valor = "";
+                        if (anejoFp3[113] == "1")
                         {
-                            dia = "Y";
+                            valor = "Y";
                         }
                         else
                         {
-                            dia = "N";
+                            valor = "N";
                         }
-                        x.WriteElementString("FillIfYouPrepaid", dia);
-                        x.WriteElementString("ColumnA", c.Formatint(dp3[81]));
-                        x.WriteElementString("ColumnB", c.Formatint(dp3[82]));
-                        x.WriteElementString("ColumnC", c.Formatint(dp3[38]));
-                        x.WriteElementString("ColumnD", c.Formatint(dp3[39]));
-                        x.WriteElementString("ColumnE", c.Formatint(dp3[40]));
+                        x.WriteElementString("FillIfYouPrepaid", valor);
+                        x.WriteElementString("ColumnA", c.Formatint(anejoFp3[81]));
+                        x.WriteElementString("ColumnB", c.Formatint(anejoFp3[82]));
+                        x.WriteElementString("ColumnC", c.Formatint(anejoFp3[38]));
+                        x.WriteElementString("ColumnD", c.Formatint(anejoFp3[39]));
+                        x.WriteElementString("ColumnE", c.Formatint(anejoFp3[40]));
 
                     }
-                    if (dp3[42] != "")
+                    if (anejoFp3[42] != "")
                     {
-                        x.WriteElementString("PayersName", dp3[42]);
-                        x.WriteElementString("EmployersIdentificationNo", dp3[43]);
-                        x.WriteElementString("AccountNo", dp3[44]);
-                        dia = "";
-                        if (dp3[114] == "1")
+                        x.WriteElementString("PayersName", anejoFp3[42]);
+                        x.WriteElementString("EmployersIdentificationNo", anejoFp3[43]);
+                        x.WriteElementString("AccountNo", anejoFp3[44]);
+                        valor = "";
+                        if (anejoFp3[114] == "1")
                         {
-                            dia = "Y";
+                            valor = "Y";
                         }
                         else
                         {
-                            dia = "N";
+                            valor = "N";
                         }
-                        x.WriteElementString("FillIfYouPrepaid", dia);
-                        x.WriteElementString("ColumnA", c.Formatint(dp3[83]));
-                        x.WriteElementString("ColumnB", c.Formatint(dp3[84]));
-                        x.WriteElementString("ColumnC", c.Formatint(dp3[45]));
-                        x.WriteElementString("ColumnD", c.Formatint(dp3[46]));
-                        x.WriteElementString("ColumnE", c.Formatint(dp3[47]));
+                        x.WriteElementString("FillIfYouPrepaid", valor);
+                        x.WriteElementString("ColumnA", c.Formatint(anejoFp3[83]));
+                        x.WriteElementString("ColumnB", c.Formatint(anejoFp3[84]));
+                        x.WriteElementString("ColumnC", c.Formatint(anejoFp3[45]));
+                        x.WriteElementString("ColumnD", c.Formatint(anejoFp3[46]));
+                        x.WriteElementString("ColumnE", c.Formatint(anejoFp3[47]));
 
                     }
-                    if (dp3[49] != "")
+                    if (anejoFp3[49] != "")
                     {
-                        x.WriteElementString("PayersName", dp3[49]);
-                        x.WriteElementString("EmployersIdentificationNo", dp3[50]);
-                        x.WriteElementString("AccountNo", dp3[51]);
-                        dia = "";
-                        if (dp3[115] == "1")
+                        x.WriteElementString("PayersName", anejoFp3[49]);
+                        x.WriteElementString("EmployersIdentificationNo", anejoFp3[50]);
+                        x.WriteElementString("AccountNo", anejoFp3[51]);
+                        valor = "";
+                        if (anejoFp3[115] == "1")
                         {
-                            dia = "Y";
+                            valor = "Y";
                         }
                         else
                         {
-                            dia = "N";
+                            valor = "N";
                         }
-                        x.WriteElementString("FillIfYouPrepaid", dia);
-                        x.WriteElementString("ColumnA", c.Formatint(dp3[85]));
-                        x.WriteElementString("ColumnB", c.Formatint(dp3[86]));
-                        x.WriteElementString("ColumnC", c.Formatint(dp3[52]));
-                        x.WriteElementString("ColumnD", c.Formatint(dp3[53]));
-                        x.WriteElementString("ColumnE", c.Formatint(dp3[54]));
+                        x.WriteElementString("FillIfYouPrepaid", valor);
+                        x.WriteElementString("ColumnA", c.Formatint(anejoFp3[85]));
+                        x.WriteElementString("ColumnB", c.Formatint(anejoFp3[86]));
+                        x.WriteElementString("ColumnC", c.Formatint(anejoFp3[52]));
+                        x.WriteElementString("ColumnD", c.Formatint(anejoFp3[53]));
+                        x.WriteElementString("ColumnE", c.Formatint(anejoFp3[54]));
 
                     }
 
-                    if (dp3[56] != "")
+                    if (anejoFp3[56] != "")
                     {
-                        x.WriteElementString("PayersName", dp3[56]);
-                        x.WriteElementString("EmployersIdentificationNo", dp3[57]);
-                        x.WriteElementString("AccountNo", dp3[58]);
-                        dia = "";
-                        if (dp3[116] == "1")
+                        x.WriteElementString("PayersName", anejoFp3[56]);
+                        x.WriteElementString("EmployersIdentificationNo", anejoFp3[57]);
+                        x.WriteElementString("AccountNo", anejoFp3[58]);
+                        valor = "";
+                        if (anejoFp3[116] == "1")
                         {
-                            dia = "Y";
+                            valor = "Y";
                         }
                         else
                         {
-                            dia = "N";
+                            valor = "N";
                         }
-                        x.WriteElementString("FillIfYouPrepaid", dia);
-                        x.WriteElementString("ColumnA", c.Formatint(dp3[87]));
-                        x.WriteElementString("ColumnB", c.Formatint(dp3[88]));
-                        x.WriteElementString("ColumnC", c.Formatint(dp3[59]));
-                        x.WriteElementString("ColumnD", c.Formatint(dp3[60]));
-                        x.WriteElementString("ColumnE", c.Formatint(dp3[61]));
+                        x.WriteElementString("FillIfYouPrepaid", valor);
+                        x.WriteElementString("ColumnA", c.Formatint(anejoFp3[87]));
+                        x.WriteElementString("ColumnB", c.Formatint(anejoFp3[88]));
+                        x.WriteElementString("ColumnC", c.Formatint(anejoFp3[59]));
+                        x.WriteElementString("ColumnD", c.Formatint(anejoFp3[60]));
+                        x.WriteElementString("ColumnE", c.Formatint(anejoFp3[61]));
 
                     }
                     // In this sixth block the payer name, id and account run in descending index
                     // order (70, 69, 68).
-                    if (dp3[70] != "")
+                    if (anejoFp3[70] != "")
                     {
-                        x.WriteElementString("PayersName", dp3[70]);
-                        x.WriteElementString("EmployersIdentificationNo", dp3[69]);
-                        x.WriteElementString("AccountNo", dp3[68]);
-                        dia = "";
-                        if (dp3[117] == "1")
+                        x.WriteElementString("PayersName", anejoFp3[70]);
+                        x.WriteElementString("EmployersIdentificationNo", anejoFp3[69]);
+                        x.WriteElementString("AccountNo", anejoFp3[68]);
+                        valor = "";
+                        if (anejoFp3[117] == "1")
                         {
-                            dia = "Y";
+                            valor = "Y";
                         }
                         else
                         {
-                            dia = "N";
+                            valor = "N";
                         }
-                        x.WriteElementString("FillIfYouPrepaid", dia);
-                        x.WriteElementString("ColumnA", c.Formatint(dp3[89]));
-                        x.WriteElementString("ColumnB", c.Formatint(dp3[90]));
-                        x.WriteElementString("ColumnC", c.Formatint(dp3[64]));
-                        x.WriteElementString("ColumnD", c.Formatint(dp3[65]));
-                        x.WriteElementString("ColumnE", c.Formatint(dp3[66]));
+                        x.WriteElementString("FillIfYouPrepaid", valor);
+                        x.WriteElementString("ColumnA", c.Formatint(anejoFp3[89]));
+                        x.WriteElementString("ColumnB", c.Formatint(anejoFp3[90]));
+                        x.WriteElementString("ColumnC", c.Formatint(anejoFp3[64]));
+                        x.WriteElementString("ColumnD", c.Formatint(anejoFp3[65]));
+                        x.WriteElementString("ColumnE", c.Formatint(anejoFp3[66]));
 
                     }
                     x.WriteEndElement();
                     x.WriteStartElement("Total");
-                    x.WriteElementString("ColumnA", c.Formatint(dp3[101]));
-                    x.WriteElementString("ColumnB", c.Formatint(dp3[102]));
-                    x.WriteElementString("ColumnC", c.Formatint(dp3[63]));
-                    x.WriteElementString("ColumnD", c.Formatint(dp3[71]));
-                    x.WriteElementString("ColumnE", c.Formatint(dp3[72]));
+                    x.WriteElementString("ColumnA", c.Formatint(anejoFp3[101]));
+                    x.WriteElementString("ColumnB", c.Formatint(anejoFp3[102]));
+                    x.WriteElementString("ColumnC", c.Formatint(anejoFp3[63]));
+                    x.WriteElementString("ColumnD", c.Formatint(anejoFp3[71]));
+                    x.WriteElementString("ColumnE", c.Formatint(anejoFp3[72]));
                     x.WriteEndElement();
 
 
-                    x.WriteElementString("TaxOnIRAEducational", c.Formatint(dp3[74]));
-                    x.WriteElementString("TaxOnIRAGoverment", c.Formatint(dp3[75]));
-                    x.WriteElementString("OptionToPaidTaxes", c.Formatint(dp3[77]));
-                    x.WriteElementString("TotalDistributions", c.Formatint(dp3[78]));
+                    x.WriteElementString("TaxOnIRAEducational", c.Formatint(anejoFp3[74]));
+                    x.WriteElementString("TaxOnIRAGoverment", c.Formatint(anejoFp3[75]));
+                    x.WriteElementString("OptionToPaidTaxes", c.Formatint(anejoFp3[77]));
+                    x.WriteElementString("TotalDistributions", c.Formatint(anejoFp3[78]));
                     x.WriteEndElement();
                     x.WriteStartElement("Part8");
                     x.WriteStartElement("TaxAsOrdinaryIncome");
-                    dia = "";
-                    if (dp3[118] == "1")
+                    valor = "";
+                    if (anejoFp3[118] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
-                    if (dp3[118] == "0")
+                    if (anejoFp3[118] == "0")
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("FillIfYouPrepaid", dia);
-                    x.WriteElementString("DateOfDistribution", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(dp3[91])));
-                    x.WriteElementString("ColumnA", c.Formatint(dp3[92]));
-                    x.WriteElementString("ColumnB", c.Formatint(dp3[93]));
-                    x.WriteElementString("ColumnC", c.Formatint(dp3[94]));
+                    x.WriteElementString("FillIfYouPrepaid", valor);
+                    x.WriteElementString("DateOfDistribution", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(anejoFp3[91])));
+                    x.WriteElementString("ColumnA", c.Formatint(anejoFp3[92]));
+                    x.WriteElementString("ColumnB", c.Formatint(anejoFp3[93]));
+                    x.WriteElementString("ColumnC", c.Formatint(anejoFp3[94]));
 
 
                     x.WriteEndElement();
@@ -3271,23 +3271,23 @@ namespace Garmebex
 
                     x.WriteStartElement("Part9");
                     x.WriteStartElement("TaxAsOrdinaryIncome");
-                    dia = "";
-                    if (dp3[119] == "1")
+                    valor = "";
+                    if (anejoFp3[119] == "1")
                     {
-                        dia = "Y";
+                        valor = "Y";
                     }
-                    if (dp3[119] == "0")
+                    if (anejoFp3[119] == "0")
                     {
-                        dia = "N";
+                        valor = "N";
                     }
-                    x.WriteElementString("FillIfYouPrepaid", dia);
-                    x.WriteElementString("DateOfDistribution", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(dp3[55])));
-                    x.WriteElementString("ColumnA", c.Formatint(dp3[34]));
-                    x.WriteElementString("ColumnB", c.Formatint(dp3[41]));
-                    x.WriteElementString("ColumnC", c.Formatint(dp3[48]));
+                    x.WriteElementString("FillIfYouPrepaid", valor);
+                    x.WriteElementString("DateOfDistribution", fc.FormatDat(fc.formatofechaCCYY_MM_DDEfile(anejoFp3[55])));
+                    x.WriteElementString("ColumnA", c.Formatint(anejoFp3[34]));
+                    x.WriteElementString("ColumnB", c.Formatint(anejoFp3[41]));
+                    x.WriteElementString("ColumnC", c.Formatint(anejoFp3[48]));
                     x.WriteEndElement();
 
-                    x.WriteElementString("TaxWithheld", c.Formatint(dp3[76]));
+                    x.WriteElementString("TaxWithheld", c.Formatint(anejoFp3[76]));
 
                     x.WriteEndElement();
 
@@ -3296,163 +3296,163 @@ namespace Garmebex
                 }
                 if (TipoAnejH)
                 {
-                    string[] ee = new string[56];
-                    ee = c.BinRecordLectorI(clienteid + AnejoH, Servidor);
+                    string[] anejoH = new string[56];
+                    anejoH = c.BinRecordLectorI(clienteid + AnejoH, Servidor);
                     // A missing H record skips the schedule entirely.
-                    if (ee != null)
+                    if (anejoH != null)
                     {
-                        for (int ee1 = 0; ee1 < ee.Length; ee1++)
+                        for (int ee1 = 0; ee1 < anejoH.Length; ee1++)
                         {
                             // A pension form is written only when the marker matches and its field
                             // at marker+49 is non-empty.
-                            if ((DSP == ee[ee1]) && (ee[49 + ee1] != ""))
+                            if ((DSP == anejoH[ee1]) && (anejoH[49 + ee1] != ""))
                             {
                                 x.WriteStartElement("ScheduleH");
                                 x.WriteStartElement("Form");
-                                dia = "";
-                                if (ee[51 + ee1] == "1")
+                                valor = "";
+                                if (anejoH[51 + ee1] == "1")
                                 {
-                                    dia = "TaxPayer";
+                                    valor = "TaxPayer";
                                 }
-                                if (ee[52 + ee1] == "1")
+                                if (anejoH[52 + ee1] == "1")
                                 {
-                                    dia = "Spouse";
+                                    valor = "Spouse";
                                 }
-                                x.WriteElementString("RecipientPension", dia);
-                                dia = "";
-                                if (ee[56 + ee1] == "1")
+                                x.WriteElementString("RecipientPension", valor);
+                                valor = "";
+                                if (anejoH[56 + ee1] == "1")
                                 {
-                                    dia = "Ela";
+                                    valor = "Ela";
                                 }
                                 // Among the pension-granted flags the last one set wins: Private,
                                 // then Federal, then Ela.
-                                if (ee[57 + ee1] == "1")
+                                if (anejoH[57 + ee1] == "1")
                                 {
-                                    dia = "Federal";
+                                    valor = "Federal";
                                 }
-                                if (ee[58 + ee1] == "1")
+                                if (anejoH[58 + ee1] == "1")
                                 {
-                                    dia = "Private";
+                                    valor = "Private";
                                 }
-                                x.WriteElementString("PensionGranted", dia);
+                                x.WriteElementString("PensionGranted", valor);
 
-                                dia = "";
-                                if (ee[53 + ee1] == "1")
+                                valor = "";
+                                if (anejoH[53 + ee1] == "1")
                                 {
-                                    dia = "PR";
+                                    valor = "PR";
                                 }
-                                if (ee[54 + ee1] == "1")
+                                if (anejoH[54 + ee1] == "1")
                                 {
-                                    dia = "USA";
+                                    valor = "USA";
                                 }
-                                if (ee[55 + ee1] == "1")
+                                if (anejoH[55 + ee1] == "1")
                                 {
-                                    dia = "Other";
+                                    valor = "Other";
                                 }
-                                x.WriteElementString("PlaceServicePerformed", dia);
-                                x.WriteElementString("DateReceivingPension", fc.FormatDat(ee[3 + ee1] + "-" + ee[2 + ee1] + "-" + ee[1 + ee1]));
+                                x.WriteElementString("PlaceServicePerformed", valor);
+                                x.WriteElementString("DateReceivingPension", fc.FormatDat(anejoH[3 + ee1] + "-" + anejoH[2 + ee1] + "-" + anejoH[1 + ee1]));
                                 x.WriteStartElement("Part1");
-                                x.WriteElementString("CostAnnuity", c.Formatint(ee[5 + ee1]));
+                                x.WriteElementString("CostAnnuity", c.Formatint(anejoH[5 + ee1]));
                                 x.WriteStartElement("PensionReceivedPreviousYRS");
-                                x.WriteElementString("Year", ee[19 + ee1]);
-                                x.WriteElementString("Amount", c.Formatint(ee[23 + ee1]));
+                                x.WriteElementString("Year", anejoH[19 + ee1]);
+                                x.WriteElementString("Amount", c.Formatint(anejoH[23 + ee1]));
 
-                                if (ee[20 + ee1] != "")
+                                if (anejoH[20 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[20 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[24 + ee1]));
+                                    x.WriteElementString("Year", anejoH[20 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[24 + ee1]));
                                 }
-                                if (ee[21 + ee1] != "")
+                                if (anejoH[21 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[21 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[25 + ee1]));
+                                    x.WriteElementString("Year", anejoH[21 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[25 + ee1]));
                                 }
-                                if (ee[22 + ee1] != "")
+                                if (anejoH[22 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[22 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[26 + ee1]));
+                                    x.WriteElementString("Year", anejoH[22 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[26 + ee1]));
                                 }
 
 
-                                if (ee[44 + ee1] != "")
+                                if (anejoH[44 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[44 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[43 + ee1]));
+                                    x.WriteElementString("Year", anejoH[44 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[43 + ee1]));
                                 }
-                                x.WriteElementString("Amount", c.Formatint(ee[6 + ee1]));
+                                x.WriteElementString("Amount", c.Formatint(anejoH[6 + ee1]));
                                 x.WriteEndElement();
 
                                 x.WriteStartElement("Less");
                                 // Element names with a dot are valid XML names.
                                 x.WriteStartElement("A.TaxablePension");
-                                x.WriteElementString("Year", ee[27 + ee1]);
-                                x.WriteElementString("Amount", c.Formatint(ee[31 + ee1]));
-                                if (ee[28 + ee1] != "")
+                                x.WriteElementString("Year", anejoH[27 + ee1]);
+                                x.WriteElementString("Amount", c.Formatint(anejoH[31 + ee1]));
+                                if (anejoH[28 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[28 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[32 + ee1]));
+                                    x.WriteElementString("Year", anejoH[28 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[32 + ee1]));
                                 }
-                                if (ee[29 + ee1] != "")
+                                if (anejoH[29 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[29 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[33 + ee1]));
+                                    x.WriteElementString("Year", anejoH[29 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[33 + ee1]));
                                 }
-                                if (ee[30 + ee1] != "")
+                                if (anejoH[30 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[30 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[34 + ee1]));
+                                    x.WriteElementString("Year", anejoH[30 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[34 + ee1]));
                                 }
 
 
 
-                                if (ee[46 + ee1] != "")
+                                if (anejoH[46 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[46 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[45 + ee1]));
+                                    x.WriteElementString("Year", anejoH[46 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[45 + ee1]));
                                 }
-                                x.WriteElementString("Amount", c.Formatint(ee[7 + ee1]));
+                                x.WriteElementString("Amount", c.Formatint(anejoH[7 + ee1]));
                                 x.WriteEndElement();
                                 x.WriteStartElement("B.TaxExempt");
-                                x.WriteElementString("Year", ee[35 + ee1]);
-                                x.WriteElementString("Amount", c.Formatint(ee[39 + ee1]));
-                                if (ee[36 + ee1] != "")
+                                x.WriteElementString("Year", anejoH[35 + ee1]);
+                                x.WriteElementString("Amount", c.Formatint(anejoH[39 + ee1]));
+                                if (anejoH[36 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[36 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[40 + ee1]));
+                                    x.WriteElementString("Year", anejoH[36 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[40 + ee1]));
                                 }
-                                if (ee[37 + ee1] != "")
+                                if (anejoH[37 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[37 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[41 + ee1]));
+                                    x.WriteElementString("Year", anejoH[37 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[41 + ee1]));
                                 }
-                                if (ee[38 + ee1] != "")
+                                if (anejoH[38 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[38 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[42 + ee1]));
+                                    x.WriteElementString("Year", anejoH[38 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[42 + ee1]));
                                 }
 
-                                if (ee[48 + ee1] != "")
+                                if (anejoH[48 + ee1] != "")
                                 {
-                                    x.WriteElementString("Year", ee[48 + ee1]);
-                                    x.WriteElementString("Amount", c.Formatint(ee[47 + ee1]));
+                                    x.WriteElementString("Year", anejoH[48 + ee1]);
+                                    x.WriteElementString("Amount", c.Formatint(anejoH[47 + ee1]));
                                 }
-                                x.WriteElementString("Amount", c.Formatint(ee[8 + ee1]));
+                                x.WriteElementString("Amount", c.Formatint(anejoH[8 + ee1]));
                                 x.WriteEndElement();
                                 x.WriteEndElement();
 
-                                x.WriteElementString("Total", c.Formatint(ee[9 + ee1]));
-                                x.WriteElementString("CostPension", c.Formatint(ee[10 + ee1]));
-                                x.WriteElementString("CostRecovered", c.Formatint(ee[11 + ee1]));
+                                x.WriteElementString("Total", c.Formatint(anejoH[9 + ee1]));
+                                x.WriteElementString("CostPension", c.Formatint(anejoH[10 + ee1]));
+                                x.WriteElementString("CostRecovered", c.Formatint(anejoH[11 + ee1]));
                                 x.WriteEndElement();
 
                                 x.WriteStartElement("Part2");
-                                x.WriteElementString("TotalAmountReceived", c.Formatint(ee[12 + ee1]));
-                                x.WriteElementString("TaxExemptAmount", c.Formatint(ee[13 + ee1]));
-                                x.WriteElementString("PensionIncomeLess", c.Formatint(ee[14 + ee1]));
-                                x.WriteElementString("CostRecovered", c.Formatint(ee[15 + ee1]));
-                                x.WriteElementString("PensionIncomeExcess", c.Formatint(ee[16 + ee1]));
-                                x.WriteElementString("TaxablePensionIncome", c.Formatint(ee[17 + ee1]));
-                                x.WriteElementString("TaxWithheldOnAnnuity", c.Formatint(ee[18 + ee1]));
+                                x.WriteElementString("TotalAmountReceived", c.Formatint(anejoH[12 + ee1]));
+                                x.WriteElementString("TaxExemptAmount", c.Formatint(anejoH[13 + ee1]));
+                                x.WriteElementString("PensionIncomeLess", c.Formatint(anejoH[14 + ee1]));
+                                x.WriteElementString("CostRecovered", c.Formatint(anejoH[15 + ee1]));
+                                x.WriteElementString("PensionIncomeExcess", c.Formatint(anejoH[16 + ee1]));
+                                x.WriteElementString("TaxablePensionIncome", c.Formatint(anejoH[17 + ee1]));
+                                x.WriteElementString("TaxWithheldOnAnnuity", c.Formatint(anejoH[18 + ee1]));
                                 x.WriteEndElement();
 
 
@@ -3473,7 +3473,7 @@ namespace Garmebex
                 if (TipoAnejJ)
                 {
                     J = c.BinRecordLectorI(clienteid + AnejoJ, Servidor);
-                    if (J == null) { J = a; }
+                    if (J == null) { J = vacio; }
                     // Each DSP marker in J starts one ScheduleJ. The fields are read from fixed
                     // positions, not from the marker, so every match writes the same data.
                     for (int xx = 0; xx < J.Length; xx++)
@@ -3602,13 +3602,13 @@ namespace Garmebex
                 if (TipoAnejI)
                 {
                     I = c.BinRecordLectorI(clienteid + AnejoI, Servidor);
-                    if (I == null) { I = a; }
+                    if (I == null) { I = vacio; }
                     for (int xx = 0; xx < I.Length; xx++)
                     {
                         I[xx].Trim();
                     }
                     I2 = c.BinRecordLectorI(clienteid + AnejoI2, Servidor);
-                    if (I2 == null) { I2 = a; }
+                    if (I2 == null) { I2 = vacio; }
                     for (int xx = 0; xx < I2.Length; xx++)
                     {
                         I2[xx].Trim();
@@ -3620,18 +3620,18 @@ namespace Garmebex
                         // spouse pass reads I[41] to I[62].
                         for (int xx = 0; xx < 60; xx = xx + 40)
                         {
-                            dia = "";
+                            valor = "";
                             x.WriteStartElement("ScheduleI");
                             if (xx == 0)
                             {
-                                dia = "TaxPayer";
+                                valor = "TaxPayer";
                             }
                             if (xx == 40)
                             {
-                                dia = "Spouse";
+                                valor = "Spouse";
 
                             }
-                            x.WriteElementString("FillIn", dia);
+                            x.WriteElementString("FillIn", valor);
                             x.WriteStartElement("Part1");
                             x.WriteStartElement("MealsEntertainment");
                             x.WriteElementString("TotalExpenses", c.Formatint(I[1 + xx]));
@@ -3674,7 +3674,7 @@ namespace Garmebex
                                 // taxpayer and "2" for the spouse.
                                 for (int xxx = 0; xxx < I2.Length; xxx = xxx + 9)
                                 {
-                                    if (dia == "TaxPayer" && I2[(0 + xxx)] != "" && I2[(8 + xxx)] == "1")
+                                    if (valor == "TaxPayer" && I2[(0 + xxx)] != "" && I2[(8 + xxx)] == "1")
                                     {
 
                                         x.WriteElementString("PropertyClassification", I2[(0 + xxx)]);
@@ -3686,7 +3686,7 @@ namespace Garmebex
                                         sum += c.tranformacadealong(I2[(7 + xxx)]);
 
                                     }
-                                    if (dia == "Spouse" && I2[0 + xxx] != "" && I2[(8 + xxx)] == "2")
+                                    if (valor == "Spouse" && I2[0 + xxx] != "" && I2[(8 + xxx)] == "2")
                                     {
                                         x.WriteElementString("PropertyClassification", I2[(0 + xxx)]);
                                         x.WriteElementString("DateAcquired", fc.FormatDat(I2[(1 + xxx)] + "/" + I2[(2 + xxx)] + "/" + I2[(3 + xxx)]));
@@ -3714,7 +3714,7 @@ namespace Garmebex
                 if (TipoAnejK)
                 {
                     K = c.BinRecordLectorI(clienteid + AnejoK, Servidor);
-                    if (K == null) { K = a; }
+                    if (K == null) { K = vacio; }
                     for (int xx = 0; xx < K.Length; xx++)
                     {
                         // Each DSP marker in K starts one ScheduleK, with fields read relative to
@@ -3731,48 +3731,48 @@ namespace Garmebex
                             x.WriteElementString("NumberOfEmployees", K[3 + xx]);
                             x.WriteElementString("IndustrialCode", " ");
                             x.WriteElementString("Code", " ");
-                            dia = "";
+                            valor = "";
                             if (K[51 + xx] == "1")
                             {
-                                dia = "TaxPayer";
+                                valor = "TaxPayer";
                             }
                             if (K[52 + xx] == "1")
                             {
-                                dia = "Spouse";
+                                valor = "Spouse";
                             }
-                            x.WriteElementString("IndustryBusinessIncome", dia);
+                            x.WriteElementString("IndustryBusinessIncome", valor);
 
-                            if (K[53 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("FillInHereIfThisisYourPrincipalIndustry", dia);
+                            if (K[53 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("FillInHereIfThisisYourPrincipalIndustry", valor);
                             x.WriteElementString("LocationOfIndustry", K[8 + xx]);
 
                             x.WriteElementString("NatureOfIndustry", K[4 + xx]);
 
                             x.WriteElementString("DateOperationsBegan", fc.FormatDat(K[7 + xx] + "-" + K[6 + xx] + "-" + K[5 + xx]));
 
-                            if (K[54 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("FullyTaxable", dia);
-                            dia = " ";
-                            if (K[55 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder2", dia);
-                            if (K[56 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder3", dia);
-                            if (K[57 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder4", dia);
-                            if (K[58 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder5", dia);
-                            if (K[59 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder6", dia);
-                            if (K[60 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder7", dia);
-                            if (K[61 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder8", dia);
-                            if (K[62 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder9", dia);
-                            if (K[63 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder10", dia);
-                            if (K[70 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("TaxInsentiveUnder11", dia);
+                            if (K[54 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("FullyTaxable", valor);
+                            valor = " ";
+                            if (K[55 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder2", valor);
+                            if (K[56 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder3", valor);
+                            if (K[57 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder4", valor);
+                            if (K[58 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder5", valor);
+                            if (K[59 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder6", valor);
+                            if (K[60 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder7", valor);
+                            if (K[61 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder8", valor);
+                            if (K[62 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder9", valor);
+                            if (K[63 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder10", valor);
+                            if (K[70 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("TaxInsentiveUnder11", valor);
 
                             x.WriteElementString("MerchantRegistrationNo", c.Formatint(K[71 + xx]));
                             x.WriteEndElement();
@@ -3803,30 +3803,30 @@ namespace Garmebex
                             x.WriteElementString("GainOrLoss", c.Formatint(K[24 + xx]));
 
                             x.WriteStartElement("SpecialTaxRate");
-                            dia = " ";
+                            valor = " ";
                             // For the percent, the last set flag wins. K[69] takes the free-form
                             // percent from K[25].
                             if (K[65 + xx] == "1")
                             {
-                                dia = "10";
+                                valor = "10";
                             }
                             if (K[66 + xx] == "1")
                             {
-                                dia = "7";
+                                valor = "7";
                             }
                             if (K[67 + xx] == "1")
                             {
-                                dia = "4";
+                                valor = "4";
                             }
                             if (K[68 + xx] == "1")
                             {
-                                dia = "2";
+                                valor = "2";
                             }
                             if (K[69 + xx] == "1")
                             {
-                                dia = K[25 + xx];
+                                valor = K[25 + xx];
                             }
-                            x.WriteElementString("Percent", c.Formatint(dia));
+                            x.WriteElementString("Percent", c.Formatint(valor));
                             x.WriteElementString("Amount", c.Formatint(K[26 + xx]));
                             x.WriteEndElement();
                             x.WriteEndElement();
@@ -3872,27 +3872,27 @@ namespace Garmebex
                 if (TipoAnejL)
                 {
                     L = c.BinRecordLectorI(clienteid + AnejoL, Servidor);
-                    if (L == null) { L = a; }
+                    if (L == null) { L = vacio; }
                     x.WriteStartElement("ScheduleL");
                     x.WriteStartElement("Part1");
-                    dia = " ";
-                    if (L[50] == "1") { dia = "Y"; }
-                    if (L[51] == "1") { dia = "N"; }
-                    x.WriteElementString("FarmingIncome", dia);
+                    valor = " ";
+                    if (L[50] == "1") { valor = "Y"; }
+                    if (L[51] == "1") { valor = "N"; }
+                    x.WriteElementString("FarmingIncome", valor);
                     x.WriteElementString("EmployersIdentificationNo", L[1]);
                     x.WriteElementString("IndustrialCode", " ");
                     x.WriteElementString("Code", " ");
-                    if (L[49] == "1") { dia = "Y"; } else { dia = "N"; }
-                    x.WriteElementString("FillInHerePrincipalIndustry", dia);
+                    if (L[49] == "1") { valor = "Y"; } else { valor = "N"; }
+                    x.WriteElementString("FillInHerePrincipalIndustry", valor);
                     x.WriteElementString("LocationOfFarmingBusinnes", L[7]);
 
                     x.WriteElementString("NatureOfFarming", L[3]);
                     x.WriteElementString("DateOperationsBegan", fc.FormatDat(L[6] + "-" + L[5] + "-" + L[4]));
-                    dia = " ";
-                    if (L[53] == "1") { dia = "Y"; } else { dia = "N"; }
-                    x.WriteElementString("ExemptionUnder1", dia);
-                    if (L[52] == "1") { dia = "Y"; } else { dia = "N"; }
-                    x.WriteElementString("ExemptionUnder2", dia);
+                    valor = " ";
+                    if (L[53] == "1") { valor = "Y"; } else { valor = "N"; }
+                    x.WriteElementString("ExemptionUnder1", valor);
+                    if (L[52] == "1") { valor = "Y"; } else { valor = "N"; }
+                    x.WriteElementString("ExemptionUnder2", valor);
                     x.WriteElementString("NumberOfEmployees", L[2]);
                     x.WriteElementString("MerchantRegistrationNo", L[54]);
                     x.WriteEndElement();
@@ -3957,7 +3957,7 @@ namespace Garmebex
                 if (TipoAnejM)
                 {
                     M = c.BinRecordLectorI(clienteid + AnejoM, Servidor);
-                    if (M == null) { M = a; }
+                    if (M == null) { M = vacio; }
                     for (int xx = 0; xx < M.Length; xx++)
                     {
                         // Each DSP marker in M starts one ScheduleM.
@@ -3966,21 +3966,21 @@ namespace Garmebex
 
                             x.WriteStartElement("ScheduleM");
                             x.WriteStartElement("Part1");
-                            dia = " ";
-                            if (M[38 + xx] == "1") { dia = "1"; }
-                            if (M[39 + xx] == "1") { dia = "2"; }
-                            x.WriteElementString("IncomeFrom1", dia);
-                            dia = " ";
-                            if (M[40 + xx] == "1") { dia = "1"; }
-                            if (M[41 + xx] == "1") { dia = "2"; }
-                            x.WriteElementString("IncomeFrom2", dia);
+                            valor = " ";
+                            if (M[38 + xx] == "1") { valor = "1"; }
+                            if (M[39 + xx] == "1") { valor = "2"; }
+                            x.WriteElementString("IncomeFrom1", valor);
+                            valor = " ";
+                            if (M[40 + xx] == "1") { valor = "1"; }
+                            if (M[41 + xx] == "1") { valor = "2"; }
+                            x.WriteElementString("IncomeFrom2", valor);
                             x.WriteElementString("EmployersIdentificationNo", M[1 + xx]);
                             x.WriteElementString("IndustrialCode", " ");
                             x.WriteElementString("Code", " ");
 
-                            dia = " ";
-                            if (M[37 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("FillInHerePrincipalIndustry", dia);
+                            valor = " ";
+                            if (M[37 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("FillInHerePrincipalIndustry", valor);
 
                             x.WriteElementString("LocationOfPrincipalOffice", M[5 + xx]);
 
@@ -4041,7 +4041,7 @@ namespace Garmebex
                 if (TipoAnejN)
                 {
                     N = c.BinRecordLectorI(clienteid + AnejoN, Servidor);
-                    if (N == null) { N = a; }
+                    if (N == null) { N = vacio; }
                     for (int xx = 0; xx < N.Length; xx++)
                     {
                         // Each DSP marker in N starts one ScheduleN.
@@ -4049,28 +4049,28 @@ namespace Garmebex
                         {
                             x.WriteStartElement("ScheduleN");
                             x.WriteStartElement("Part1");
-                            dia = "";
-                            if (N[36 + xx] == "1") { dia = "Taxpayer"; }
-                            if (N[37 + xx] == "1") { dia = "Spouse"; }
-                            x.WriteElementString("RentalIncome", dia);
+                            valor = "";
+                            if (N[36 + xx] == "1") { valor = "Taxpayer"; }
+                            if (N[37 + xx] == "1") { valor = "Spouse"; }
+                            x.WriteElementString("RentalIncome", valor);
 
-                            dia = " ";
-                            if (N[35 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("FillInHerePrincipalBusiness", dia);
+                            valor = " ";
+                            if (N[35 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("FillInHerePrincipalBusiness", valor);
                             x.WriteElementString("Code", " ");
                             x.WriteElementString("LocationOfRentedProperty", N[5 + xx]);
 
-                            dia = " ";
-                            if (N[42 + xx] == "1") { dia = "Y"; } else { dia = "N"; }
-                            x.WriteElementString("FullyTaxable", dia);
-                            dia = "";
+                            valor = " ";
+                            if (N[42 + xx] == "1") { valor = "Y"; } else { valor = "N"; }
+                            x.WriteElementString("FullyTaxable", valor);
+                            valor = "";
                             // When several act flags are set, Act135 wins because it is checked
                             // last.
-                            if (N[39 + xx] == "1") { dia = "Act8"; }
-                            if (N[38 + xx] == "1") { dia = "Act52"; }
-                            if (N[40 + xx] == "1") { dia = "Act78"; }
-                            if (N[41 + xx] == "1") { dia = "Act135"; }
-                            x.WriteElementString("TaxInsentivesUnder", dia);
+                            if (N[39 + xx] == "1") { valor = "Act8"; }
+                            if (N[38 + xx] == "1") { valor = "Act52"; }
+                            if (N[40 + xx] == "1") { valor = "Act78"; }
+                            if (N[41 + xx] == "1") { valor = "Act135"; }
+                            x.WriteElementString("TaxInsentivesUnder", valor);
                             x.WriteElementString("NatureOfpropertyRented", N[4 + xx]);
                             x.WriteElementString("CaseOrConsetionNumber", N[3 + xx]);
                             x.WriteElementString("NumberOfEmployees", N[2 + xx]);
@@ -4093,13 +4093,13 @@ namespace Garmebex
                             x.WriteElementString("GainOrLoss", N[13 + xx]);
 
                             x.WriteStartElement("TaxOIncomeDerived");
-                            dia = " ";
-                            if (N[43 + xx] == "1") { dia = "10"; }
-                            if (N[44 + xx] == "1") { dia = "7"; }
-                            if (N[45 + xx] == "1") { dia = "4"; }
-                            if (N[46 + xx] == "1") { dia = "2"; }
-                            if (N[47 + xx] == "1") { dia = N[14 + xx]; }
-                            x.WriteElementString("Percent", c.Formatint(dia));
+                            valor = " ";
+                            if (N[43 + xx] == "1") { valor = "10"; }
+                            if (N[44 + xx] == "1") { valor = "7"; }
+                            if (N[45 + xx] == "1") { valor = "4"; }
+                            if (N[46 + xx] == "1") { valor = "2"; }
+                            if (N[47 + xx] == "1") { valor = N[14 + xx]; }
+                            x.WriteElementString("Percent", c.Formatint(valor));
                             x.WriteElementString("Amount", c.Formatint(N[15 + xx]));
                             x.WriteEndElement();
                             x.WriteEndElement();
@@ -4136,23 +4136,23 @@ namespace Garmebex
 
                 if (TipoAnejO)
                 {
-                    // Writes two ScheduleO elements, 20 fields apart. The first reads cO[1..8] and
-                    // the second cO[21..28].
+                    // Writes two ScheduleO elements, 20 fields apart. The first reads anejoO[1..8] and
+                    // the second anejoO[21..28].
                     cxi = 0; addr = 0;
                     while (cxi < 2)
                     {
                         cxi = cxi + 1;
                         x.WriteStartElement("ScheduleO");
-                        x.WriteElementString("AdjustedGrossIncome", c.Formatint(cO[1 + addr]));
+                        x.WriteElementString("AdjustedGrossIncome", c.Formatint(anejoO[1 + addr]));
                         x.WriteStartElement("Less");
-                        x.WriteElementString("OrdinaryAndNecesaryExpenses", c.Formatint(cO[2 + addr]));
-                        x.WriteElementString("LongTermCapital", c.Formatint(cO[3 + addr]));
-                        x.WriteElementString("Total", c.Formatint(cO[4 + addr]));
+                        x.WriteElementString("OrdinaryAndNecesaryExpenses", c.Formatint(anejoO[2 + addr]));
+                        x.WriteElementString("LongTermCapital", c.Formatint(anejoO[3 + addr]));
+                        x.WriteElementString("Total", c.Formatint(anejoO[4 + addr]));
                         x.WriteEndElement();
-                        x.WriteElementString("AdjustedGrossIncomeForPurposes", c.Formatint(cO[5 + addr]));
-                        x.WriteElementString("RegularTax", c.Formatint(cO[6 + addr]));
-                        x.WriteElementString("ThisIsYourAlternateBasic", c.Formatint(cO[7 + addr]));
-                        x.WriteElementString("ExcessOfAlternateBasic", c.Formatint(cO[8 + addr]));
+                        x.WriteElementString("AdjustedGrossIncomeForPurposes", c.Formatint(anejoO[5 + addr]));
+                        x.WriteElementString("RegularTax", c.Formatint(anejoO[6 + addr]));
+                        x.WriteElementString("ThisIsYourAlternateBasic", c.Formatint(anejoO[7 + addr]));
+                        x.WriteElementString("ExcessOfAlternateBasic", c.Formatint(anejoO[8 + addr]));
                         x.WriteEndElement();
 
                         addr = addr + 20;
@@ -4160,22 +4160,22 @@ namespace Garmebex
                 }
                 if (TipoAnejP)
                 {
-                    // Schedule P uses the same two-pass layout with a 20-field stride on cP.
+                    // Schedule P uses the same two-pass layout with a 20-field stride on anejoP.
                     cxi = 0; addr = 0;
                     while (cxi < 2)
                     {
                         cxi = cxi + 1;
                         x.WriteStartElement("ScheduleP");
-                        x.WriteElementString("NetTaxableIncome", c.Formatint(cP[1 + addr]));
-                        x.WriteElementString("Enter75000", c.Formatint(cP[2 + addr]));
-                        x.WriteElementString("SubtractLine2", c.Formatint(cP[3 + addr]));
-                        x.WriteElementString("Percent5Line3", c.Formatint(cP[4 + addr]));
+                        x.WriteElementString("NetTaxableIncome", c.Formatint(anejoP[1 + addr]));
+                        x.WriteElementString("Enter75000", c.Formatint(anejoP[2 + addr]));
+                        x.WriteElementString("SubtractLine2", c.Formatint(anejoP[3 + addr]));
+                        x.WriteElementString("Percent5Line3", c.Formatint(anejoP[4 + addr]));
                         x.WriteStartElement("Limit");
-                        x.WriteElementString("Enter7310", c.Formatint(cP[5 + addr]));
-                        x.WriteElementString("Plus33", c.Formatint(cP[6 + addr]));
+                        x.WriteElementString("Enter7310", c.Formatint(anejoP[5 + addr]));
+                        x.WriteElementString("Plus33", c.Formatint(anejoP[6 + addr]));
                         x.WriteEndElement();
-                        x.WriteElementString("TotalLimit", c.Formatint(cP[7 + addr]));
-                        x.WriteElementString("GradualAdjustment", c.Formatint(cP[8 + addr]));
+                        x.WriteElementString("TotalLimit", c.Formatint(anejoP[7 + addr]));
+                        x.WriteElementString("GradualAdjustment", c.Formatint(anejoP[8 + addr]));
                         x.WriteEndElement();
                         addr = addr + 20;
                     }
@@ -4187,7 +4187,7 @@ namespace Garmebex
                     r = c.BinRecordLectorI(clienteid + AnejoR, Servidor);
                     // Since null is replaced by the fallback just above, the following null check
                     // always passes.
-                    if (r == null) { r = a; }
+                    if (r == null) { r = vacio; }
                     if (r != null)
                     {
                         for (int xx = 0; xx < r.Length; xx++)
@@ -4383,11 +4383,11 @@ namespace Garmebex
                                 x.WriteElementString("CeaseOfOperationsDate", fc.FormatDat(W2[31 + W2n]));
                                 x.WriteElementString("ControlNumber", W2[38 + W2n]);
                                 x.WriteElementString("SocialSecurityNo", W2[1 + W2n].Replace("-", ""));
-                                dia = "";
+                                valor = "";
                                 // "1" maps to M. Anything else, including empty, maps to S.
-                                if (W2[34 + W2n] == "1") { dia = "M"; } else { dia = "S"; }
-                                x.WriteElementString("CivilStatus", dia);
-                                dia = "";
+                                if (W2[34 + W2n] == "1") { valor = "M"; } else { valor = "S"; }
+                                x.WriteElementString("CivilStatus", valor);
+                                valor = "";
                                 x.WriteElementString("EmployersIdentNo", W2[32 + W2n].Replace("-", ""));
                                 x.WriteElementString("CostOfPensionorAnnuity", c.Formatint(W2[20 + W2n]));
 
@@ -4408,13 +4408,13 @@ namespace Garmebex
                                 x.WriteElementString("SocialSecurityTips", c.Formatint(W2[13 + W2n]));
                                 x.WriteElementString("UncollectedSocialSecurityTaxOnTips", c.Formatint(W2[14 + W2n]));
                                 x.WriteElementString("UncollectedMedicareTaxOnTips", c.Formatint(W2[15 + W2n]));
-                                dia = "";
-                                if (W2[35 + W2n] == "1") { dia = "Y"; } else { dia = "N"; }
-                                x.WriteElementString("PensionIncome", dia);
+                                valor = "";
+                                if (W2[35 + W2n] == "1") { valor = "Y"; } else { valor = "N"; }
+                                x.WriteElementString("PensionIncome", valor);
 
-                                dia = "";
-                                if (W2[36 + W2n] == "1") { dia = "Y"; } else { dia = "N"; }
-                                x.WriteElementString("FederalIncome", dia);
+                                valor = "";
+                                if (W2[36 + W2n] == "1") { valor = "Y"; } else { valor = "N"; }
+                                x.WriteElementString("FederalIncome", valor);
                                 x.WriteEndElement();
 
                             }
@@ -4440,17 +4440,17 @@ namespace Garmebex
 
 
                 x.WriteStartElement("Payment");
-                // The payment account repeats the Part5 bank fields from d2, and its account type
+                // The payment account repeats the Part5 bank fields from fLarga2, and its account type
                 // follows the same rule of last set flag wins.
-                x.WriteElementString("AccountInNameOf", d2[56] + " " + d2[57]);
-                x.WriteElementString("AccountNo", d2[54]);
-                x.WriteElementString("RouteNo", d2[53]);
-                dia = "";
-                if (d2[85] == "1")
-                { dia = "Checks"; }
-                if (d2[86] == "1")
-                { dia = "Savings"; }
-                x.WriteElementString("AccountType", dia);
+                x.WriteElementString("AccountInNameOf", fLarga2[56] + " " + fLarga2[57]);
+                x.WriteElementString("AccountNo", fLarga2[54]);
+                x.WriteElementString("RouteNo", fLarga2[53]);
+                valor = "";
+                if (fLarga2[85] == "1")
+                { valor = "Checks"; }
+                if (fLarga2[86] == "1")
+                { valor = "Savings"; }
+                x.WriteElementString("AccountType", valor);
                 // The amount and date come from properties that the caller must set before
                 // calling. Their defaults are empty strings.
                 x.WriteElementString("Amount", c.Formatint(pagoaefectuarElectr));
