@@ -491,27 +491,20 @@ namespace Garmebex
                 {
                     fLarga[ix].Trim();
                 }
-                string[] fLarga2 = new string[170];
-                fLarga2 = c.BinRecordLectorI(clienteid + FLarga2, Servidor);
+                string[] fLarga2 = c.BinRecordLectorI(clienteid + FLarga2, Servidor);
                 if (fLarga2 == null) { fLarga2 = vacio; }
-                string[] fLargaco = new string[170];
-                fLargaco = c.BinRecordLectorI(clienteid + FLargaco, Servidor);
+                string[] fLargaco = c.BinRecordLectorI(clienteid + FLargaco, Servidor);
 
                 if (fLargaco == null) { fLargaco = vacio; }
-                string[] fLargaco2 = new string[170];
-                fLargaco2 = c.BinRecordLectorI(clienteid + FLargaco2, Servidor);
+                string[] fLargaco2 = c.BinRecordLectorI(clienteid + FLargaco2, Servidor);
                 if (fLargaco2 == null) { fLargaco2 = vacio; }
-                string[] anejoFcb = new string[170];
-                anejoFcb = c.BinRecordLectorI(clienteid + AnejoFcb, Servidor);
+                string[] anejoFcb = c.BinRecordLectorI(clienteid + AnejoFcb, Servidor);
                 if (anejoFcb == null) { anejoFcb = vacio; }
-                string[] anejoFp3 = new string[170];
-                anejoFp3 = c.BinRecordLectorI(clienteid + AnejoFp3, Servidor);
+                string[] anejoFp3 = c.BinRecordLectorI(clienteid + AnejoFp3, Servidor);
                 if (anejoFp3 == null) { anejoFp3 = vacio; }
-                string[] anejoO = new string[170];
-                anejoO = c.BinRecordLectorI(clienteid + AnejoO, Servidor);
+                string[] anejoO = c.BinRecordLectorI(clienteid + AnejoO, Servidor);
                 if (anejoO == null) { anejoO = vacio; }
-                string[] anejoP = new string[170];
-                anejoP = c.BinRecordLectorI(clienteid + AnejoP, Servidor);
+                string[] anejoP = c.BinRecordLectorI(clienteid + AnejoP, Servidor);
                 if (anejoP == null) { anejoP = vacio; }
 
 
@@ -1037,8 +1030,7 @@ namespace Garmebex
                 // schedules are written in the order of these blocks.
                 if (TipoAnejA)
                 {
-                    string[] anejA = new string[200];
-                    anejA = c.BinRecordLectorI(clienteid + AnejA, Servidor);
+                    string[] anejA = c.BinRecordLectorI(clienteid + AnejA, Servidor);
 
                     if (anejA == null) { anejA = vacio; }
                     x.WriteStartElement("ScheduleA");
@@ -1238,8 +1230,7 @@ namespace Garmebex
 
                 if (TipoAnejA1)
                 {
-                    string[] A1 = new string[115];
-                    A1 = c.BinRecordLectorI(clienteid + AnejA1, Servidor);
+                    string[] A1 = c.BinRecordLectorI(clienteid + AnejA1, Servidor);
 
                     // A missing A1 record writes no ScheduleA1 at all, unlike the schedules that
                     // fall back to empty values.
@@ -2052,8 +2043,7 @@ namespace Garmebex
                 if (TipoAnejCH)
                 {
 
-                    string[] anejoCH = new string[35];
-                    anejoCH = c.BinRecordLectorI(clienteid + AnejoCH, Servidor);
+                    string[] anejoCH = c.BinRecordLectorI(clienteid + AnejoCH, Servidor);
                     // A missing CH record skips the schedule entirely.
                     if (anejoCH != null)
                     {
@@ -2548,12 +2538,9 @@ namespace Garmebex
                 if (TipoAnejG)
                 {
 
-                    string[] anejoG = new string[36];
-                    string[] anejoGcb = new string[36];
-
-                    anejoG = c.BinRecordLectorI(clienteid + AnejoG, Servidor);
+                    string[] anejoG = c.BinRecordLectorI(clienteid + AnejoG, Servidor);
                     if (anejoG == null) { anejoG = vacio; }
-                    anejoGcb = c.BinRecordLectorI(clienteid + AnejoGcb, Servidor);
+                    string[] anejoGcb = c.BinRecordLectorI(clienteid + AnejoGcb, Servidor);
 
                     if (anejoGcb == null) { anejoGcb = vacio; }
 
@@ -3296,8 +3283,7 @@ namespace Garmebex
                 }
                 if (TipoAnejH)
                 {
-                    string[] anejoH = new string[56];
-                    anejoH = c.BinRecordLectorI(clienteid + AnejoH, Servidor);
+                    string[] anejoH = c.BinRecordLectorI(clienteid + AnejoH, Servidor);
                     // A missing H record skips the schedule entirely.
                     if (anejoH != null)
                     {
@@ -4357,7 +4343,6 @@ namespace Garmebex
                 {
                     string[] W2;
                     int W2n = 0;
-                    W2 = new String[300];
                     // A missing W2 record writes an empty W2 element.
                     W2 = c.BinRecordLectorI(clienteid + W2data, Servidor);
 

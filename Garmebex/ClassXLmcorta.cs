@@ -1512,9 +1512,7 @@ namespace Garmebex
                 int num30 = 0;
                 if (this.TipoW2)
                 {
-                    // The 300-slot array is replaced by the record read on the next line; if that
-                    // read returns null, the W2 element is written empty.
-                    registro = new string[300];
+                    // If the read returns null, the W2 element is written empty.
                     registro = this.c.BinRecordLectorI(clienteid + base.W2data, this.Servidor);
                     writer.WriteStartElement("W2");
                     if (registro != null)
