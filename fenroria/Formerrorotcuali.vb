@@ -14,7 +14,7 @@ Public Class Formerrorotcuali
 
     End Sub
 
-    Private Sub Formerrornot_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Formerrorotcuali_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 End Class
