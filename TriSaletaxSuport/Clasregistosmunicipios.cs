@@ -18,36 +18,36 @@ namespace TriSaletaxSuport
 
         }
 
-        private bool valbool;
+        private bool activado;
         /// <summary>
         /// When false, every form gets a large "VOID" stamped across it after the data has been
         /// drawn.
         /// </summary>
         public bool datasalidasyactivado
         {
-            get { return this.valbool; }
-            set { this.valbool = value; }
+            get { return this.activado; }
+            set { this.activado = value; }
         }
         
         
-        private String valboo;
+        private String pdfgenerado;
         /// <summary>
         /// Nothing in this class reads or writes this value.
         /// </summary>
         public String pdf_generado
         {
-            get { return this.valboo; }
-            set { this.valboo = value; }
+            get { return this.pdfgenerado; }
+            set { this.pdfgenerado = value; }
         }
 
-        private string servr="";
+        private string servidor="";
         public string Servidor
         {
-            get { return servr; }
-            set { servr = value; }
+            get { return servidor; }
+            set { servidor = value; }
         }
 
-        private string c3p0;
+        private string direcion_Generar_pdf;
         /// <summary>
         /// Used as a plain string prefix, so it must end with a path separator. Every method writes
         /// to the same "Rejistromunisipal.pdf" here, which means each call overwrites the previous
@@ -55,18 +55,18 @@ namespace TriSaletaxSuport
         /// </summary>
         public string Direcion_Generar_pdf
         {
-            get { return c3p0; }
-            set { c3p0 = value; }
+            get { return direcion_Generar_pdf; }
+            set { direcion_Generar_pdf = value; }
         }
-        private bool javadthehot;
+        private bool preview;
         /// <summary>
         /// When true, the PDF is opened in Reader for viewing. When false, the path is passed after
         /// "/p" so Reader prints it.
         /// </summary>
         public bool Previewwew
         {
-            get { return javadthehot; }
-            set { javadthehot = value; }
+            get { return preview; }
+            set { preview = value; }
         }
 
 

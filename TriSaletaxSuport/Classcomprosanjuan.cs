@@ -18,48 +18,48 @@ namespace TriSaletaxSuport
         automlib.Cautom c = new automlib.Cautom();
         automlib.Clasedata dt = new automlib.Clasedata();
 
-        bool valbool = false;
-        bool valboo2 = false;
-        bool va2 = false;
-        bool va55 = false;
-        string dat1 = "";
-        string servr = "";
-        string clien = "";
+        bool activado = false;
+        bool corporativa = false;
+        bool planillaindividuo = false;
+        bool preimpreso = false;
+        string archivoaguardar = "";
+        string servidor = "";
+        string clientid = "";
 
         public bool datasalidasyactivado
         {
-            get { return valbool; }
-            set { valbool = value; }
+            get { return activado; }
+            set { activado = value; }
         }
         public bool corporativaSY_sosiedadfalse
         {
-            get { return valboo2; }
-            set { valboo2 = value; }
+            get { return corporativa; }
+            set { corporativa = value; }
         }
         public string nombrearchivoaguardar
         {
-            get { return dat1; }
-            set { dat1 = value; }
+            get { return archivoaguardar; }
+            set { archivoaguardar = value; }
         }
         public string Servidor
         {
-            get { return servr; }
-            set { servr = value; }
+            get { return servidor; }
+            set { servidor = value; }
         }
         public string clienteauasarse
         {
-            get { return clien; }
-            set { clien = value; }
+            get { return clientid; }
+            set { clientid = value; }
         }
         public bool Planillaindividuo
         {
-            get { return va2; }
-            set { va2 = value; }
+            get { return planillaindividuo; }
+            set { planillaindividuo = value; }
         }
         public bool Preimpreso
         {
-            get { return va55; }
-            set { va55 = value; }
+            get { return preimpreso; }
+            set { preimpreso = value; }
         }
         /// <summary>
         /// All text is drawn with DirectionVertical, so x picks the column and y the position along

@@ -19,10 +19,10 @@ namespace TriSaletaxSuport
     public class ClasxtrasVenta
     {
   
-        bool valbool;
-        String c3p0;
-        String servr = "";
-        String valboo;
+        bool activado;
+        String direcion_Generar_pdf;
+        String servidor = "";
+        String pdfgenerado;
         Clasedata dt = new Clasedata();
         public ClasxtrasVenta()
         {
@@ -33,8 +33,8 @@ namespace TriSaletaxSuport
         /// </summary>
         public bool datasalidasyactivado
         {
-            get { return valbool; }
-            set { this.valbool = value; }
+            get { return activado; }
+            set { this.activado = value; }
         }
         /// <summary>
         /// Path of the file the most recent call set out to write. It is assigned before writing,
@@ -42,8 +42,8 @@ namespace TriSaletaxSuport
         /// </summary>
         public string pdf_generado
         {
-            get { return valboo; }
-            set { this.valboo = value; }
+            get { return pdfgenerado; }
+            set { this.pdfgenerado = value; }
         }
 
         /// <summary>
@@ -53,13 +53,13 @@ namespace TriSaletaxSuport
         /// </summary>
         public String Direcion_Generar_pdf
         {
-            get { return c3p0; }
-            set { this.c3p0 = value;  }
+            get { return direcion_Generar_pdf; }
+            set { this.direcion_Generar_pdf = value;  }
         }
         public String Servidor
         {
-            get { return servr; }
-            set { this.servr = value; }
+            get { return servidor; }
+            set { this.servidor = value; }
         }
         /// <summary>
         /// Fills the Carolina form from datas. Indexes 0–15 are amounts, 18 is the first text line,

@@ -14,59 +14,59 @@ namespace TriSaletaxSuport
 	/// </summary>
 	public class Form1Venta : System.Windows.Forms.Form
 	{
-		private bool valbool =false;
+		private bool activado =false;
 		Cautom c = new Cautom();
 		Clasedata dt = new Clasedata();
-		string valorr1 = "";
+		string primarykey = "";
 		public string Primarykey
 		{
 			get
 			{
-				return valorr1;
+				return primarykey;
 			}
 			set
 			{
-				valorr1 = value;
+				primarykey = value;
 			}
 		}
 		bool autocalcular = true;		
 
-		string clien = "";
+		string clientid = "";
 		public string Clientid
 		{
 			get
 			{
-				return clien;
+				return clientid;
 			}
 			set
 			{
-				clien = value;
+				clientid = value;
 			}
 		}
 		
 
-		string valorr5 = "";
+		string sspatron = "";
 		public string SSpatron
 		{
 			get
 			{
-				return valorr5;
+				return sspatron;
 			}
 			set
 			{
-				valorr5 = value;
+				sspatron = value;
 			}
 		}
-		string valorr4 = "";
+		string nombrecomp = "";
 		public string Nombrecomp
 		{
 			get
 			{
-				return valorr4;
+				return nombrecomp;
 			}
 			set
 			{
-				valorr4 = value;
+				nombrecomp = value;
 			}
 		}
 		/// <summary>
@@ -75,8 +75,8 @@ namespace TriSaletaxSuport
 		string[] heding = new string[100];
 		public bool datasalidasyactivado 
 		{
-			get {return valbool;}
-			set {valbool = value;}
+			get {return activado;}
+			set {activado = value;}
 		}
 		public string[] Heading
 		{
@@ -101,16 +101,16 @@ namespace TriSaletaxSuport
 				tipoplanilla = value;
 			}
 		}
-		string servr = "";
+		string servidor = "";
 		public string Servidor
 		{
 			get
 			{
-				return servr;
+				return servidor;
 			}
 			set
 			{
-				servr = value;
+				servidor = value;
 			}
 		}
 		/// <summary>

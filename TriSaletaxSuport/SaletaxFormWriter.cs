@@ -18,10 +18,10 @@ namespace TriSaletaxSuport
     {
       automlib.Clasedata dt = new  automlib.Clasedata();
    
-      private bool valbool;
-      private string valboo;
-      private string c3p0;
-      private string servr = "";
+      private bool activado;
+      private string pdfgenerado;
+      private string direcion_Generar_pdf;
+      private string servidor = "";
 
       automlib.Cautom c= new automlib.Cautom();
 
@@ -37,11 +37,11 @@ namespace TriSaletaxSuport
         {
              get
              {
-                 return valbool;
+                 return activado;
              }
              set
              {
-                 valbool = value;
+                 activado = value;
              }
       
       }
@@ -54,11 +54,11 @@ namespace TriSaletaxSuport
         {
             get
             {
-                return valboo;
+                return pdfgenerado;
             }
             set
             {
-                valboo = value;
+                pdfgenerado = value;
             }
         }
 
@@ -70,11 +70,11 @@ namespace TriSaletaxSuport
         {
             get
             {
-                return c3p0;
+                return direcion_Generar_pdf;
             }
             set
             {
-                c3p0 = value;
+                direcion_Generar_pdf = value;
             }
         }
 
@@ -82,11 +82,11 @@ namespace TriSaletaxSuport
         {
             get
             {
-                return servr;
+                return servidor;
             }
             set
             {
-                servr = value;
+                servidor = value;
             }
         }
     
