@@ -149,15 +149,15 @@ namespace TriSaletaxSuport
                 tempoy = tempoy - 125;
                 conten.BeginText();
 
-                conten.Esenatextoalineado(0, datas[1], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[1], tempowix, tempoy, 0f);
 
                 tempoy = tempoy - (altotxx * 2.1f);
-                conten.Esenatextoalineado(0, datas[35], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[35], tempowix, tempoy, 0f);
                 // The assignment inside the argument moves tempowix for good (+150). The next
                 // line's +150 is only for that one call, so datas[34] lands 300 points right of
                 // the line start.
-                conten.Esenatextoalineado(0, datas[33], tempowix = tempowix +150, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[34], tempowix + 150, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[33], tempowix = tempowix +150, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[34], tempowix + 150, tempoy, 0f);
 
 
 
@@ -174,17 +174,17 @@ namespace TriSaletaxSuport
                 // mitotaty is reused here as the spacing between character boxes. It no longer
                 // holds the page width.
                 mitotaty = 15.42f;
-                conten.Esenatextoalineado(0, datas[2], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[2], tempowix, tempoy, 0f);
                 // Each in-argument assignment steps one box to the right. After datas[10],
                 // tempowix has moved 8 * 15.42 = 123.36 points from where datas[2] was drawn.
-                conten.Esenatextoalineado(0, datas[3], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[4], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[5], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[6], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[7], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[8], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[9], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[10], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[3], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[4], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[5], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[6], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[7], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[8], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[9], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[10], tempowix = tempowix + mitotaty, tempoy, 0f);
                 
 
 
@@ -194,17 +194,17 @@ namespace TriSaletaxSuport
                 // 6 * 15.42 = 92.52 points further right of the last box.
                 tempowix = tempowix + (mitotaty * 6);
 
-                conten.Esenatextoalineado(0, datas[21], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[22], tempowix = tempowix + (mitotaty*1.2f), tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[23], tempowix = tempowix + (mitotaty*1.5f), tempoy, 0f);
+                conten.ShowTextAligned(0, datas[21], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[22], tempowix = tempowix + (mitotaty*1.2f), tempoy, 0f);
+                conten.ShowTextAligned(0, datas[23], tempowix = tempowix + (mitotaty*1.5f), tempoy, 0f);
              
                 // Steps back 2.7 boxes, which is the total advance of the two steps above (1.2 +
                 // 1.5). datas[24..26] therefore line up under datas[21..23].
                 tempowix = tempowix - (mitotaty * 2.7f);
                 tempoy=tempoy - (altotxx * 1.6f);
-                conten.Esenatextoalineado(0, datas[24], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[25], tempowix = tempowix + (mitotaty * 1.2f), tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[26], tempowix = tempowix + (mitotaty * 1.5f), tempoy, 0f);
+                conten.ShowTextAligned(0, datas[24], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[25], tempowix = tempowix + (mitotaty * 1.2f), tempoy, 0f);
+                conten.ShowTextAligned(0, datas[26], tempowix = tempowix + (mitotaty * 1.5f), tempoy, 0f);
 
 
 
@@ -217,12 +217,12 @@ namespace TriSaletaxSuport
 
                 // datas[11..15] are written twice: once here, and again 220.9 points to the right
                 // starting at line 180. Both blocks must stay in step if the indexes change.
-                conten.Esenatextoalineado(0,datas[11], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[11], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 2);
-                conten.Esenatextoalineado(0,datas[12], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[12], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 2);
-                conten.Esenatextoalineado(0,datas[13], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[14], tempowix + 150, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[13], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[14], tempowix + 150, tempoy, 0f);
                 // This +4 is carried into every later x position, not only the next field.
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * 2);
@@ -232,12 +232,12 @@ namespace TriSaletaxSuport
                 // the first branch and draws nothing visible.
                 if (datas[15].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0,datas[15], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[15], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[15].Length > 5)
                 {
-                    conten.Esenatextoalineado(0,datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0,datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
                 // Goes back up 6 lines, the total of the three 2-line steps above, so the second
@@ -245,22 +245,22 @@ namespace TriSaletaxSuport
                 tempoy = tempoy + (altotxx * 6);
                 tempowix = tempowix + 220.9f;
 
-                conten.Esenatextoalineado(0,datas[11], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[11], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 2);
-                conten.Esenatextoalineado(0,datas[12], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[12], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 2);
-                conten.Esenatextoalineado(0,datas[13], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[14], tempowix + 170, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[13], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[14], tempowix + 170, tempoy, 0f);
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * 2);
                 if (datas[15].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0,datas[15], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[15], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[15].Length > 5)
                 {
-                    conten.Esenatextoalineado(0,datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0,datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
 
@@ -268,47 +268,47 @@ namespace TriSaletaxSuport
                 // after the two +4 shifts (net +38 from the left column).
                 tempowix = tempowix - 250.9f;
                 tempoy = tempoy - (altotxx * 4f);
-                conten.Esenatextoalineado(0,datas[29], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[30], tempowix +40, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[31], tempowix +100, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[29], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[30], tempowix +40, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[31], tempowix +100, tempoy, 0f);
                
                 // Checkbox flags count as set only when the value is exactly "1". Any other value,
                 // including "true" or " 1", leaves the box blank.
                 if(datackeke[1]=="1"){
                 // The +9 raises the "X" so it sits inside the box rather than on the text baseline
                 // of this row.
-                conten.Esenatextoalineado(0,"X", tempowix +397, tempoy+9, 0f);
+                conten.ShowTextAligned(0,"X", tempowix +397, tempoy+9, 0f);
                 }
                 if (datackeke[2] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix + 435, tempoy + 9, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix + 435, tempoy + 9, 0f);
                 }
               
               
                 tempoy = tempoy - (altotxx * 3.1f);
-                conten.Esenatextoalineado(0,datas[27], tempowix + 210, tempoy + 9, 0f);
-                conten.Esenatextoalineado(0,datas[54], tempowix, tempoy+2, 0f);
+                conten.ShowTextAligned(0,datas[27], tempowix + 210, tempoy + 9, 0f);
+                conten.ShowTextAligned(0,datas[54], tempowix, tempoy+2, 0f);
 
                 tempoy = tempoy - (altotxx * 1.7f);
                 // textoncis is passed through libertad.quitaletras before drawing. It is the only
                 // free-text argument handled this way in this method.
-                conten.Esenatextoalineado(0,libertad.quitaletras(textoncis), tempowix + 210, tempoy + 9, 0f);
+                conten.ShowTextAligned(0,libertad.quitaletras(textoncis), tempowix + 210, tempoy + 9, 0f);
                 tempoy = tempoy - (altotxx * 4.2f);
 
-                conten.Esenatextoalineado(0,datas[59], tempowix, tempoy + 2, 0f);
-                conten.Esenatextoalineado(0,datas[60], tempowix + 205, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[59], tempowix, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[60], tempowix + 205, tempoy + 2, 0f);
                 tempoy = tempoy - (altotxx * 1.2f);
-                conten.Esenatextoalineado(0,datas[61], tempowix, tempoy + 2, 0f);
-                conten.Esenatextoalineado(0,datas[62], tempowix + 205, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[61], tempowix, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[62], tempowix + 205, tempoy + 2, 0f);
                 tempoy = tempoy - (altotxx * 1.2f);
-                conten.Esenatextoalineado(0,datas[63], tempowix, tempoy + 2, 0f);
-                conten.Esenatextoalineado(0,datas[64], tempowix + 205, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[63], tempowix, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[64], tempowix + 205, tempoy + 2, 0f);
                 tempoy = tempoy - (altotxx * 1f);
-                conten.Esenatextoalineado(0,datas[65], tempowix, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[65], tempowix, tempoy + 2, 0f);
                
-                conten.Esenatextoalineado(0,datas[66], tempowix + 205, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[66], tempowix + 205, tempoy + 2, 0f);
                 tempoy = tempoy - (altotxx * 2.5f);
-                conten.Esenatextoalineado(0,datas[67], tempowix + 320, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[67], tempowix + 320, tempoy + 2, 0f);
 
 
 
@@ -319,47 +319,47 @@ namespace TriSaletaxSuport
                 // follows 50 points after the last one.
                 if (datackeke[13] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + 100;
                 if (datackeke[14] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + 100;
                 if (datackeke[15] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + 75;
                 if (datackeke[16] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + 50;
-                conten.Esenatextoalineado(0,comboboxes[2], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,comboboxes[2], tempowix, tempoy, 0f);
 
                 tempoy = tempoy - (altotxx * 1.8f);
                 // Shifts back 270 points for datas[68]. The next call adds the 270 back, so the
                 // combined value is drawn at the combobox column.
-                conten.Esenatextoalineado(0,datas[68], tempowix = tempowix-270, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[68], tempowix = tempowix-270, tempoy + 2, 0f);
                 string seguimientoda = "";
                 seguimientoda = comboboxes[3];
                 // Joined as "first/second", so "A" and "B" print as "A/B". An empty part still
                 // leaves the slash.
                 seguimientoda = seguimientoda + "/" + comboboxes[4];
-                conten.Esenatextoalineado(0,seguimientoda, tempowix = tempowix + 270, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,seguimientoda, tempowix = tempowix + 270, tempoy + 2, 0f);
                 tempoy = tempoy - (altotxx * 2.2f);
                 tempowix = tempowix-150;
 
                 if (datackeke[17] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + 75;
                 if (datackeke[18] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
 
 
@@ -368,7 +368,7 @@ namespace TriSaletaxSuport
 
                 // postarny - postarny + 2 is always 2, so the company name sits 2 points above the
                 // bottom edge. x is the full page width, so it is anchored at the right edge.
-                conten.Esenatextoalineado(2, libertad.Company, graafangel, postarny - postarny+2, 0f);
+                conten.ShowTextAligned(2, libertad.Company, graafangel, postarny - postarny+2, 0f);
                 // EndText closes the data text block before the font size changes. The watermark
                 // is drawn in a separate block afterwards so that it lies on top of the form data.
                 conten.EndText();
@@ -381,7 +381,7 @@ namespace TriSaletaxSuport
                     conten.SetFontAndSize(fonte, 170);
                     conten.BeginText();
 
-                    conten.Esenatextoalineado(2, "VOID", graafangel - 20, postarny - 352, 0f);
+                    conten.ShowTextAligned(2, "VOID", graafangel - 20, postarny - 352, 0f);
 
                     conten.EndText();
                 }
@@ -495,20 +495,20 @@ namespace TriSaletaxSuport
                 tempowix = tempowix - 550;
                 tempoy = tempoy - 145;
                 conten.BeginText();
-                conten.Esenatextoalineado(0,datas[01], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[01], tempowix, tempoy, 0f);
 
 
 
                 tempoy = tempoy - (altotxx * 2.9f);
 
-                conten.Esenatextoalineado(0,datas[11], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[11], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 1);
 
-                conten.Esenatextoalineado(0,datas[12], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[12], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 1f);
 
-                conten.Esenatextoalineado(0,datas[13], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[14], tempowix + 150, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[13], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[14], tempowix + 150, tempoy, 0f);
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * 1);
                 // Here an empty datas[15] skips drawing in the first block. The second block below
@@ -518,12 +518,12 @@ namespace TriSaletaxSuport
 
                     if (datas[15].Length <= 5)
                     {
-                        conten.Esenatextoalineado(0,datas[15], tempowix + 50, tempoy, 0f);
+                        conten.ShowTextAligned(0,datas[15], tempowix + 50, tempoy, 0f);
                     }
                     if (datas[15].Length > 5)
                     {
-                        conten.Esenatextoalineado(0,datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
-                        conten.Esenatextoalineado(0,datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                        conten.ShowTextAligned(0,datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
+                        conten.ShowTextAligned(0,datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
                     }
                 }
 
@@ -533,28 +533,28 @@ namespace TriSaletaxSuport
                 // spacing.
                 tempoy = tempoy - (altotxx * 2);
 
-                conten.Esenatextoalineado(0,datas[11], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[11], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .8f);
-                conten.Esenatextoalineado(0,datas[12], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[12], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .8f);
-                conten.Esenatextoalineado(0,datas[13], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[14], tempowix + 170, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[13], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[14], tempowix + 170, tempoy, 0f);
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * .8f);
                 if (datas[15].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0,datas[15], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[15], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[15].Length > 5)
                 {
-                    conten.Esenatextoalineado(0,datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0,datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
 
                 tempoy = tempoy - (altotxx * 2);
 
-                conten.Esenatextoalineado(0,datas[28], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[28], tempowix, tempoy, 0f);
                 // Climbs back up 11 lines to reach the box row, which sits above the address
                 // blocks on this form.
                 tempoy = tempoy + (altotxx * 11);
@@ -562,28 +562,28 @@ namespace TriSaletaxSuport
                 // A box pitch of 14 points. Eight steps put datas[10] 112 points right of
                 // datas[2].
                 mitotaty = 14;
-                conten.Esenatextoalineado(0,datas[2], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[3], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[4], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[5], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[6], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[7], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[8], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[9], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[10], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[2], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[3], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[4], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[5], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[6], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[7], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[8], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[9], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[10], tempowix = tempowix + mitotaty, tempoy, 0f);
 
 
                 tempoy = tempoy - (altotxx * 1.9f);
                 // Steps back 4 boxes (56 points) from the last box for the datas[21..23] group.
                 tempowix = tempowix - (mitotaty * 4);
 
-                conten.Esenatextoalineado(0,datas[21], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[22], tempowix = tempowix + (mitotaty * 1.2f), tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[23], tempowix = tempowix + (mitotaty * 1.5f), tempoy, 0f);
+                conten.ShowTextAligned(0,datas[21], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[22], tempowix = tempowix + (mitotaty * 1.2f), tempoy, 0f);
+                conten.ShowTextAligned(0,datas[23], tempowix = tempowix + (mitotaty * 1.5f), tempoy, 0f);
 
                 tempowix = tempowix - (mitotaty * 3);
                 tempoy = tempoy - (altotxx * 3f);
-                conten.Esenatextoalineado(0,datas[27], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[27], tempowix, tempoy, 0f);
 
 
                 tempowix = tempowix - (mitotaty * 2.2f);
@@ -594,22 +594,22 @@ namespace TriSaletaxSuport
                 // other length draws nothing.
                 if (datas[29].Length == 1)
                 {
-                    conten.Esenatextoalineado(2, datas[29], tempowix + 5, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[29], tempowix + 5, tempoy, 0f);
                 }
                 if (datas[29].Length == 2)
                 {
-                    conten.Esenatextoalineado(2, datas[29].Insert(1, "  "), tempowix + 3, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[29].Insert(1, "  "), tempowix + 3, tempoy, 0f);
                 }
 
 
                 tempowix = tempowix + 52;
                 if (datas[30].Length == 1)
                 {
-                    conten.Esenatextoalineado(2, datas[30], tempowix + 5, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[30], tempowix + 5, tempoy, 0f);
                 }
                 if (datas[30].Length == 2)
                 {
-                    conten.Esenatextoalineado(2, datas[30].Insert(1, "  "), tempowix + 3, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[30].Insert(1, "  "), tempowix + 3, tempoy, 0f);
                 }
                 tempowix = tempowix + 30;
                 // Only the last two characters of datas[31] are drawn, one per box 12 points
@@ -621,13 +621,13 @@ namespace TriSaletaxSuport
 
                 if (sosaseguin.Length > 1)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                         sosaseguin.Substring(sosaseguin.Length - (2), 1), tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + alturi;
                 if (sosaseguin.Length != 0)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                    sosaseguin.Substring(sosaseguin.Length - 1, 1), tempowix, tempoy, 0f);
                 }
 
@@ -643,30 +643,30 @@ namespace TriSaletaxSuport
 
                 if (datackeke[3]=="1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 if (datackeke[4]=="1")
                 {
 
-                    conten.Esenatextoalineado(0,"X", tempowix + 204, tempoy + 2, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix + 204, tempoy + 2, 0f);
                 }
                 if (datackeke[5]=="1")
                 {
 
-                    conten.Esenatextoalineado(0,"X", tempowix + 352, tempoy + 3, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix + 352, tempoy + 3, 0f);
                 }
                 tempoy = tempoy - (altotxx * 1.5f);
                 if (datackeke[6]=="1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
 
                 }
                 if (datackeke[7]=="1")
                 {
 
-                    conten.Esenatextoalineado(0,"X", tempowix + 204, tempoy + 2, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix + 204, tempoy + 2, 0f);
                 }
-                conten.Esenatextoalineado(0,datas[32], tempowix + 280, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[32], tempowix + 280, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 6.1f);
 
                 // Remembers the row of datas[33] so the right-hand column can start from it after
@@ -674,25 +674,25 @@ namespace TriSaletaxSuport
                 float tempo2 = tempoy;
 
 
-                conten.Esenatextoalineado(0,datas[33], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[33], tempowix, tempoy, 0f);
 
                 tempoy = tempoy - (altotxx * 2.4f);
-                conten.Esenatextoalineado(0,datas[45], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[45], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .9f);
-                conten.Esenatextoalineado(0,datas[46], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[46], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .9f);
-                conten.Esenatextoalineado(0,datas[47], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[48], tempowix + 150, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[47], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[48], tempowix + 150, tempoy, 0f);
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * .9f);
                 if (datas[49].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0,datas[49], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[49], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[49].Length > 5)
                 {
-                    conten.Esenatextoalineado(0,datas[49].Remove(5, datas[49].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0,datas[49].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[49].Remove(5, datas[49].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[49].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
 
@@ -707,26 +707,26 @@ namespace TriSaletaxSuport
 
 
                 tempowix = tempowix + 336;
-                conten.Esenatextoalineado(0,datas[36], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[36], tempowix, tempoy, 0f);
                 // Digit boxes are spaced 1.1 lines (13.31 points). The wider 1.8-line steps skip
                 // the separators between digit groups.
                 tempowix = tempowix + (altotxx * 1.1f);
 
-                conten.Esenatextoalineado(0,datas[37], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[37], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0,datas[38], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[38], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.8f);
-                conten.Esenatextoalineado(0,datas[39], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[39], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0,datas[40], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[40], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.8f);
-                conten.Esenatextoalineado(0,datas[41], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[41], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0,datas[42], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[42], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0,datas[43], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[43], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0,datas[44], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[44], tempowix, tempoy, 0f);
 
                 // Moves back 11 lines' worth (133.1 points) of horizontal travel to the left edge
                 // of the right column.
@@ -734,9 +734,9 @@ namespace TriSaletaxSuport
                 tempoy = tempoy - (altotxx * 2);
 
                 // The three parts are joined with "--" into one string.
-                conten.Esenatextoalineado(0,datas[50] + "--" + datas[51] + "--" + datas[52], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[50] + "--" + datas[51] + "--" + datas[52], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 2.7f);
-                conten.Esenatextoalineado(0,datas[53], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[53], tempowix, tempoy, 0f);
 
 
 
@@ -750,36 +750,36 @@ namespace TriSaletaxSuport
 
 
 
-                conten.Esenatextoalineado(0,datas[54], tempowix, tempoy + 2, 0f);
-                conten.Esenatextoalineado(0,datas[55], tempowix + (290), tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[54], tempowix, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[55], tempowix + (290), tempoy + 2, 0f);
                 tempowix = tempowix + 3;
                 tempoy = tempoy - (altotxx * 2.8f);
 
 
                 if (datackeke[8] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 tempoy = tempoy - (altotxx * 1);
 
                 if (datackeke[9] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 tempoy = tempoy - (altotxx * .91f);
 
                 if (datackeke[10] == "1")
                 {
 
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
 
                 }
                 tempoy = tempoy - (altotxx * .91f);
                 if (datackeke[11] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
-                conten.Esenatextoalineado(0,datas[56], tempowix + (150), tempoy - 5, 0f);
+                conten.ShowTextAligned(0,datas[56], tempowix + (150), tempoy - 5, 0f);
 
 
                 // Moves back up 3 lines so the datackeke[12] box sits beside the earlier checkbox
@@ -788,14 +788,14 @@ namespace TriSaletaxSuport
                 if (datackeke[12] == "1")
                 {
 
-                    conten.Esenatextoalineado(0,"X", tempowix + (250), tempoy - 2, 0f);
-                    conten.Esenatextoalineado(0,datas[57], tempowix + (260), tempoy - 25, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix + (250), tempoy - 2, 0f);
+                    conten.ShowTextAligned(0,datas[57], tempowix + (260), tempoy - 25, 0f);
                 }
                 tempoy = tempoy - (altotxx * 6.1f);
-                conten.Esenatextoalineado(0,datas[58], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[58], tempowix, tempoy, 0f);
 
                 // Drawn at y = 2, anchored at the right edge, as in the other forms.
-                conten.Esenatextoalineado(2, libertad.Company, graafangel, postarny - postarny + 2, 0f);
+                conten.ShowTextAligned(2, libertad.Company, graafangel, postarny - postarny + 2, 0f);
                 conten.EndText();
 
                 if (!datasalidasyactivado)
@@ -803,7 +803,7 @@ namespace TriSaletaxSuport
                     conten.SetFontAndSize(fonte, 170);
                     conten.BeginText();
 
-                    conten.Esenatextoalineado(2, "VOID", graafangel - 20, postarny - 352, 0f);
+                    conten.ShowTextAligned(2, "VOID", graafangel - 20, postarny - 352, 0f);
 
                     conten.EndText();
                 }
@@ -908,82 +908,82 @@ namespace TriSaletaxSuport
                 tempowix = tempowix - 550;
                 tempoy = tempoy - 145;
                 conten.BeginText();
-                conten.Esenatextoalineado(0, datas[01], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[01], tempowix, tempoy, 0f);
 
 
 
                 tempoy = tempoy - (altotxx * 2.9f);
 
-                conten.Esenatextoalineado(0, datas[11], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[11], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 1);
 
-                conten.Esenatextoalineado(0, datas[12], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[12], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 1f);
 
-                conten.Esenatextoalineado(0, datas[13], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[14], tempowix + 150, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[13], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[14], tempowix + 150, tempoy, 0f);
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * 1);
                 if (datas[15].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0, datas[15], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[15].Length > 5)
                 {
-                    conten.Esenatextoalineado(0, datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0, datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
 
 
                 tempoy = tempoy - (altotxx * 2);
 
-                conten.Esenatextoalineado(0, datas[11], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[11], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .8f);
-                conten.Esenatextoalineado(0, datas[12], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[12], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .8f);
-                conten.Esenatextoalineado(0, datas[13], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[14], tempowix + 170, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[13], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[14], tempowix + 170, tempoy, 0f);
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * .8f);
                 if (datas[15].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0, datas[15], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[15].Length > 5)
                 {
-                    conten.Esenatextoalineado(0, datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0, datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
 
                 tempoy = tempoy - (altotxx * 2);
 
-                conten.Esenatextoalineado(0, datas[28], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[28], tempowix, tempoy, 0f);
                 tempoy = tempoy + (altotxx * 11);
                 tempowix = tempowix + 225;
                 mitotaty = 14;
-                conten.Esenatextoalineado(0, datas[2], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[3], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[4], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[5], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[6], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[7], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[8], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[9], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[10], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[2], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[3], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[4], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[5], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[6], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[7], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[8], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[9], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[10], tempowix = tempowix + mitotaty, tempoy, 0f);
 
 
                 tempoy = tempoy - (altotxx * 1.9f);
                 tempowix = tempowix - (mitotaty * 4);
 
-                conten.Esenatextoalineado(0, datas[21], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[22], tempowix = tempowix + (mitotaty * 1.2f), tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[23], tempowix = tempowix + (mitotaty * 1.5f), tempoy, 0f);
+                conten.ShowTextAligned(0, datas[21], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[22], tempowix = tempowix + (mitotaty * 1.2f), tempoy, 0f);
+                conten.ShowTextAligned(0, datas[23], tempowix = tempowix + (mitotaty * 1.5f), tempoy, 0f);
 
                 tempowix = tempowix - (mitotaty * 3);
                 tempoy = tempoy - (altotxx * 3f);
-                conten.Esenatextoalineado(0, datas[27], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[27], tempowix, tempoy, 0f);
 
 
                 tempowix = tempowix - (mitotaty * 2.2f);
@@ -991,22 +991,22 @@ namespace TriSaletaxSuport
 
                 if (datas[29].Length == 1)
                 {
-                    conten.Esenatextoalineado(2, datas[29], tempowix + 5, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[29], tempowix + 5, tempoy, 0f);
                 }
                 if (datas[29].Length == 2)
                 {
-                    conten.Esenatextoalineado(2, datas[29].Insert(1, "  "), tempowix + 3, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[29].Insert(1, "  "), tempowix + 3, tempoy, 0f);
                 }
 
 
                 tempowix = tempowix + 52;
                 if (datas[30].Length == 1)
                 {
-                    conten.Esenatextoalineado(2, datas[30], tempowix + 5, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[30], tempowix + 5, tempoy, 0f);
                 }
                 if (datas[30].Length == 2)
                 {
-                    conten.Esenatextoalineado(2, datas[30].Insert(1, "  "), tempowix + 3, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[30].Insert(1, "  "), tempowix + 3, tempoy, 0f);
                 }
                 tempowix = tempowix + 30;
                 String sosaseguin = datas[31];
@@ -1015,13 +1015,13 @@ namespace TriSaletaxSuport
 
                 if (sosaseguin.Length > 1)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                         sosaseguin.Substring(sosaseguin.Length - (2), 1), tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + alturi;
                 if (sosaseguin.Length != 0)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                    sosaseguin.Substring(sosaseguin.Length - 1, 1), tempowix, tempoy, 0f);
                 }
 
@@ -1035,54 +1035,54 @@ namespace TriSaletaxSuport
 
                 if (datackeke[3] == "1")
                 {
-                    conten.Esenatextoalineado(0, "X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix, tempoy, 0f);
                 }
                 if (datackeke[4] == "1")
                 {
 
-                    conten.Esenatextoalineado(0, "X", tempowix + 204, tempoy + 2, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix + 204, tempoy + 2, 0f);
                 }
                 if (datackeke[5] == "1")
                 {
 
-                    conten.Esenatextoalineado(0, "X", tempowix + 352, tempoy + 3, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix + 352, tempoy + 3, 0f);
                 }
                 tempoy = tempoy - (altotxx * 1.5f);
                 if (datackeke[6] == "1")
                 {
-                    conten.Esenatextoalineado(0, "X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix, tempoy, 0f);
 
                 }
                 if (datackeke[7] == "1")
                 {
 
-                    conten.Esenatextoalineado(0, "X", tempowix + 204, tempoy + 2, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix + 204, tempoy + 2, 0f);
                 }
-                conten.Esenatextoalineado(0, datas[32], tempowix + 280, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[32], tempowix + 280, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 6.1f);
 
                 float tempo2 = tempoy;
 
 
-                conten.Esenatextoalineado(0, datas[33], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[33], tempowix, tempoy, 0f);
 
                 tempoy = tempoy - (altotxx * 2.4f);
-                conten.Esenatextoalineado(0, datas[45], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[45], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .9f);
-                conten.Esenatextoalineado(0, datas[46], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[46], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .9f);
-                conten.Esenatextoalineado(0, datas[47], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[48], tempowix + 150, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[47], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[48], tempowix + 150, tempoy, 0f);
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * .9f);
                 if (datas[49].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0, datas[49], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[49], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[49].Length > 5)
                 {
-                    conten.Esenatextoalineado(0, datas[49].Remove(5, datas[49].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0, datas[49].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[49].Remove(5, datas[49].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[49].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
 
@@ -1098,33 +1098,33 @@ namespace TriSaletaxSuport
                 tempoy = tempoy + 2;
 
                 tempowix = tempowix + 336;
-                conten.Esenatextoalineado(0, datas[36], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[36], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
 
-                conten.Esenatextoalineado(0, datas[37], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[37], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0, datas[38], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[38], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.8f);
-                conten.Esenatextoalineado(0, datas[39], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[39], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0, datas[40], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[40], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.8f);
-                conten.Esenatextoalineado(0, datas[41], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[41], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0, datas[42], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[42], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0, datas[43], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[43], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.1f);
-                conten.Esenatextoalineado(0, datas[44], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[44], tempowix, tempoy, 0f);
 
                 tempoy = tempoy - 2;
 
                 tempowix = tempowix - (altotxx * 11);
                 tempoy = tempoy - (altotxx * 2);
 
-                conten.Esenatextoalineado(0, datas[50] + "--" + datas[51] + "--" + datas[52], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[50] + "--" + datas[51] + "--" + datas[52], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * 2.7f);
-                conten.Esenatextoalineado(0, datas[53], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[53], tempowix, tempoy, 0f);
 
 
 
@@ -1137,49 +1137,49 @@ namespace TriSaletaxSuport
 
 
 
-                conten.Esenatextoalineado(0, datas[54], tempowix, tempoy + 2, 0f);
-                conten.Esenatextoalineado(0, datas[55], tempowix + (290), tempoy + 2, 0f);
+                conten.ShowTextAligned(0, datas[54], tempowix, tempoy + 2, 0f);
+                conten.ShowTextAligned(0, datas[55], tempowix + (290), tempoy + 2, 0f);
                 tempowix = tempowix + 3;
                 tempoy = tempoy - (altotxx * 2.8f);
 
 
                 if (datackeke[8] == "1")
                 {
-                    conten.Esenatextoalineado(0, "X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix, tempoy, 0f);
                 }
                 tempoy = tempoy - (altotxx * 1);
 
                 if (datackeke[9] == "1")
                 {
-                    conten.Esenatextoalineado(0, "X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix, tempoy, 0f);
                 }
                 tempoy = tempoy - (altotxx * .91f);
 
                 if (datackeke[10] == "1")
                 {
 
-                    conten.Esenatextoalineado(0, "X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix, tempoy, 0f);
 
                 }
                 tempoy = tempoy - (altotxx * .91f);
                 if (datackeke[11] == "1")
                 {
-                    conten.Esenatextoalineado(0, "X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix, tempoy, 0f);
                 }
-                conten.Esenatextoalineado(0, datas[56], tempowix + (150), tempoy - 5, 0f);
+                conten.ShowTextAligned(0, datas[56], tempowix + (150), tempoy - 5, 0f);
 
 
                 tempoy = tempoy + (altotxx * 3);
                 if (datackeke[12] == "1")
                 {
 
-                    conten.Esenatextoalineado(0, "X", tempowix + (250), tempoy - 2, 0f);
-                    conten.Esenatextoalineado(0, datas[57], tempowix + (260), tempoy - 25, 0f);
+                    conten.ShowTextAligned(0, "X", tempowix + (250), tempoy - 2, 0f);
+                    conten.ShowTextAligned(0, datas[57], tempowix + (260), tempoy - 25, 0f);
                 }
                 tempoy = tempoy - (altotxx * 6.1f);
-                conten.Esenatextoalineado(0, datas[58], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[58], tempowix, tempoy, 0f);
 
-                conten.Esenatextoalineado(2, libertad.Company, graafangel, postarny - postarny + 2, 0f);
+                conten.ShowTextAligned(2, libertad.Company, graafangel, postarny - postarny + 2, 0f);
                 conten.EndText();
 
                 if (!datasalidasyactivado)
@@ -1187,7 +1187,7 @@ namespace TriSaletaxSuport
                     conten.SetFontAndSize(fonte, 170);
                     conten.BeginText();
 
-                    conten.Esenatextoalineado(2, "VOID", graafangel - 20, postarny - 352, 0f);
+                    conten.ShowTextAligned(2, "VOID", graafangel - 20, postarny - 352, 0f);
 
                     conten.EndText();
                 }
@@ -1296,7 +1296,7 @@ namespace TriSaletaxSuport
                 tempowix = tempowix - 549;
                 tempoy = tempoy - 173;
                 conten.BeginText();
-                conten.Esenatextoalineado(0, datas[01], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[01], tempowix, tempoy, 0f);
 
 
 
@@ -1310,46 +1310,46 @@ namespace TriSaletaxSuport
 
 
 
-                conten.Esenatextoalineado(0, datas[11], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[11], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .6f);
 
-                conten.Esenatextoalineado(0, datas[12], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[12], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .6f);
 
-                conten.Esenatextoalineado(0, datas[13], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[14], tempowix + 150, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[13], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[14], tempowix + 150, tempoy, 0f);
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * .8f);
                 if (datas[15].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0, datas[15], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[15].Length > 5)
                 {
-                    conten.Esenatextoalineado(0, datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0, datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
 
 
                 tempoy = tempoy - (altotxx * 2.5f);
 
-                conten.Esenatextoalineado(0, datas[11], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[11], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .6f);
-                conten.Esenatextoalineado(0, datas[12], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[12], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .6f);
-                conten.Esenatextoalineado(0, datas[13], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[14], tempowix + 170, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[13], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[14], tempowix + 170, tempoy, 0f);
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * .6f);
                 if (datas[15].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0, datas[15], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[15].Length > 5)
                 {
-                    conten.Esenatextoalineado(0, datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0, datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15].Remove(5, datas[15].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0, datas[15].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
 
@@ -1361,7 +1361,7 @@ namespace TriSaletaxSuport
                 // datas[28] is drawn at 6 points, then the size returns to 9 for the following
                 // fields. The font size persists across calls until it is changed again.
                 conten.SetFontAndSize(fonte, 6);
-                conten.Esenatextoalineado(0, datas[28], tempowix-20, tempoy-15, 0f);
+                conten.ShowTextAligned(0, datas[28], tempowix-20, tempoy-15, 0f);
 
 
                 conten.SetFontAndSize(fonte, 9);
@@ -1370,29 +1370,29 @@ namespace TriSaletaxSuport
                 tempoy = tempoy + (altotxx * 11);
                 tempowix = tempowix + 228;
                 mitotaty = 13;
-                conten.Esenatextoalineado(0, datas[2], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[3], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[2], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[3], tempowix = tempowix + mitotaty, tempoy, 0f);
                 // The one box gap is 4 points wider (17 instead of 13). Every box after it shifts
                 // right by those 4 points.
-                conten.Esenatextoalineado(0, datas[4], tempowix = tempowix + (mitotaty+4), tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[5], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[6], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[7], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[8], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[9], tempowix = tempowix + mitotaty, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[10], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[4], tempowix = tempowix + (mitotaty+4), tempoy, 0f);
+                conten.ShowTextAligned(0, datas[5], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[6], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[7], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[8], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[9], tempowix = tempowix + mitotaty, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[10], tempowix = tempowix + mitotaty, tempoy, 0f);
 
 
                 tempoy = tempoy - (altotxx * 2.5f);
                 tempowix = tempowix - (mitotaty * 4);
 
-                conten.Esenatextoalineado(0, datas[21], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[22], tempowix = tempowix + (mitotaty * 1.2f), tempoy, 0f);
-                conten.Esenatextoalineado(0, datas[23], tempowix = tempowix + (mitotaty * 1.5f), tempoy, 0f);
+                conten.ShowTextAligned(0, datas[21], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[22], tempowix = tempowix + (mitotaty * 1.2f), tempoy, 0f);
+                conten.ShowTextAligned(0, datas[23], tempowix = tempowix + (mitotaty * 1.5f), tempoy, 0f);
 
                 tempowix = tempowix - (mitotaty * 3);
                 tempoy = tempoy - (altotxx * 2.2f);
-                conten.Esenatextoalineado(0, datas[27], tempowix - 35, tempoy, 0f);
+                conten.ShowTextAligned(0, datas[27], tempowix - 35, tempoy, 0f);
 
 
                 tempowix = tempowix - (mitotaty * 2.3f);
@@ -1400,22 +1400,22 @@ namespace TriSaletaxSuport
 
                 if (datas[29].Length == 1)
                 {
-                    conten.Esenatextoalineado(2, datas[29], tempowix + 5, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[29], tempowix + 5, tempoy, 0f);
                 }
                 if (datas[29].Length == 2)
                 {
-                    conten.Esenatextoalineado(2, datas[29].Insert(1, "  "), tempowix + 3, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[29].Insert(1, "  "), tempowix + 3, tempoy, 0f);
                 }
 
 
                 tempowix = tempowix + 40;
                 if (datas[30].Length == 1)
                 {
-                    conten.Esenatextoalineado(2, datas[30], tempowix + 5, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[30], tempowix + 5, tempoy, 0f);
                 }
                 if (datas[30].Length == 2)
                 {
-                    conten.Esenatextoalineado(2, datas[30].Insert(1, "  "), tempowix + 3, tempoy, 0f);
+                    conten.ShowTextAligned(2, datas[30].Insert(1, "  "), tempowix + 3, tempoy, 0f);
                 }
                 tempowix = tempowix + 20;
                 String sosaseguin = datas[31];
@@ -1431,25 +1431,25 @@ namespace TriSaletaxSuport
                 // blank: "57" fills only the last two.
                 if (sosaseguin.Length > 3)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                         sosaseguin.Substring(sosaseguin.Length - (4), 1), tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + alturi;
                 if (sosaseguin.Length > 2)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                    sosaseguin.Substring(sosaseguin.Length - (3), 1), tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + alturi;
                 if (sosaseguin.Length > 1)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                    sosaseguin.Substring(sosaseguin.Length - (2), 1), tempowix, tempoy, 0f);
                 }
                 tempowix = tempowix + alturi;
                 if (sosaseguin.Length != 0)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                    sosaseguin.Substring(sosaseguin.Length - 1, 1), tempowix, tempoy, 0f);
                 }
 
@@ -1472,25 +1472,25 @@ namespace TriSaletaxSuport
                 // for strings shorter than four characters.
                 if (texstoxx.Length > 3)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                         texstoxx.Substring(texstoxx.Length - (4), 1), tepoy2, tepoy22, 0f);
                 }
                 tepoy2 = tepoy2 + alturi;
                 if (texstoxx.Length > 2)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                    texstoxx.Substring(texstoxx.Length - (3), 1), tepoy2, tepoy22, 0f);
                 }
                 tepoy2 = tepoy2 + alturi;
                 if (texstoxx.Length > 1)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                    texstoxx.Substring(texstoxx.Length - (2), 1), tepoy2, tepoy22, 0f);
                 }
                 tepoy2 = tepoy2 + alturi;
                 if (texstoxx.Length != 0)
                 {
-                    conten.Esenatextoalineado(0,
+                    conten.ShowTextAligned(0,
                    texstoxx.Substring(texstoxx.Length - 1, 1), tepoy2, tepoy22, 0f);
                 }
 
@@ -1504,34 +1504,34 @@ namespace TriSaletaxSuport
                 // and 6 on the second row, 0.8 lines lower. The x offsets are 0, 206 and 381.
                 if (datackeke[3] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 if (datackeke[5] == "1")
                 {
 
-                    conten.Esenatextoalineado(0,"X", tempowix +206f, tempoy , 0f);
+                    conten.ShowTextAligned(0,"X", tempowix +206f, tempoy , 0f);
                 }
                 if (datackeke[7] == "1")
                 {
 
-                    conten.Esenatextoalineado(0,"X", tempowix + 381f, tempoy , 0f);
+                    conten.ShowTextAligned(0,"X", tempowix + 381f, tempoy , 0f);
                 }
                
 
 
 
 
-                conten.Esenatextoalineado(0,datas[32], tempowix + 400, tempoy-8, 0f);
+                conten.ShowTextAligned(0,datas[32], tempowix + 400, tempoy-8, 0f);
               
                 tempoy = tempoy - (altotxx * .8f);
                 if (datackeke[4] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 if (datackeke[6] == "1")
                 {
 
-                    conten.Esenatextoalineado(0,"X", tempowix + 206f, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix + 206f, tempoy, 0f);
                 }
 
 
@@ -1540,7 +1540,7 @@ namespace TriSaletaxSuport
 
                 float tempo2 = tempoy;
 
-                conten.Esenatextoalineado(0,datas[33], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[33], tempowix, tempoy, 0f);
 
 
                 // The second address block is drawn at 6 points with 0.6-line spacing. The size
@@ -1549,23 +1549,23 @@ namespace TriSaletaxSuport
 
 
                 tempoy = tempoy - (altotxx * 2.4f);
-                conten.Esenatextoalineado(0,datas[45], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[45], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .6f);
-                conten.Esenatextoalineado(0,datas[46], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[46], tempowix, tempoy, 0f);
                 tempoy = tempoy - (altotxx * .6f);
-                conten.Esenatextoalineado(0,datas[47], tempowix, tempoy, 0f);
-                conten.Esenatextoalineado(0,datas[48], tempowix + 150, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[47], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[48], tempowix + 150, tempoy, 0f);
                 
                 tempowix = tempowix + 4;
                 tempoy = tempoy - (altotxx * .5f);
                 if (datas[49].Length <= 5)
                 {
-                    conten.Esenatextoalineado(0,datas[49], tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[49], tempowix + 50, tempoy, 0f);
                 }
                 if (datas[49].Length > 5)
                 {
-                    conten.Esenatextoalineado(0,datas[49].Remove(5, datas[49].Length - 5), tempowix, tempoy, 0f);
-                    conten.Esenatextoalineado(0,datas[49].Remove(0, 5), tempowix + 50, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[49].Remove(5, datas[49].Length - 5), tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,datas[49].Remove(0, 5), tempowix + 50, tempoy, 0f);
                 }
 
                 conten.SetFontAndSize(fonte, 9);
@@ -1578,31 +1578,31 @@ namespace TriSaletaxSuport
                 tempoy = tempoy + 2;
 
                 tempowix = tempowix + 301;
-                conten.Esenatextoalineado(0,datas[36], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[36], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1f);
 
-                conten.Esenatextoalineado(0,datas[37], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[37], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1f);
-                conten.Esenatextoalineado(0,datas[38], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[38], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.7f);
-                conten.Esenatextoalineado(0,datas[39], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[39], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1f);
-                conten.Esenatextoalineado(0,datas[40], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[40], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1.7f);
-                conten.Esenatextoalineado(0,datas[41], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[41], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1f);
-                conten.Esenatextoalineado(0,datas[42], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[42], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1f);
-                conten.Esenatextoalineado(0,datas[43], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[43], tempowix, tempoy, 0f);
                 tempowix = tempowix + (altotxx * 1f);
-                conten.Esenatextoalineado(0,datas[44], tempowix, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[44], tempowix, tempoy, 0f);
 
                 tempoy = tempoy - 2;
 
                 tempowix = tempowix - (altotxx * 11);
                 tempoy = tempoy - (altotxx * 2);
 
-                conten.Esenatextoalineado(0,datas[50] + "--" + datas[51] + "--" + datas[52], tempowix+10, tempoy, 0f);
+                conten.ShowTextAligned(0,datas[50] + "--" + datas[51] + "--" + datas[52], tempowix+10, tempoy, 0f);
              
                 
 
@@ -1618,21 +1618,21 @@ namespace TriSaletaxSuport
 
 
 
-                conten.Esenatextoalineado(0,datas[54], tempowix, tempoy + 2, 0f);
-                conten.Esenatextoalineado(0,datas[55], tempowix + (275), tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[54], tempowix, tempoy + 2, 0f);
+                conten.ShowTextAligned(0,datas[55], tempowix + (275), tempoy + 2, 0f);
                 tempowix = tempowix + 20f;
                 tempoy = tempoy - (altotxx * 3.4f);
 
 
                 if (datackeke[8] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 tempoy = tempoy - (altotxx * 1f);
 
                 if (datackeke[9] == "1")
                 {
-                    conten.Esenatextoalineado(0,"X", tempowix, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix, tempoy, 0f);
                 }
                 // Moves back up 0.9 lines, so datackeke[11] and datas[56] sit beside the earlier
                 // boxes instead of below them.
@@ -1641,11 +1641,11 @@ namespace TriSaletaxSuport
                 if (datackeke[11] == "1")
                 {
 
-                    conten.Esenatextoalineado(0,"X", tempowix + 280, tempoy, 0f);
+                    conten.ShowTextAligned(0,"X", tempowix + 280, tempoy, 0f);
 
                 }
 
-                conten.Esenatextoalineado(0,datas[56], tempowix + (300), tempoy - 10, 0f);
+                conten.ShowTextAligned(0,datas[56], tempowix + (300), tempoy - 10, 0f);
              
 
 
@@ -1656,7 +1656,7 @@ namespace TriSaletaxSuport
 
 
 
-                conten.Esenatextoalineado(2, libertad.Company, graafangel, postarny - postarny + 2, 0f);
+                conten.ShowTextAligned(2, libertad.Company, graafangel, postarny - postarny + 2, 0f);
                 conten.EndText();
 
                 if (!datasalidasyactivado)
@@ -1664,7 +1664,7 @@ namespace TriSaletaxSuport
                     conten.SetFontAndSize(fonte, 170);
                     conten.BeginText();
 
-                    conten.Esenatextoalineado(2, "VOID", graafangel - 20, postarny - 352, 0f);
+                    conten.ShowTextAligned(2, "VOID", graafangel - 20, postarny - 352, 0f);
 
                     conten.EndText();
                 }

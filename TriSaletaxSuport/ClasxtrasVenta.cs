@@ -139,7 +139,7 @@ namespace TriSaletaxSuport
                     hh = hh - 142;
                     ww = ww - 570;
                     cb.BeginText();
-                    cb.Esenatextoalineado(0, datas[18], ww, hh, 0);
+                    cb.ShowTextAligned(0, datas[18], ww, hh, 0);
                     // intervoter is the horizontal step between boxes. It starts at 12.5 here and
                     // is later changed in place, so its value at any row depends on every
                     // adjustment made above it.
@@ -167,49 +167,49 @@ namespace TriSaletaxSuport
                     // leaves the first two boxes blank. Anything before the ninth character from
                     // the end is never printed.
                     if (basurita.Length > 8)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
                     // agrego advances whether or not the box above was drawn. That keeps every
                     // later character in its own fixed box whatever the value's length.
                     agrego = agrego + intervoter;
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                     // A step of 1.6 × 12.5 = 20 points instead of 12.5 widens the gap after the
                     // second box, so this row reads as two boxes then seven. The x values are 294,
                     // 306.5, 326.5, 339, 351.5, 364, 376.5, 389 and 401.5.
                     agrego = agrego + 1.6f * intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                     // 3 × 12.1 = 36.3. The first text line below the identifier row sits at H −
                     // 178.3.
                     hh = hh - (distancia * 3f);
 
-                    cb.Esenatextoalineado(0, datas[23], ww, hh, 0);
+                    cb.ShowTextAligned(0, datas[23], ww, hh, 0);
                     hh = hh - (distancia * 0.9f);
-                    cb.Esenatextoalineado(0, datas[24], ww, hh, 0);
+                    cb.ShowTextAligned(0, datas[24], ww, hh, 0);
                     hh = hh - (distancia * 0.9f);
                     // The three elements are joined with single spaces. A null element joins as an
                     // empty string, leaving only the spaces.
-                    cb.Esenatextoalineado(0, datas[25] + " " + datas[26] + " " + datas[27], ww, hh, 0);
+                    cb.ShowTextAligned(0, datas[25] + " " + datas[26] + " " + datas[27], ww, hh, 0);
 
                     basurita = datas[20];
                     basurita = basurita.Replace("\\", "");
@@ -225,33 +225,33 @@ namespace TriSaletaxSuport
                     hfila = hfila - (distancia * 3f);
                     cb.SetFontAndSize(bf, 10f);
                     if (basurita.Length > 8)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                     agrego = agrego + 1.6f * intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                     agrego = agrego + 1.6f * intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
 
                     basurita = datas[21];
                     basurita = basurita.Replace("\\", "");
@@ -268,36 +268,36 @@ namespace TriSaletaxSuport
                     hfila = hfila - (distancia * 2.1f);
                     cb.SetFontAndSize(bf, 10f);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
 
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                     // 1.2 × 12.3 = 14.76 instead of 12.3 groups datas[21] as three boxes then
                     // five: 280, 292.3, 304.6, 319.36, 331.66, 343.96, 356.26, 368.56.
                     agrego = agrego + 1.2f * intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                     agrego = agrego + intervoter;
 
 
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                     // The first row of marks is 29.04 below the last address line, at H − 229.12.
                     // ww moves 5 points left to W − 575 for the first mark column.
                     hh = hh - (distancia * 2.4f);
@@ -306,28 +306,28 @@ namespace TriSaletaxSuport
                     // and null all leave the box blank, and a null element compares unequal
                     // without throwing.
                     if (datas[29] == "1" )
-                        cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                        cb.ShowTextAligned(0, "X", ww, hh, 0);
                     // The second mark column is 117 points right (W − 458) and the third another
                     // 160 (W − 298).
                     ww = ww + 117;
                     if (datas[30] == "1")
-                        cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                        cb.ShowTextAligned(0, "X", ww, hh, 0);
                     ww = ww + 160f;
                     if (datas[31] == "1")
-                        cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                        cb.ShowTextAligned(0, "X", ww, hh, 0);
                     // datas[34] is drawn whatever the marks hold, 10 points right of the third
                     // column and 13.31 points lower, in the 10-point font still in effect.
-                    cb.Esenatextoalineado(0, datas[34], ww + 10f, hh - (distancia * 1.1f), 0);
+                    cb.ShowTextAligned(0, datas[34], ww + 10f, hh - (distancia * 1.1f), 0);
 
                     // Stepping back 277 = 117 + 160 puts the second row of marks under the first
                     // two columns, at W − 575 and W − 458, one line (12.1) lower.
                     ww = ww - 277;
                     hh = hh - (distancia * 1.0f);
                     if (datas[32] == "1")
-                        cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                        cb.ShowTextAligned(0, "X", ww, hh, 0);
                     ww = ww + 117;
                     if (datas[33] == "1")
-                        cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                        cb.ShowTextAligned(0, "X", ww, hh, 0);
 
                      // At this point ww is W − 458, so the first two-character field starts at W −
                      // 522. Its row is 31.46 lower, at H − 272.68.
@@ -337,10 +337,10 @@ namespace TriSaletaxSuport
                     // Each of these fields prints only the last two characters of its value. "7"
                     // fills only the right box, and "12345" prints "45".
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     basurita = datas[35];
                     // Gaps between fields (30, 45, 90, 32, 47 points) are measured from the
@@ -349,42 +349,42 @@ namespace TriSaletaxSuport
                     // boxes end at W − 509.7, −467.4, −410.1, −307.8, −263.5 and −204.2.
                     agrego = agrego + 30;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     basurita = datas[37];
                     agrego = agrego + 45;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     basurita = datas[39];
                     agrego = agrego + 90;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     basurita = datas[38];
                     agrego = agrego + 32;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     basurita = datas[40];
                     agrego = agrego + 47;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     // The first amount row is 33.88 below the two-character fields, at H − 306.56.
                     hh = hh - (distancia * 2.8f);
@@ -415,31 +415,31 @@ namespace TriSaletaxSuport
                     // still has more than eight characters after quitaPunto and quitqcoma, its
                     // leading characters are dropped without any error.
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     // 1.85 × 15.3 = 28.305 instead of 15.3 sets the last two characters apart from
                     // the six before them. The boxes sit at Agregox + 0, 15.3, 30.6, 45.9, 61.2,
                     // 76.5, 104.805 and 120.105.
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     // Amount rows are spaced by multiples of distancia. Here 1.5 × 12.1 = 18.15
                     // puts datas[1] at H − 324.71.
@@ -455,28 +455,28 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // Another 18.15 down for datas[2], at H − 342.86.
                     hh = hh - (distancia * 1.50f);
 
@@ -489,30 +489,30 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
 
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // Another 18.15 down for datas[3], at H − 361.01.
                     hh = hh - (distancia * 1.50f);
                     agrego = Agregox;
@@ -525,29 +525,29 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     // 3.6 × 12.1 = 43.56, the largest drop between amount rows, which leaves a
                     // taller gap above datas[4], at H − 404.57.
@@ -563,29 +563,29 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     // 1.8 × 12.1 = 21.78 down for datas[5].
                     hh = hh - (distancia * 1.8f);
@@ -598,28 +598,28 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     // 18.15 down for datas[6].
                     hh = hh - (distancia * 1.50f);
@@ -632,30 +632,30 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
 
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 21.78 down for datas[7].
                     hh = hh - (distancia * 1.8f);
                     agrego = Agregox;
@@ -667,28 +667,28 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     // 1.9 × 12.1 = 22.99 down for datas[8].
                     hh = hh - (distancia * 1.9f);
@@ -701,28 +701,28 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 18.15 down for datas[9].
                     hh = hh - (distancia * 1.50f);
 
@@ -735,28 +735,28 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 21.78 down for datas[10].
                     hh = hh - (distancia * 1.8f);
 
@@ -770,31 +770,31 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                     agrego = agrego + 1.85f * intervoter;
 
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 1.4 × 12.1 = 16.94 down for datas[11].
                     hh = hh - (distancia * 1.4f);
                     agrego = Agregox;
@@ -806,30 +806,30 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
 
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
 
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 21.78 down for datas[12].
                     hh = hh - (distancia * 1.8f);
                     agrego = Agregox;
@@ -842,28 +842,28 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 16.94 down for datas[13].
                     hh = hh - (distancia * 1.4f);
 
@@ -876,28 +876,28 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 1.6 × 12.1 = 19.36 down for datas[14].
                     hh = hh - (distancia * 1.6f);
                     agrego = Agregox;
@@ -909,28 +909,28 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                     // 16.94 down for datas[15], the last amount row.
                     hh = hh - (distancia * 1.4f);
@@ -944,35 +944,35 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitaPunto(basurita);
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 6)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 5)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 4)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 3)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length > 2)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     agrego = agrego + 1.85f * intervoter;
 
                     if (basurita.Length > 1)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                     agrego = agrego + intervoter;
                     if (basurita.Length != 0)
-                        cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                        cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
 
                     // height - height + 2f is just 2, so this line sits 2 points above the bottom
                     // edge, with x at the full page width. The font is still the 10 points set for
                     // the amount rows.
-                    cb.Esenatextoalineado(2, miutil.Company, width, height - height + 2f, 0);
+                    cb.ShowTextAligned(2, miutil.Company, width, height - height + 2f, 0);
 
 
                     cb.EndText();
@@ -986,7 +986,7 @@ namespace TriSaletaxSuport
                         cb.BeginText();
                         // The stamp's x is 20 points in from the right edge and its y is 352
                         // points below the top. On a page 792 points high that y is 440.
-                        cb.Esenatextoalineado(2, "VOID", width - 20f, height - 352f, 0);
+                        cb.ShowTextAligned(2, "VOID", width - 20f, height - 352f, 0);
 
                         cb.EndText();
                     }
@@ -1064,7 +1064,7 @@ namespace TriSaletaxSuport
                 hh = hh - 122;
                 ww = ww - 580;
                 cb.BeginText();
-                cb.Esenatextoalineado(0, datas[49], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[49], ww, hh, 0);
                 // The starting step here is 13 points, not the 12.5 used by Carolina.
                 intervoter = 13;
                 basurita = datas[21];
@@ -1079,34 +1079,34 @@ namespace TriSaletaxSuport
                 hfila = hh;
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
 
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // datas[48] is drawn 36.3 lower, at H − 158.3.
                 hh = hh - (distancia * 3f);
 
-                cb.Esenatextoalineado(0, datas[48], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[48], ww, hh, 0);
 
                 basurita = datas[46];
                 basurita = basurita.Replace("\\", "");
@@ -1126,42 +1126,42 @@ namespace TriSaletaxSuport
                 // two-character fields.
                 intervoter = intervoter - 0.9f;
                 if (basurita.Length > 8)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                 // 1.5 × 12.1 = 18.15, and later 1.6 × 12.1 = 19.36, group datas[46] three, two,
                 // four: 302, 314.1, 326.2, 344.35, 356.45, 375.81, 387.91, 400.01, 412.11.
                 agrego = agrego + 1.5f * intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                 agrego = agrego + 1.6f * intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
 
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // The address lines go to H − 194.6, H − 205.49 and H − 216.38.
                 hh = hh - (distancia * 3f);
-                cb.Esenatextoalineado(0, datas[23], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[23], ww, hh, 0);
                 hh = hh - (distancia * 0.9f);
-                cb.Esenatextoalineado(0, datas[24], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[24], ww, hh, 0);
                 hh = hh - (distancia * 0.9f);
-                cb.Esenatextoalineado(0, datas[25] + " " + datas[26] + " " + datas[27], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[25] + " " + datas[26] + " " + datas[27], ww, hh, 0);
 
                 basurita = datas[47];
                 basurita = basurita.Replace("\\", "");
@@ -1176,51 +1176,51 @@ namespace TriSaletaxSuport
                 hfila = hh;
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 // One wider step (19.36) after the second box groups datas[47] as two then seven.
                 agrego = agrego + 1.6f * intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // 3.2 × 12.1 = 38.72 below the address line, at H − 255.1. ww moves 23 right to W
                 // − 557.
                 hh = hh - (distancia * 3.2f);
                 ww = ww + 23f;
                 if (datas[29] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 // datas[29] and datas[32] share the first mark row. datas[32] is 215 points to the
                 // right, at W − 342.
                 if (datas[32] == "1")
-                    cb.Esenatextoalineado(0, "X", ww + 215f, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww + 215f, hh, 0);
 
                 // The second mark row is 13.31 lower. datas[30] sits under datas[29], and
                 // datas[31] sits under datas[32].
                 hh = hh - (distancia * 1.1f);
                  if (datas[30] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 ww = ww + 215f;
                 if (datas[31] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 // ww ends at W − 292 and serves only as the base for the first two-character
                 // field.
                 ww = ww + 50;
@@ -1232,52 +1232,52 @@ namespace TriSaletaxSuport
                 hh = hh - (distancia * 3.0f);
                 basurita = datas[35];
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[36];
                 agrego = agrego + 17;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[37];
                 agrego = agrego + 30;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[38];
                 // A 120-point gap separates the first three fields from the last three. As on the
                 // other forms, gaps are measured from the previous second box.
                 agrego = agrego + 120;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[39];
                 agrego = agrego + 15;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[40];
                 agrego = agrego + 30;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 // The amount block starts 30.25 below the fields, at H − 334.96, and 58 points
                 // past the last field: W − 158.4.
@@ -1298,30 +1298,30 @@ namespace TriSaletaxSuport
 
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 // Two wider steps of 1.3 × 15 = 19.5, after the third and sixth boxes, group
                 // amounts three, three, two: Agregox + 0, 15, 30, 49.5, 64.5, 79.5, 99, 114.
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.50f);
                 agrego = Agregox;
@@ -1333,28 +1333,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 // This form's row drops differ from the other three: 1.7 here, 1.8 before
                 // datas[3], and 3.4 (41.14 points) before datas[4].
                 hh = hh - (distancia * 1.7f);
@@ -1368,28 +1368,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.8f);
                 agrego = Agregox;
 
@@ -1401,28 +1401,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 3.4f);
 
@@ -1436,29 +1436,29 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.6f);
                 agrego = Agregox;
@@ -1470,28 +1470,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.7f);
                 agrego = Agregox;
                 basurita = datas[6];
@@ -1502,28 +1502,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.6f);
                 agrego = Agregox;
@@ -1535,29 +1535,29 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.9f);
                 agrego = Agregox;
                 basurita = datas[8];
@@ -1568,28 +1568,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.50f);
 
                 agrego = Agregox;
@@ -1601,28 +1601,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.8f);
 
 
@@ -1635,30 +1635,30 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.3f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
                 agrego = Agregox;
                 basurita = datas[11];
@@ -1669,30 +1669,30 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.3f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.8f);
                 agrego = Agregox;
 
@@ -1704,28 +1704,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
 
                 agrego = Agregox;
@@ -1737,28 +1737,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.7f);
                 agrego = Agregox;
                 basurita = datas[14];
@@ -1769,28 +1769,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.6f);
                 agrego = Agregox;
@@ -1802,41 +1802,41 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + 1.3f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.3f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
 
                 // This line is 2 points above the bottom edge, as on the other forms.
-                cb.Esenatextoalineado(2, miutil.Company, width, height - height + 2f, 0);
+                cb.ShowTextAligned(2, miutil.Company, width, height - height + 2f, 0);
 
                 cb.EndText();
                 if (!datasalidasyactivado)
                 {
                     cb.SetFontAndSize(bf, 170f);
                     cb.BeginText();
-                    cb.Esenatextoalineado(2, "VOID", width - 20f, height - 352f, 0);
+                    cb.ShowTextAligned(2, "VOID", width - 20f, height - 352f, 0);
 
                     cb.EndText();
                 }
@@ -1909,7 +1909,7 @@ namespace TriSaletaxSuport
                 hh = hh - 132;
                 ww = ww - 570;
                 cb.BeginText();
-                cb.Esenatextoalineado(0, datas[19], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[19], ww, hh, 0);
                 intervoter = 12.15f;
                 basurita = datas[20];
                 basurita = basurita.Replace("\\", "");
@@ -1922,43 +1922,43 @@ namespace TriSaletaxSuport
                 hfila = hh - 6;
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 // 1.6 × 12.15 = 19.44 after the second box groups the row two and seven: 294,
                 // 306.15, 325.59, 337.74, 349.89, 362.04, 374.19, 386.34, 398.49.
                 agrego = agrego + 1.6f * intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
 
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // 3.1 × 12.1 = 37.51, putting the first address line at H − 169.51.
                 hh = hh - (distancia * 3.1f);
 
-                cb.Esenatextoalineado(0, datas[23], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[23], ww, hh, 0);
                 hh = hh - (distancia * 0.9f);
-                cb.Esenatextoalineado(0, datas[24], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[24], ww, hh, 0);
                 hh = hh - (distancia * 0.9f);
-                cb.Esenatextoalineado(0, datas[25] + " " + datas[26] + " " + datas[27], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[25] + " " + datas[26] + " " + datas[27], ww, hh, 0);
 
                 basurita = datas[20];
                 basurita = basurita.Replace("\\", "");
@@ -1973,31 +1973,31 @@ namespace TriSaletaxSuport
                 hfila = hfila - (distancia * 2.8f);
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego,  hfila, 0);
                 agrego = agrego + 1.6f * intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego,  hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                 agrego = agrego + 1.6f * intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego,  hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego,  hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 basurita = datas[21];
                 basurita = basurita.Replace("\\", "");
                 basurita = basurita.Replace("/", "");
@@ -2011,53 +2011,53 @@ namespace TriSaletaxSuport
                 hfila = hfila - (distancia * 2.1f);
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                 agrego = agrego + 1.2f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // Marks start 29.04 below the last address line, at H − 220.33. The columns are at
                 // W − 567, W − 453 and W − 298.
                 hh = hh - (distancia * 2.4f);
                 ww = ww + 3;
                 if (datas[29] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 ww = ww + 114;
                 if (datas[30] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 ww = ww + 155f;
                 if (datas[31] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 // datas[34] is drawn whatever the marks hold, 10 right of the third column and
                 // 13.31 lower.
-                cb.Esenatextoalineado(0, datas[34], ww + 10f, hh - (distancia * 1.1f), 0);
+                cb.ShowTextAligned(0, datas[34], ww + 10f, hh - (distancia * 1.1f), 0);
 
                 // Stepping back 268, where the steps out were 114 + 155 = 269, puts the second
                 // row's first mark at W − 566. The next sits 113 further, at W − 453.
                 ww = ww - 268f;
                 hh = hh - (distancia * 1f);
                 if (datas[32] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 ww = ww + 113f;
                 if (datas[33] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
 
                 // The first two-character field is at W − 513.5, 30.25 below the second mark row.
                 // Field gaps are 27, 45, 85, 32 and 43 points, and the pitch is 11.95.
@@ -2065,50 +2065,50 @@ namespace TriSaletaxSuport
                 hh = hh - (distancia * 2.5f);
                 basurita = datas[36];
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[35];
                 agrego = agrego + 27;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[37];
                 agrego = agrego + 45;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[39];
                 agrego = agrego + 85;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[38];
                 agrego = agrego + 32;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[40];
                 agrego = agrego + 43;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 // The amounts start 31.46 lower, at H − 294.14, with their first box at W − 154.8.
                 hh = hh - (distancia * 2.6f);
@@ -2128,30 +2128,30 @@ namespace TriSaletaxSuport
 
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 // 1.7 × 14.95 = 25.415 before the last two boxes. The rest of the row steps by
                 // 14.95.
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.50f);
                 agrego = Agregox;
@@ -2163,28 +2163,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.5f);
 
                 agrego = Agregox;
@@ -2196,28 +2196,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.5f);
                 agrego = Agregox;
 
@@ -2229,28 +2229,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 // 3.2 × 12.1 = 38.72, the taller gap above datas[4] on this form.
                 hh = hh - (distancia * 3.2f);
@@ -2265,29 +2265,29 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.8f);
                 agrego = Agregox;
@@ -2299,28 +2299,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.50f);
                 agrego = Agregox;
@@ -2332,30 +2332,30 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.7f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
                 agrego = Agregox;
                 basurita = datas[7];
@@ -2366,28 +2366,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.9f);
                 agrego = Agregox;
 
@@ -2399,28 +2399,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
 
                 agrego = Agregox;
@@ -2432,28 +2432,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
 
                 agrego = Agregox;
@@ -2465,28 +2465,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
 
                 agrego = Agregox;
@@ -2498,30 +2498,30 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.7f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.7f);
                 agrego = Agregox;
                 basurita = datas[12];
@@ -2532,28 +2532,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
 
                 agrego = Agregox;
@@ -2565,28 +2565,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
                 agrego = Agregox;
                 basurita = datas[14];
@@ -2597,28 +2597,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.4f);
                 agrego = Agregox;
@@ -2630,40 +2630,40 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.7f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
 
-                cb.Esenatextoalineado(2, miutil.Company, width, height - height + 2f, 0);
+                cb.ShowTextAligned(2, miutil.Company, width, height - height + 2f, 0);
 
                 cb.EndText();
                 if (!datasalidasyactivado)
                 {
                     cb.SetFontAndSize(bf, 170f);
                     cb.BeginText();
-                    cb.Esenatextoalineado(2, "VOID", width - 20f, height - 352f, 0);
+                    cb.ShowTextAligned(2, "VOID", width - 20f, height - 352f, 0);
 
                     cb.EndText();
                 }
@@ -2739,7 +2739,7 @@ namespace TriSaletaxSuport
                 hh = hh - 132;
                 ww = ww - 570;
                 cb.BeginText();
-                cb.Esenatextoalineado(0, datas[19], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[19], ww, hh, 0);
                 intervoter = 12.15f;
                 basurita = datas[47];
                 basurita = basurita.Replace("\\", "");
@@ -2754,40 +2754,40 @@ namespace TriSaletaxSuport
                 hfila = hh - 6;
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 agrego = agrego + 1.6f * intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
 
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 hh = hh - (distancia * 3.1f);
 
-                cb.Esenatextoalineado(0, datas[23], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[23], ww, hh, 0);
                 hh = hh - (distancia * 0.9f);
-                cb.Esenatextoalineado(0, datas[24], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[24], ww, hh, 0);
                 hh = hh - (distancia * 0.9f);
-                cb.Esenatextoalineado(0, datas[25] + " " + datas[26] + " " + datas[27], ww, hh, 0);
+                cb.ShowTextAligned(0, datas[25] + " " + datas[26] + " " + datas[27], ww, hh, 0);
 
                 basurita = datas[46];
                 basurita = basurita.Replace("\\", "");
@@ -2802,31 +2802,31 @@ namespace TriSaletaxSuport
                 hfila = hfila - (distancia * 2.8f);
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego,  hfila, 0);
                 agrego = agrego + 1.6f * intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego,  hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                 agrego = agrego + 1.6f * intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego,  hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego,  hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // datas[21] stays in the third row: eight boxes from x 280, pitch 11.95, grouped
                 // three and five.
                 basurita = datas[21];
@@ -2840,48 +2840,48 @@ namespace TriSaletaxSuport
                 hfila = hfila - (distancia * 2.1f);
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                 agrego = agrego + 1.2f * intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 hh = hh - (distancia * 2.4f);
                 ww = ww + 3;
                 if (datas[29] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 ww = ww + 114;
                 if (datas[30] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 ww = ww + 155f;
                 // Only the five marks are drawn here. The rows and columns match Caguas: W − 567,
                 // W − 453, W − 298, then W − 566 and W − 453 one line lower.
                 if (datas[31] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
         
                 ww = ww - 268f;
                 hh = hh - (distancia * 1f);
                 if (datas[32] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
                 ww = ww + 113f;
                 if (datas[33] == "1")
-                    cb.Esenatextoalineado(0, "X", ww, hh, 0);
+                    cb.ShowTextAligned(0, "X", ww, hh, 0);
 
                 // The two-character fields use the same order and gaps as Caguas, starting at W −
                 // 513.5 on H − 262.68.
@@ -2889,50 +2889,50 @@ namespace TriSaletaxSuport
                 hh = hh - (distancia * 2.5f);
                 basurita = datas[36];
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[35];
                 agrego = agrego + 27;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[37];
                 agrego = agrego + 45;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[39];
                 agrego = agrego + 85;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[38];
                 agrego = agrego + 32;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 basurita = datas[40];
                 agrego = agrego + 43;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 2.6f);
                 agrego = agrego + 55;
@@ -2952,28 +2952,28 @@ namespace TriSaletaxSuport
 
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego,  hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego,  hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.50f);
                 agrego = Agregox;
@@ -2985,28 +2985,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.5f);
 
                 agrego = Agregox;
@@ -3018,28 +3018,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.5f);
                 agrego = Agregox;
 
@@ -3051,28 +3051,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 // The same 38.72-point gap as Caguas separates datas[3] from datas[4].
                 hh = hh - (distancia * 3.2f);
@@ -3087,29 +3087,29 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.8f);
                 agrego = Agregox;
@@ -3121,28 +3121,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.50f);
                 agrego = Agregox;
@@ -3154,30 +3154,30 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.7f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
                 agrego = Agregox;
                 basurita = datas[7];
@@ -3188,28 +3188,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.9f);
                 agrego = Agregox;
 
@@ -3221,28 +3221,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
 
                 agrego = Agregox;
@@ -3254,28 +3254,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
 
                 agrego = Agregox;
@@ -3287,30 +3287,30 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.7f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
                 agrego = Agregox;
                 basurita = datas[11];
@@ -3321,30 +3321,30 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.7f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.7f);
                 agrego = Agregox;
                 basurita = datas[12];
@@ -3355,28 +3355,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
 
                 agrego = Agregox;
@@ -3388,28 +3388,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
                 agrego = Agregox;
                 basurita = datas[14];
@@ -3420,28 +3420,28 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 agrego = agrego + 1.7f * intervoter;
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
                 hh = hh - (distancia * 1.4f);
                 agrego = Agregox;
@@ -3453,41 +3453,41 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitaPunto(basurita);
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 6)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 5)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 4)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 3)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length > 2)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
                 agrego = agrego + 1.7f * intervoter;
 
                 if (basurita.Length > 1)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
                 agrego = agrego + intervoter;
                 if (basurita.Length != 0)
-                    cb.Esenatextoalineado(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
+                    cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
 
                 // This line is 2 points above the bottom edge, with x at the full page width.
-                cb.Esenatextoalineado(2, miutil.Company, width, height - height + 2f, 0);
+                cb.ShowTextAligned(2, miutil.Company, width, height - height + 2f, 0);
 
                 cb.EndText();
                 if (!datasalidasyactivado)
                 {
                     cb.SetFontAndSize(bf, 170f);
                     cb.BeginText();
-                    cb.Esenatextoalineado(2, "VOID", width - 20f, height - 352f, 0);
+                    cb.ShowTextAligned(2, "VOID", width - 20f, height - 352f, 0);
 
                     cb.EndText();
                 }

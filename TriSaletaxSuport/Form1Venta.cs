@@ -6,6 +6,7 @@ using System.Windows.Forms;
 using automlib;
 using tributalib;
 using System.Drawing.Printing;
+using System.Linq;
 
 namespace TriSaletaxSuport
 {
@@ -115,9 +116,9 @@ namespace TriSaletaxSuport
 		}
 		/// <summary>
 		/// Reused between prints. Slots not assigned in pictureBox4_Click keep what an earlier
-		/// print left there.
+		/// print left there; they start blank, as the PDF writers draw every slot they read.
 		/// </summary>
-		string[] datas = new string[100];
+		string[] datas = Enumerable.Repeat("", 100).ToArray();
 		Classcomprosanjuan sj = new Classcomprosanjuan();
 		/// <summary>
 		/// Flat list of per-town, per-month records, laid out as described in

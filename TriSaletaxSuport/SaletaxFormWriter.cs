@@ -160,7 +160,7 @@ namespace TriSaletaxSuport
                     yg = yg - (fl * 9.2f);
                     xg = xg - 275;
 
-                    cb.Esenatextoalineado(0, datas[18], xg, yg, 0);
+                    cb.ShowTextAligned(0, datas[18], xg, yg, 0);
                     yg = yg - (fl * 2);
 
                     float tipor = 15.6F;
@@ -183,52 +183,52 @@ namespace TriSaletaxSuport
         // the first six boxes stay empty and the last five get 1 to 5. A value longer than 11
         // keeps only its last 11 characters.
         if (valnito.Length > 10)
-              cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xc1, yc1, 0);
+              cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 9)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xc1, yc1, 0);
         xc1 += tipor;
 
 
         if (valnito.Length > 7)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 6)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xc1, yc1, 0);
         xc1 += tipor;
 
 
         if (valnito.Length > 4)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xc1, yc1, 0);
         // The wider step (1.4 × 15.6 = 21.84) skips the gap between the two groups of boxes on the
         // form.
         xc1 += tipor * 1.4f;
 
         if (valnito.Length > 3)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 2)
-          cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
+          cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
         xc1 += tipor;
 
 
         if (valnito.Length > 1)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
 
 
 
@@ -291,41 +291,41 @@ namespace TriSaletaxSuport
         // Same right-aligned box rule, 9 boxes here: only the last 9 characters of datas[20]
         // appear.
         if (valnito.Length > 8)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xc1, yc1, 0);
         xc1 += tipor;
 
 
         if (valnito.Length > 5)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 4)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 3)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
         xc1 += tipor;
 
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 0)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
 
 
         valnito = datas[22];
@@ -343,11 +343,11 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 1)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 0)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
 
         xc1 += tipor * 1.0F;
 
@@ -365,19 +365,19 @@ namespace TriSaletaxSuport
 
         // 4 right-aligned boxes.
         if (valnito.Length > 3)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 2)
-          cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
+          cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 1)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 0)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
 
 
     
@@ -418,51 +418,51 @@ namespace TriSaletaxSuport
 
         // 12 right-aligned boxes for datas[26].
         if (valnito.Length > 11)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 12, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 12, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 10)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 8)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xc1, yc1, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 6)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 5)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 4)
-          cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xc1, yc1, 0);
+          cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 3)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 2)
-          cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
+          cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 1)
-          cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
+          cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
         xc1 += tipor;
 
         if (valnito.Length > 0)
-          cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
+          cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
 
 
         // The next fields are placed relative to the last box of datas[26], so xg and yg are
@@ -483,11 +483,11 @@ namespace TriSaletaxSuport
         
         // Two boxes; a one-character value fills only the right box.
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
 
         valnito = datas[14];
@@ -503,11 +503,11 @@ namespace TriSaletaxSuport
         valnito = valnito.Replace(",", "");
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
         xg += tipor*1.3f;
 
 
@@ -521,20 +521,20 @@ namespace TriSaletaxSuport
 
         // 4 right-aligned boxes for datas[15].
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
 
         // Moves far left (28 × 15.6 = 436.8 points) to write datas[27] as plain text in the
@@ -542,7 +542,7 @@ namespace TriSaletaxSuport
         xg -= tipor * 28f;
         yg -= fl * 2.7F;
         cb.SetFontAndSize(bf, 8);
-        cb.Esenatextoalineado(0, datas[27], xg, yg, 0);
+        cb.ShowTextAligned(0, datas[27], xg, yg, 0);
 
 
         // The font goes back to 10 points before the boxed copy of the same datas[27] value is
@@ -562,32 +562,32 @@ namespace TriSaletaxSuport
 
         // 7 right-aligned boxes; with separators removed, "1,234.56" fills the last six.
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
 
     
@@ -609,50 +609,50 @@ namespace TriSaletaxSuport
         // Each of datas[0] to datas[12] gets 11 right-aligned boxes on rows 2.2 × fl apart. After
         // each row, xg -= tipor * 10 returns to the first box, because 11 boxes advance 10 steps.
         if (valnito.Length > 10)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
             //------NOMBRE
         yg -= fl * 2.3F;
@@ -669,50 +669,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
         //--CONDOMINIO------
         yg -= fl * 2.2F;
@@ -728,50 +728,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
             
         // CONPAÑIA
         yg -= fl * 2.2F;
@@ -787,50 +787,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
 
         yg -= fl * 2.2F;
@@ -846,50 +846,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
         yg -= fl * 2.2F;
         xg -= tipor * 10f;
@@ -904,50 +904,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
         yg -= fl * 2.2F;
         xg -= tipor * 10F;
@@ -962,50 +962,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
         yg -= fl * 2.2F;
         xg -= tipor * 10f;
@@ -1020,50 +1020,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
         yg -= fl * 2.2F;
         xg -= tipor * 10f;
 
@@ -1077,50 +1077,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
         yg -= fl * 2.2F;
         xg -= tipor * 10F;
 
@@ -1134,50 +1134,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
         yg -= fl * 2.2F;
         xg -= tipor * 10F;
 
@@ -1191,50 +1191,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
         yg -= fl * 2.2F;
         xg -= tipor * 10f;
 
@@ -1248,50 +1248,50 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
         yg -= fl * 2.2F;
         xg -= tipor * 10f;
@@ -1306,54 +1306,54 @@ namespace TriSaletaxSuport
 
 
         if (valnito.Length > 10)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 9)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 8)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 7)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 6)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 5)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 4)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 3)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 2)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
         xg += tipor;
 
 
         if (valnito.Length > 1)
-           cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
+           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
         xg += tipor;
 
         if (valnito.Length > 0)
-            cb.Esenatextoalineado(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
+            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
 
         //FIRMAS Y NOMBRE AGENTE        
-        cb.Esenatextoalineado(2, c.Company, x, y - y + 2, 0);
+        cb.ShowTextAligned(2, c.Company, x, y - y + 2, 0);
         cb.EndText();
 
 
@@ -1363,7 +1363,7 @@ namespace TriSaletaxSuport
         {
             cb.SetFontAndSize(bf, 170);
             cb.BeginText();
-            cb.Esenatextoalineado(2, "VOID", x - 20f, y - 352, 0);
+            cb.ShowTextAligned(2, "VOID", x - 20f, y - 352, 0);
             cb.EndText();
         }
      
@@ -1463,147 +1463,147 @@ namespace TriSaletaxSuport
                         // 38 right-aligned boxes. A 10-character value fills only the last 10
                         // boxes, from x = 10 + 28 × 12.5 = 360 onwards.
                         if (valnita.Length > 37)
-                            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 38, 1), xc1a, yc1a, 0);
+                            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 38, 1), xc1a, yc1a, 0);
                         xc1a += sep;
 
                         if (valnita.Length > 36)
-                            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 37, 1), xc1a, yc1a, 0);
+                            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 37, 1), xc1a, yc1a, 0);
                         xc1a += sep;
         
 
         if (valnita.Length > 35)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 36, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 36, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 34)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 35, 1), xc1a, yc1a, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 35, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 33)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 34, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 34, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 32)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 33, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 33, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 31)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 32, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 32, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 30)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 31, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 31, 1), xc1a, yc1a, 0);
         xc1a += sep;
         if (valnita.Length > 29)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 30, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 30, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 28)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 29, 1), xc1a, yc1a, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 29, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 27)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 28, 1), xc1a, yc1a, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 28, 1), xc1a, yc1a, 0);
         xc1a += sep;
         if (valnita.Length > 26)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 27, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 27, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 25)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 26, 1), xc1a, yc1a, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 26, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 24)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 25, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 25, 1), xc1a, yc1a, 0);
         xc1a += sep;
         if (valnita.Length > 23)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 24, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 24, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 22)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 23, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 23, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 21)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 22, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 22, 1), xc1a, yc1a, 0);
         xc1a += sep;
         if (valnita.Length > 20)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 21, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 21, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 19)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 20, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 20, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 18)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 19, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 19, 1), xc1a, yc1a, 0);
         xc1a += sep;
         if (valnita.Length > 17)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 18, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 18, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 16)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 17, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 17, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 15)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 16, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 16, 1), xc1a, yc1a, 0);
         xc1a += sep;
         if (valnita.Length > 14)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 15, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 15, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 13)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 14, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 14, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 12)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 13, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 13, 1), xc1a, yc1a, 0);
         xc1a += sep;
         if (valnita.Length > 11)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 12, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 12, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 10)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 11, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 11, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 9)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 10, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 10, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 8)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 9, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 9, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 7)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 8, 1), xc1a, yc1a, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 8, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 6)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 7, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 7, 1), xc1a, yc1a, 0);
         xc1a += sep;
         if (valnita.Length > 5)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 6, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 6, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 4)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 5, 1), xc1a, yc1a, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 5, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 3)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 4, 1), xc1a, yc1a, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 4, 1), xc1a, yc1a, 0);
         xc1a += sep;
         if (valnita.Length > 2)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 3, 1), xc1a, yc1a, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 3, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 1)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 2, 1), xc1a, yc1a, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 2, 1), xc1a, yc1a, 0);
         xc1a += sep;
 
         if (valnita.Length > 0)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 1, 1), xc1a, yc1a, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 1, 1), xc1a, yc1a, 0);
 
 
 
@@ -1621,145 +1621,145 @@ namespace TriSaletaxSuport
         valnita = valnita.Replace(",", "");
 
         if (valnita.Length > 37)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 38, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 38, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 36)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 37, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 37, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 35)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 36, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 36, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 34)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 35, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 35, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 33)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 34, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 34, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 32)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 33, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 33, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 31)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 32, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 32, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 30)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 31, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 31, 1), x, yg, 0);
 
         x += sep;
         if (valnita.Length > 29)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 30, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 30, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 28)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 29, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 29, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 27)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 28, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 28, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 26)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 27, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 27, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 25)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 26, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 26, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 24)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 25, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 25, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 23)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 24, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 24, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 22)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 23, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 23, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 21)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 22, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 22, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 20)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 21, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 21, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 19)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 20, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 20, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 18)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 19, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 19, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 17)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 18, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 18, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 16)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 17, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 17, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 15)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 16, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 16, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 14)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 15, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 15, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 13)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 14, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 14, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 12)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 13, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 13, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 11)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 12, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 12, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 10)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 11, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 11, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 9)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 10, 1), x, yg, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 10, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 8)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 9, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 9, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 7)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 8, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 8, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 6)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 7, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 7, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 5)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 6, 1), x, yg, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 6, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 4)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 5, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 5, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 3)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 4, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 4, 1), x, yg, 0);
         x += sep;
         if (valnita.Length > 2)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 3, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 3, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 1)
-           cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 2, 1), x, yg, 0);
+           cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 2, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 0)
-          cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 1, 1), x, yg, 0);
+          cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 1, 1), x, yg, 0);
 
 
 
@@ -1778,86 +1778,86 @@ namespace TriSaletaxSuport
 
         // 20 right-aligned boxes for datas[31].
         if (valnita.Length > 19)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 20, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 20, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 18)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 19, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 19, 1), x, yg, 0);
         x += sep;
 
 
         if (valnita.Length > 17)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 18, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 18, 1), x, yg, 0);
         x += sep;
 
 
         if (valnita.Length > 16)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 17, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 17, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 15)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 16, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 16, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 14)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 15, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 15, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 13)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 14, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 14, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 12)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 13, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 13, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 11)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 12, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 12, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 10)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 11, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 11, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 9)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 10, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 10, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 8)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 9, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 9, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 7)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 8, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 8, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 6)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 7, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 7, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 5)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 6, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 6, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 4)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 5, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 5, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 3)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 4, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 4, 1), x, yg, 0);
         x += sep;
 
 
         if (valnita.Length > 2)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 3, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 3, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 1)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 2, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 2, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 0)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 1, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 1, 1), x, yg, 0);
         // Skips 14 box widths (175 points) to the 2-box group for datas[32].
         x += sep*14f;
 
@@ -1870,11 +1870,11 @@ namespace TriSaletaxSuport
         valnita = valnita.Replace(",", "");
 
         if (valnita.Length > 1)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 2, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 2, 1), x, yg, 0);
         x += sep;
 
         if (valnita.Length > 0)
-            cb.Esenatextoalineado(0, valnita.Substring(valnita.Length - 1, 1), x, yg, 0);
+            cb.ShowTextAligned(0, valnita.Substring(valnita.Length - 1, 1), x, yg, 0);
 
         x += sep*3.2F;
 
@@ -1894,7 +1894,7 @@ namespace TriSaletaxSuport
 
         foreach (char sos in vals)
         {
-            cb.Esenatextoalineado(0, sos.ToString(), x, yg, 0);
+            cb.ShowTextAligned(0, sos.ToString(), x, yg, 0);
             x += sep;
         }
 
@@ -1917,7 +1917,7 @@ namespace TriSaletaxSuport
 
         foreach (char sos in vals)
         {
-            cb.Esenatextoalineado(0, sos.ToString(), x, yg, 0);
+            cb.ShowTextAligned(0, sos.ToString(), x, yg, 0);
             x += sep;
         }
 
@@ -1940,13 +1940,13 @@ namespace TriSaletaxSuport
 
         foreach (char sos in vals)
         {
-            cb.Esenatextoalineado(0, sos.ToString(), x, yg, 0);
+            cb.ShowTextAligned(0, sos.ToString(), x, yg, 0);
             x += sep;
         }
         
 
             //FIRMAS Y NOMBRE AGENTE        
-            cb.Esenatextoalineado(2, c.Company, width, height - height + 2, 0);
+            cb.ShowTextAligned(2, c.Company, width, height - height + 2, 0);
             cb.EndText();
 
 
@@ -1954,7 +1954,7 @@ namespace TriSaletaxSuport
             {
                 cb.SetFontAndSize(bf, 170);
                 cb.BeginText();
-                cb.Esenatextoalineado(2, "VOID", width - 20f, height - 352, 0);
+                cb.ShowTextAligned(2, "VOID", width - 20f, height - 352, 0);
                 cb.EndText();
             }
 
@@ -2025,23 +2025,23 @@ namespace TriSaletaxSuport
 
          cb.BeginText();
 
-         cb.Esenatextoalineado(0, datas[24], xg, yg, 0);
-         cb.Esenatextoalineado(0, datas[25], xg + 50, yg, 0);
-         cb.Esenatextoalineado(0, datas[26], xg + 115, yg, 0);
+         cb.ShowTextAligned(0, datas[24], xg, yg, 0);
+         cb.ShowTextAligned(0, datas[25], xg + 50, yg, 0);
+         cb.ShowTextAligned(0, datas[26], xg + 115, yg, 0);
 
 
          yg -= fl * 6;
          xg -= 275;
 
-         cb.Esenatextoalineado(0, datas[1], xg, yg, 0);
+         cb.ShowTextAligned(0, datas[1], xg, yg, 0);
          yg -= fl * 2F;
-         cb.Esenatextoalineado(0, datas[2], xg, yg, 0);
+         cb.ShowTextAligned(0, datas[2], xg, yg, 0);
          yg -= fl * 1F;
-         cb.Esenatextoalineado(0, datas[3], xg, yg, 0);
+         cb.ShowTextAligned(0, datas[3], xg, yg, 0);
          // The assignment inside the argument moves xg for good. The datas[6] offset and all later
          // xg-based positions start from this new column, 350 points further right.
-         cb.Esenatextoalineado(0, datas[4] +" "+ datas[5], xg = xg + 350, yg, 0);
-         cb.Esenatextoalineado(0, datas[6], xg + 120, yg, 0);
+         cb.ShowTextAligned(0, datas[4] +" "+ datas[5], xg = xg + 350, yg, 0);
+         cb.ShowTextAligned(0, datas[6], xg + 120, yg, 0);
           yg -= fl * 2.9F;
          //RNC
 
@@ -2068,49 +2068,49 @@ namespace TriSaletaxSuport
          // 11 right-aligned boxes, with a 1.4-step gap before the last four, the same layout as
          // the 2915 form.
          if (rnc.Length > 10)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 11, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 11, 1), xc1, yc1, 0);
          xc1 += tipor;
 
          if (rnc.Length > 9)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 10, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 10, 1), xc1, yc1, 0);
          xc1 += tipor;
 
 
          if (rnc.Length > 8)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 9, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 9, 1), xc1, yc1, 0);
          xc1 += tipor;
 
          if (rnc.Length > 7)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 8, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 8, 1), xc1, yc1, 0);
          xc1 += tipor;
 
 
          if (rnc.Length > 6)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 7, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 7, 1), xc1, yc1, 0);
          xc1 += tipor;
 
          if (rnc.Length > 5)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 6, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 6, 1), xc1, yc1, 0);
          xc1 += tipor;
 
          if (rnc.Length > 4)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 5, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 5, 1), xc1, yc1, 0);
          xc1 += tipor*1.4f;
 
          if (rnc.Length > 3)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 4, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 4, 1), xc1, yc1, 0);
          xc1 += tipor;
 
          if (rnc.Length > 2)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 3, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 3, 1), xc1, yc1, 0);
          xc1 += tipor;
 
          if (rnc.Length > 1)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 2,1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 2,1), xc1, yc1, 0);
          xc1 += tipor;
 
          if (rnc.Length>0)
-             cb.Esenatextoalineado(0, rnc.Substring(rnc.Length - 1, 1), xc1, yc1, 0);
+             cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 1, 1), xc1, yc1, 0);
 
 
          // Moves back 33.4 box widths (504.34 points) from the last box to the start of the next
@@ -2128,36 +2128,36 @@ namespace TriSaletaxSuport
          
          // 6 right-aligned boxes for datas[9].
          if (valno1.Length > 5)
-             cb.Esenatextoalineado(0, valno1.Substring(valno1.Length - 6, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 6, 1), xc1, yg, 0);
          xc1 += tipor;
 
          if (valno1.Length > 4)
-             cb.Esenatextoalineado(0, valno1.Substring(valno1.Length - 5, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 5, 1), xc1, yg, 0);
          xc1 += tipor;
 
 
          if (valno1.Length > 3)
-             cb.Esenatextoalineado(0, valno1.Substring(valno1.Length - 4, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 4, 1), xc1, yg, 0);
          xc1 += tipor;
 
          if (valno1.Length > 2)
-             cb.Esenatextoalineado(0, valno1.Substring(valno1.Length - 3, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 3, 1), xc1, yg, 0);
          xc1 += tipor;
 
 
          if (valno1.Length > 1)
-             cb.Esenatextoalineado(0, valno1.Substring(valno1.Length - 2, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 2, 1), xc1, yg, 0);
          xc1 += tipor;
 
          if (valno1.Length > 0)
-             cb.Esenatextoalineado(0, valno1.Substring(valno1.Length - 1, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 1, 1), xc1, yg, 0);
 
 
          yg += fl * 0.3f;
          // datas[10] is written as free text 200 points right of the last box.
          xc1 += 200;
 
-         cb.Esenatextoalineado(0, datas[10], xc1, yg, 0);
+         cb.ShowTextAligned(0, datas[10], xc1, yg, 0);
 
          string valno = datas[11];
 
@@ -2178,42 +2178,42 @@ namespace TriSaletaxSuport
 
          
          if (valno.Length > 8)
-             cb.Esenatextoalineado(0, valno.Substring(valno.Length - 9, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno.Substring(valno.Length - 9, 1), xc1, yg, 0);
          xc1 += tipor;
 
          if (valno.Length > 7)
-             cb.Esenatextoalineado(0, valno.Substring(valno.Length - 8, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno.Substring(valno.Length - 8, 1), xc1, yg, 0);
          xc1 += tipor;
 
 
          if (valno.Length > 6)
-             cb.Esenatextoalineado(0, valno.Substring(valno.Length - 7, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno.Substring(valno.Length - 7, 1), xc1, yg, 0);
          xc1 += tipor;
 
          if (valno.Length > 5)
-             cb.Esenatextoalineado(0, valno.Substring(valno.Length - 6, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno.Substring(valno.Length - 6, 1), xc1, yg, 0);
          xc1 += tipor;
 
 
          if (valno.Length > 4)
-             cb.Esenatextoalineado(0, valno.Substring(valno.Length - 5, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno.Substring(valno.Length - 5, 1), xc1, yg, 0);
          xc1 += tipor;
 
          if (valno.Length > 3)
-             cb.Esenatextoalineado(0, valno.Substring(valno.Length - 4, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno.Substring(valno.Length - 4, 1), xc1, yg, 0);
          xc1 += tipor;
 
 
          if (valno.Length > 2)
-             cb.Esenatextoalineado(0, valno.Substring(valno.Length - 3, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno.Substring(valno.Length - 3, 1), xc1, yg, 0);
          xc1 += tipor;
 
          if (valno.Length > 1)
-             cb.Esenatextoalineado(0, valno.Substring(valno.Length - 2, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno.Substring(valno.Length - 2, 1), xc1, yg, 0);
          xc1 += tipor;
 
          if (valno.Length > 0)
-             cb.Esenatextoalineado(0, valno.Substring(valno.Length - 1, 1), xc1, yg, 0);
+             cb.ShowTextAligned(0, valno.Substring(valno.Length - 1, 1), xc1, yg, 0);
 
 
 
@@ -2232,105 +2232,105 @@ namespace TriSaletaxSuport
          // Checkboxes get an 8-point "X" only when the entry is exactly "1". Each row is about one
          // fl lower than the last.
          if (datas[43] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
 
          yg -= fl * 0.85f;
          if (datas[44] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
 
          yg -= fl * 1f;
          if (datas[45] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
 
          yg -= fl * 1f;
          if (datas[46] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
          // Some options carry a text value beside them. It is written whether or not the box is
          // ticked, 1 point higher than the X.
-         cb.Esenatextoalineado(0, datas[12], xg + 112, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[12], xg + 112, yg + 1, 0);
 
 
          yg -= fl * 1f;
          if (datas[47] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
-         cb.Esenatextoalineado(0, datas[13], xg + 242, yg + 1, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
+         cb.ShowTextAligned(0, datas[13], xg + 242, yg + 1, 0);
 
          yg -= fl * 1f;
          if (datas[48]== "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
-         cb.Esenatextoalineado(0, datas[14], xg + 185, yg + 1, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
+         cb.ShowTextAligned(0, datas[14], xg + 185, yg + 1, 0);
 
 
          yg -= fl * 1f;
          if (datas[49] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
-         cb.Esenatextoalineado(0, datas[15], xg + 440, yg + 1, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
+         cb.ShowTextAligned(0, datas[15], xg + 440, yg + 1, 0);
 
          yg -= fl * 1f;
          if (datas[50] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
          yg -= fl * 1f;
          if (datas[51] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
-         cb.Esenatextoalineado(0, datas[16], xg + 118, yg + 1, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
+         cb.ShowTextAligned(0, datas[16], xg + 118, yg + 1, 0);
 
 
          yg -= fl * 1.3F;
-         cb.Esenatextoalineado(0, datas[17], xg + 105, yg + 1, 0);
-         cb.Esenatextoalineado(0, datas[18], xg + 345, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[17], xg + 105, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[18], xg + 345, yg + 1, 0);
          yg -= fl * 1.9F;
 
 
          if (datas[52] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
 
          yg -= fl * 1f;
          if (datas[53] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
          yg -= fl * 1f;
          if (datas[54] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
          yg -= fl * 1f;
          if (datas[55] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
          yg -= fl * 1f;
          if (datas[56] == "1")
-             cb.Esenatextoalineado(0, "X", xg, yg, 0);
+             cb.ShowTextAligned(0, "X", xg, yg, 0);
 
          //5 parte
 
          xg = xg - 18;
          // The lower block starts 18 points left of the checkbox column.
          yg = yg - (fl * 3.2f);
-         cb.Esenatextoalineado(0, datas[19], xg , yg + 1, 0);
+         cb.ShowTextAligned(0, datas[19], xg , yg + 1, 0);
          yg -= fl * 1.2F;
-         cb.Esenatextoalineado(0, datas[20], xg, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[20], xg, yg + 1, 0);
          yg -= fl * 1.2F;
-         cb.Esenatextoalineado(0, datas[21], xg, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[21], xg, yg + 1, 0);
          yg -= fl * 1.1F;
-         cb.Esenatextoalineado(0, datas[22], xg, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[22], xg, yg + 1, 0);
          yg -= fl * 1.1F;
-         cb.Esenatextoalineado(0, datas[23], xg, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[23], xg, yg + 1, 0);
 
          // A gap of 9 × fl (108.9 points) skips down to the line for datas[7].
          yg -= fl * 9F;
-         cb.Esenatextoalineado(0, datas[7], xg, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[7], xg, yg + 1, 0);
 
 
          cb.SetFontAndSize(bf, 7);
          yg -= fl * 1.2F;
          // The signature line uses 7-point text; the combined values are joined with fixed
          // separators, so an empty part still leaves its "-" or double space.
-         cb.Esenatextoalineado(0, datas[31] + "  " + datas[30], xg, yg - 11, 0);
-         cb.Esenatextoalineado(0, datas[29] , xg + 158, yg + 1, 0);
-         cb.Esenatextoalineado(0, datas[28], xg + 260, yg + 1, 0);
-         cb.Esenatextoalineado(0, datas[27], xg + 330, yg + 1, 0);
-         cb.Esenatextoalineado(0, datas[32] + "-" + datas[33] + "-" + datas[34], xg + 450, yg - 10, 0);
+         cb.ShowTextAligned(0, datas[31] + "  " + datas[30], xg, yg - 11, 0);
+         cb.ShowTextAligned(0, datas[29] , xg + 158, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[28], xg + 260, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[27], xg + 330, yg + 1, 0);
+         cb.ShowTextAligned(0, datas[32] + "-" + datas[33] + "-" + datas[34], xg + 450, yg - 10, 0);
 
 
 
          //FIRMAS Y NOMBRE AGENTE        
-         cb.Esenatextoalineado(2, c.Company, x, y - y + 2, 0);
+         cb.ShowTextAligned(2, c.Company, x, y - y + 2, 0);
          cb.EndText();
 
          // Drawn after all data so VOID covers it. x and y are still the page width and height
@@ -2339,7 +2339,7 @@ namespace TriSaletaxSuport
          {
              cb.SetFontAndSize(bf, 170);
              cb.BeginText();
-             cb.Esenatextoalineado(2, "VOID", x - 20f, y - 352, 0);
+             cb.ShowTextAligned(2, "VOID", x - 20f, y - 352, 0);
              cb.EndText();
          }
      
