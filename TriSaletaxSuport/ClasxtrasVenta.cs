@@ -93,10 +93,8 @@ namespace TriSaletaxSuport
                     reader = new PdfReader(pdfTemplate);
                     int n = reader.NumberOfPages;
                     Rectangle pageSize = reader.GetPageSize(pageNumber);
-                    float x = pageSize.Width;
-		            float y = pageSize.Height;
-		            float width = x;
-		            float height =  y;
+                    float width = pageSize.Width;
+		            float height = pageSize.Height;
                     float ww = width;
                     float hh = height;
                     // distancia, 12.1 points, is the base line pitch. Every vertical move below is
@@ -1036,10 +1034,8 @@ namespace TriSaletaxSuport
                 reader = new PdfReader(pdfTemplate);
                 int n = reader.NumberOfPages;
                 Rectangle pageSize = reader.GetPageSize(pageNumber);
-                float x = pageSize.Width;
-		        float y = pageSize.Height;
-		        float width = x;
-		        float height =  y;
+                float width = pageSize.Width;
+		        float height = pageSize.Height;
                 float ww = width;
                 float hh = height;
                 float distancia = 12.1f;
@@ -1881,10 +1877,8 @@ namespace TriSaletaxSuport
                 reader = new PdfReader(pdfTemplate);
                 int n = reader.NumberOfPages;
                 Rectangle pageSize = reader.GetPageSize(pageNumber);
-                float x = pageSize.Width;
-		        float y = pageSize.Height;
-		        float width = x;
-		        float height =  y;
+                float width = pageSize.Width;
+		        float height = pageSize.Height;
                 float ww = width;
                 float hh = height;
                 float distancia = 12.1f;
@@ -2710,10 +2704,8 @@ namespace TriSaletaxSuport
                 reader = new PdfReader(pdfTemplate);
                 int n = reader.NumberOfPages;
                 Rectangle pageSize = reader.GetPageSize(pageNumber);
-                float x = pageSize.Width;
-		        float y = pageSize.Height;
-		        float width = x;
-		        float height =  y;
+                float width = pageSize.Width;
+		        float height = pageSize.Height;
                 float ww = width;
                 float hh = height;
                 float distancia = 12.1f;

@@ -124,7 +124,7 @@ namespace TriSaletaxSuport
                     float yg = y;
                    // fl is the vertical step unit in points; row gaps are written as multiples of
                    // it, e.g. fl * 2.2 = 26.62.
-                   float fl = (float)12.1;
+                   float fl = 12.1f;
 
                     pdf_generado = Direcion_Generar_pdf + "SaletaxH.pdf";
 
@@ -1413,7 +1413,7 @@ namespace TriSaletaxSuport
 
                   float xg = x;
                   float yg = y;
-                  float fl = (float)12.1;
+                  float fl = 12.1f;
 
                   pdf_generado = Direcion_Generar_pdf + "Saletax2.pdf";
 
@@ -2000,7 +2000,7 @@ namespace TriSaletaxSuport
 
          float xg = x;
          float yg = y;
-         float fl = (float)12.1;
+         float fl = 12.1f;
 
          pdf_generado = Direcion_Generar_pdf + "CarolinaSalet.pdf";
 
