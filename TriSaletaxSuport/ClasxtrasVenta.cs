@@ -80,7 +80,7 @@ namespace TriSaletaxSuport
             bool valor = false;
 
                 float agrego = 0;
-                float intervoter = 0;
+                float intervalo = 0;
                 float hfila = 0;
                 PdfReader reader = null;
                 Document document = null;
@@ -138,10 +138,10 @@ namespace TriSaletaxSuport
                     ww = ww - 570;
                     cb.BeginText();
                     cb.ShowTextAligned(0, datas[18], ww, hh, 0);
-                    // intervoter is the horizontal step between boxes. It starts at 12.5 here and
+                    // intervalo is the horizontal step between boxes. It starts at 12.5 here and
                     // is later changed in place, so its value at any row depends on every
                     // adjustment made above it.
-                    intervoter = 12.5f;
+                    intervalo = 12.5f;
                     basurita = datas[20];
                     // These Replace calls remove backslash, slash, hyphen, period and comma, so
                     // separators typed by the user do not take a box. Spaces and letters are kept
@@ -168,33 +168,33 @@ namespace TriSaletaxSuport
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
                     // agrego advances whether or not the box above was drawn. That keeps every
                     // later character in its own fixed box whatever the value's length.
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                     // A step of 1.6 × 12.5 = 20 points instead of 12.5 widens the gap after the
                     // second box, so this row reads as two boxes then seven. The x values are 294,
                     // 306.5, 326.5, 339, 351.5, 364, 376.5, 389 and 401.5.
-                    agrego = agrego + 1.6f * intervoter;
+                    agrego = agrego + 1.6f * intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                     // 3 × 12.1 = 36.3. The first text line below the identifier row sits at H −
@@ -224,30 +224,30 @@ namespace TriSaletaxSuport
                     cb.SetFontAndSize(bf, 10f);
                     if (basurita.Length > 8)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
-                    agrego = agrego + 1.6f * intervoter;
+                    agrego = agrego + 1.6f * intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                    agrego = agrego + 1.6f * intervoter;
+                    agrego = agrego + 1.6f * intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
 
@@ -257,9 +257,9 @@ namespace TriSaletaxSuport
                     basurita = basurita.Replace("-", "");
                     basurita = basurita.Replace(".", "");
                     basurita = basurita.Replace(",", "");
-                    // intervoter is 12.3 from here on. The date pairs below use this pitch, and
+                    // intervalo is 12.3 from here on. The date pairs below use this pitch, and
                     // the amount pitch is built from it, so changing this shifts every later box.
-                    intervoter = intervoter - 0.2f;
+                    intervalo = intervalo - 0.2f;
                     agrego = 280;
                     // 2.1 × 12.1 = 25.41 below the previous identifier row, so this row's y is H −
                     // 203.71. The eight boxes start at x 280.
@@ -268,30 +268,30 @@ namespace TriSaletaxSuport
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
 
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
                     // 1.2 × 12.3 = 14.76 instead of 12.3 groups datas[21] as three boxes then
                     // five: 280, 292.3, 304.6, 319.36, 331.66, 343.96, 356.26, 368.56.
-                    agrego = agrego + 1.2f * intervoter;
+                    agrego = agrego + 1.2f * intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
 
                     if (basurita.Length != 0)
@@ -336,7 +336,7 @@ namespace TriSaletaxSuport
                     // fills only the right box, and "12345" prints "45".
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -348,7 +348,7 @@ namespace TriSaletaxSuport
                     agrego = agrego + 30;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -356,7 +356,7 @@ namespace TriSaletaxSuport
                     agrego = agrego + 45;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -364,7 +364,7 @@ namespace TriSaletaxSuport
                     agrego = agrego + 90;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -372,7 +372,7 @@ namespace TriSaletaxSuport
                     agrego = agrego + 32;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -380,7 +380,7 @@ namespace TriSaletaxSuport
                     agrego = agrego + 47;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -390,8 +390,8 @@ namespace TriSaletaxSuport
                     // 149.2, which is 462.8 on a 612-wide page.
                     agrego = agrego + 55;
                     // Adding 3 to 12.3 gives 15.3, the pitch for all sixteen amount rows. Earlier
-                    // adjustments to intervoter therefore also move the amount columns.
-                    intervoter = intervoter + 3;
+                    // adjustments to intervalo therefore also move the amount columns.
+                    intervalo = intervalo + 3;
                     // Agregox keeps the x of the first amount box. Each later amount row restarts
                     // there, because drawing a row leaves agrego at that row's last box.
                     float Agregox = agrego;
@@ -414,28 +414,28 @@ namespace TriSaletaxSuport
                     // leading characters are dropped without any error.
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                     // 1.85 × 15.3 = 28.305 instead of 15.3 sets the last two characters apart from
                     // the six before them. The boxes sit at Agregox + 0, 15.3, 30.6, 45.9, 61.2,
                     // 76.5, 104.805 and 120.105.
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -454,25 +454,25 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // Another 18.15 down for datas[2], at H − 342.86.
@@ -488,27 +488,27 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
 
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // Another 18.15 down for datas[3], at H − 361.01.
@@ -524,26 +524,26 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -562,26 +562,26 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -597,25 +597,25 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -631,27 +631,27 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
 
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 21.78 down for datas[7].
@@ -666,25 +666,25 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -700,25 +700,25 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 18.15 down for datas[9].
@@ -734,25 +734,25 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 21.78 down for datas[10].
@@ -769,28 +769,28 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
 
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 1.4 × 12.1 = 16.94 down for datas[11].
@@ -805,27 +805,27 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
 
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
 
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 21.78 down for datas[12].
@@ -841,25 +841,25 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 16.94 down for datas[13].
@@ -875,25 +875,25 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                     // 1.6 × 12.1 = 19.36 down for datas[14].
@@ -908,25 +908,25 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -943,26 +943,26 @@ namespace TriSaletaxSuport
                     basurita = miutil.quitqcoma(basurita);
                     if (basurita.Length > 7)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 6)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 5)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 4)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 3)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length > 2)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                    agrego = agrego + 1.85f * intervoter;
+                    agrego = agrego + 1.85f * intervalo;
 
                     if (basurita.Length > 1)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                    agrego = agrego + intervoter;
+                    agrego = agrego + intervalo;
                     if (basurita.Length != 0)
                         cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1021,7 +1021,7 @@ namespace TriSaletaxSuport
             bool valor = false;
 
             float agrego = 0;
-            float intervoter = 0;
+            float intervalo = 0;
             float hfila = 0;
             PdfReader reader = null;
             Document document = null;
@@ -1062,7 +1062,7 @@ namespace TriSaletaxSuport
                 cb.BeginText();
                 cb.ShowTextAligned(0, datas[49], ww, hh, 0);
                 // The starting step here is 13 points, not the 12.5 used by Carolina.
-                intervoter = 13;
+                intervalo = 13;
                 basurita = datas[21];
                 basurita = basurita.Replace("\\", "");
                 basurita = basurita.Replace("/", "");
@@ -1076,27 +1076,27 @@ namespace TriSaletaxSuport
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
 
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // datas[48] is drawn 36.3 lower, at H − 158.3.
@@ -1118,37 +1118,37 @@ namespace TriSaletaxSuport
                 // 302.
                 hfila = hfila - (distancia * 3.6f);
                 cb.SetFontAndSize(bf, 10f);
-                // intervoter becomes 12.1 and stays so for the later identifier row and the
+                // intervalo becomes 12.1 and stays so for the later identifier row and the
                 // two-character fields.
-                intervoter = intervoter - 0.9f;
+                intervalo = intervalo - 0.9f;
                 if (basurita.Length > 8)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
                 // 1.5 × 12.1 = 18.15, and later 1.6 × 12.1 = 19.36, group datas[46] three, two,
                 // four: 302, 314.1, 326.2, 344.35, 356.45, 375.81, 387.91, 400.01, 412.11.
-                agrego = agrego + 1.5f * intervoter;
+                agrego = agrego + 1.5f * intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                agrego = agrego + 1.6f * intervoter;
+                agrego = agrego + 1.6f * intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
 
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // The address lines go to H − 194.6, H − 205.49 and H − 216.38.
@@ -1173,29 +1173,29 @@ namespace TriSaletaxSuport
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 // One wider step (19.36) after the second box groups datas[47] as two then seven.
-                agrego = agrego + 1.6f * intervoter;
+                agrego = agrego + 1.6f * intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // 3.2 × 12.1 = 38.72 below the address line, at H − 255.1. ww moves 23 right to W
@@ -1229,7 +1229,7 @@ namespace TriSaletaxSuport
                 basurita = datas[35];
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1237,7 +1237,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 17;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1245,7 +1245,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 30;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1255,7 +1255,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 120;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1263,7 +1263,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 15;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1271,7 +1271,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 30;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1280,7 +1280,7 @@ namespace TriSaletaxSuport
                 hh = hh - (distancia * 2.5f);
                 agrego = agrego + 58;
                 // 12.1 + 2.9 = 15, the amount pitch for this form.
-                intervoter = intervoter + 2.9f;
+                intervalo = intervalo + 2.9f;
                  float Agregox = agrego;
                 basurita = datas[0];
                 if (!miutil.ContieneCaracter(basurita, '.'))
@@ -1295,27 +1295,27 @@ namespace TriSaletaxSuport
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
                 // Two wider steps of 1.3 × 15 = 19.5, after the third and sixth boxes, group
                 // amounts three, three, two: Agregox + 0, 15, 30, 49.5, 64.5, 79.5, 99, 114.
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1330,25 +1330,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 // This form's row drops differ from the other three: 1.7 here, 1.8 before
@@ -1365,25 +1365,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.8f);
@@ -1398,25 +1398,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1433,26 +1433,26 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1467,25 +1467,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.7f);
@@ -1499,25 +1499,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1532,26 +1532,26 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.9f);
@@ -1565,25 +1565,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.50f);
@@ -1598,25 +1598,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.8f);
@@ -1632,27 +1632,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
@@ -1666,27 +1666,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.8f);
@@ -1701,25 +1701,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
@@ -1734,25 +1734,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.7f);
@@ -1766,25 +1766,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1799,27 +1799,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.3f * intervoter;
+                agrego = agrego + 1.3f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -1864,7 +1864,7 @@ namespace TriSaletaxSuport
             bool valor = false;
 
             float agrego = 0;
-            float intervoter = 0;
+            float intervalo = 0;
             float hfila = 0;
             PdfReader reader = null;
             Document document = null;
@@ -1904,7 +1904,7 @@ namespace TriSaletaxSuport
                 ww = ww - 570;
                 cb.BeginText();
                 cb.ShowTextAligned(0, datas[19], ww, hh, 0);
-                intervoter = 12.15f;
+                intervalo = 12.15f;
                 basurita = datas[20];
                 basurita = basurita.Replace("\\", "");
                 basurita = basurita.Replace("/", "");
@@ -1917,32 +1917,32 @@ namespace TriSaletaxSuport
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
                 // 1.6 × 12.15 = 19.44 after the second box groups the row two and seven: 294,
                 // 306.15, 325.59, 337.74, 349.89, 362.04, 374.19, 386.34, 398.49.
-                agrego = agrego + 1.6f * intervoter;
+                agrego = agrego + 1.6f * intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
 
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // 3.1 × 12.1 = 37.51, putting the first address line at H − 169.51.
@@ -1968,28 +1968,28 @@ namespace TriSaletaxSuport
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego,  hfila, 0);
-                agrego = agrego + 1.6f * intervoter;
+                agrego = agrego + 1.6f * intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego,  hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                agrego = agrego + 1.6f * intervoter;
+                agrego = agrego + 1.6f * intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego,  hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego,  hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 basurita = datas[21];
@@ -1998,33 +1998,33 @@ namespace TriSaletaxSuport
                 basurita = basurita.Replace("-", "");
                 basurita = basurita.Replace(".", "");
                 basurita = basurita.Replace(",", "");
-                // intervoter becomes 11.95. datas[21] then starts at x 280, 25.41 lower, at H −
+                // intervalo becomes 11.95. datas[21] then starts at x 280, 25.41 lower, at H −
                 // 197.29, grouped three and five by a 14.34 step.
-                intervoter = intervoter - 0.2f;
+                intervalo = intervalo - 0.2f;
                 agrego = 280;
                 hfila = hfila - (distancia * 2.1f);
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
-                agrego = agrego + 1.2f * intervoter;
+                agrego = agrego + 1.2f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // Marks start 29.04 below the last address line, at H − 220.33. The columns are at
@@ -2060,7 +2060,7 @@ namespace TriSaletaxSuport
                 basurita = datas[36];
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2068,7 +2068,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 27;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2076,7 +2076,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 45;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2084,7 +2084,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 85;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2092,7 +2092,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 32;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2100,7 +2100,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 43;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2108,7 +2108,7 @@ namespace TriSaletaxSuport
                 hh = hh - (distancia * 2.6f);
                 agrego = agrego + 55;
                 // 11.95 + 3 = 14.95, the amount pitch for this form.
-                intervoter = intervoter + 3;
+                intervalo = intervalo + 3;
                  float Agregox = agrego;
                 basurita = datas[0];
                 if (!miutil.ContieneCaracter(basurita, '.'))
@@ -2123,27 +2123,27 @@ namespace TriSaletaxSuport
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
                 // 1.7 × 14.95 = 25.415 before the last two boxes. The rest of the row steps by
                 // 14.95.
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2158,25 +2158,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.5f);
@@ -2191,25 +2191,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.5f);
@@ -2224,25 +2224,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2260,26 +2260,26 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2294,25 +2294,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2327,27 +2327,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
@@ -2361,25 +2361,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.9f);
@@ -2394,25 +2394,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
@@ -2427,25 +2427,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
@@ -2460,25 +2460,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
@@ -2493,27 +2493,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.7f);
@@ -2527,25 +2527,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
@@ -2560,25 +2560,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
@@ -2592,25 +2592,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2625,27 +2625,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2691,7 +2691,7 @@ namespace TriSaletaxSuport
             bool valor = false;
 
             float agrego = 0;
-            float intervoter = 0;
+            float intervalo = 0;
             float hfila = 0;
             PdfReader reader = null;
             Document document = null;
@@ -2732,7 +2732,7 @@ namespace TriSaletaxSuport
                 ww = ww - 570;
                 cb.BeginText();
                 cb.ShowTextAligned(0, datas[19], ww, hh, 0);
-                intervoter = 12.15f;
+                intervalo = 12.15f;
                 basurita = datas[47];
                 basurita = basurita.Replace("\\", "");
                 basurita = basurita.Replace("/", "");
@@ -2747,30 +2747,30 @@ namespace TriSaletaxSuport
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
-                agrego = agrego + 1.6f * intervoter;
+                agrego = agrego + 1.6f * intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
 
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 hh = hh - (distancia * 3.1f);
@@ -2795,28 +2795,28 @@ namespace TriSaletaxSuport
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 8)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 9, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego,  hfila, 0);
-                agrego = agrego + 1.6f * intervoter;
+                agrego = agrego + 1.6f * intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego,  hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                agrego = agrego + 1.6f * intervoter;
+                agrego = agrego + 1.6f * intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego,  hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego,  hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 // datas[21] stays in the third row: eight boxes from x 280, pitch 11.95, grouped
@@ -2827,31 +2827,31 @@ namespace TriSaletaxSuport
                 basurita = basurita.Replace("-", "");
                 basurita = basurita.Replace(".", "");
                 basurita = basurita.Replace(",", "");
-                intervoter = intervoter - 0.2f;
+                intervalo = intervalo - 0.2f;
                 agrego = 280;
                 hfila = hfila - (distancia * 2.1f);
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hfila, 0);
-                agrego = agrego + 1.2f * intervoter;
+                agrego = agrego + 1.2f * intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hfila, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hfila, 0);
                 hh = hh - (distancia * 2.4f);
@@ -2882,7 +2882,7 @@ namespace TriSaletaxSuport
                 basurita = datas[36];
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2890,7 +2890,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 27;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2898,7 +2898,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 45;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2906,7 +2906,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 85;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2914,7 +2914,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 32;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2922,7 +2922,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 43;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2930,7 +2930,7 @@ namespace TriSaletaxSuport
                 agrego = agrego + 55;
                 // The amount pitch is 14.95, and the wider 25.415 step comes before the last two
                 // boxes, as on Caguas.
-                intervoter = intervoter + 3;
+                intervalo = intervalo + 3;
                  float Agregox = agrego;
                 basurita = datas[0];
                 if (!miutil.ContieneCaracter(basurita, '.'))
@@ -2945,25 +2945,25 @@ namespace TriSaletaxSuport
                 cb.SetFontAndSize(bf, 10f);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego,  hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -2978,25 +2978,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.5f);
@@ -3011,25 +3011,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.5f);
@@ -3044,25 +3044,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -3080,26 +3080,26 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -3114,25 +3114,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -3147,27 +3147,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
@@ -3181,25 +3181,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.9f);
@@ -3214,25 +3214,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
@@ -3247,25 +3247,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.6f);
@@ -3280,27 +3280,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
@@ -3314,27 +3314,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.7f);
@@ -3348,25 +3348,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
@@ -3381,25 +3381,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
                 hh = hh - (distancia * 1.4f);
@@ -3413,25 +3413,25 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
@@ -3446,27 +3446,27 @@ namespace TriSaletaxSuport
                 basurita = miutil.quitqcoma(basurita);
                 if (basurita.Length > 7)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 8, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 6)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 7, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 5)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 6, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 4)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 5, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 3)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 4, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length > 2)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 3, 1), agrego, hh, 0);
 
-                agrego = agrego + 1.7f * intervoter;
+                agrego = agrego + 1.7f * intervalo;
 
                 if (basurita.Length > 1)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 2, 1), agrego, hh, 0);
-                agrego = agrego + intervoter;
+                agrego = agrego + intervalo;
                 if (basurita.Length != 0)
                     cb.ShowTextAligned(0, basurita.Substring(basurita.Length - 1, 1), agrego, hh, 0);
 
