@@ -1501,9 +1501,8 @@ namespace TriSaletaxSuport
 				// The month on screen is folded into the list before writing, so edits not yet
 				// saved with the button are kept.
 				updaterecordventamensualmun();
-				string[] objStr = new string[10];
 				ventamensualmun.TrimToSize();
-				objStr = new string[ventamensualmun.Count];
+				string[] objStr = new string[ventamensualmun.Count];
 				// CopyTo into a string[] needs every element to be a string. All entries come from
 				// text boxes, string literals or the loaded string array.
 				ventamensualmun.CopyTo(objStr);
@@ -1521,7 +1520,7 @@ namespace TriSaletaxSuport
 		{
 			try
 			{
-				bool valado = false;
+				bool hallado = false;
 
 				// Records are flat runs of 33 strings. Each run holds "separador", the sixteen
 				// amount boxes textBox180..195 at t+1..t+16, the town at t+17, the filing dates
@@ -1556,11 +1555,11 @@ namespace TriSaletaxSuport
 						ventamensualmun[t+22] = textBox203.Text; 						     
 						ventamensualmun[t+23] = textBox204.Text; 						     
 						
-						valado = true;
+						hallado = true;
 						
 					}
 				}
-				if(!valado)
+				if(!hallado)
 				{
 					// This append order must stay in step with the t+n offsets used above and in
 					// Escojerreventamensualmun. Shifting one entry misaligns every record read
@@ -1649,7 +1648,7 @@ namespace TriSaletaxSuport
 			try
 			{
 
-				bool valado = false;
+				bool hallado = false;
 				string anio = textBox201.Text;
 
 				for(int t = 0; t < ventamensualmun.Count-10; t++)
@@ -1685,14 +1684,14 @@ namespace TriSaletaxSuport
 						textBox202.Text = ventamensualmun[t+21].ToString();  
 						textBox203.Text = ventamensualmun[t+22].ToString();  
 						textBox204.Text = ventamensualmun[t+23].ToString();
-						valado = true;
+						hallado = true;
 						if(ventamensualmun[t+20].ToString() == anio)
 						{
 							break;
 						}
 					}
 				}
-				return valado;
+				return hallado;
 				
 			}
 			catch(Exception ex)
