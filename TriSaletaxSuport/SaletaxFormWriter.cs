@@ -122,9 +122,9 @@ namespace TriSaletaxSuport
 
                     float xg = x;
                     float yg = y;
-                   // fl is the vertical step unit in points; row gaps are written as multiples of
-                   // it, e.g. fl * 2.2 = 26.62.
-                   float fl = 12.1f;
+                   // distancia is the vertical step unit in points; row gaps are written as multiples of
+                   // it, e.g. distancia * 2.2 = 26.62.
+                   float distancia = 12.1f;
 
                     pdf_generado = Direcion_Generar_pdf + "SaletaxH.pdf";
 
@@ -157,13 +157,13 @@ namespace TriSaletaxSuport
 
                     cb.BeginText();
 
-                    yg = yg - (fl * 9.2f);
+                    yg = yg - (distancia * 9.2f);
                     xg = xg - 275;
 
                     cb.ShowTextAligned(0, datas[18], xg, yg, 0);
-                    yg = yg - (fl * 2);
+                    yg = yg - (distancia * 2);
 
-                    float tipor = 15.6F;
+                    float intervalo = 15.6F;
                     string valnito = datas[19];
 
                     // Separators are removed before counting characters, so they never take a box:
@@ -184,48 +184,48 @@ namespace TriSaletaxSuport
         // keeps only its last 11 characters.
         if (valnito.Length > 10)
               cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 9)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
 
         if (valnito.Length > 7)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 6)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
 
         if (valnito.Length > 4)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xc1, yc1, 0);
         // The wider step (1.4 × 15.6 = 21.84) skips the gap between the two groups of boxes on the
         // form.
-        xc1 += tipor * 1.4f;
+        xc1 += intervalo * 1.4f;
 
         if (valnito.Length > 3)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 2)
           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
 
         if (valnito.Length > 1)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
@@ -233,7 +233,7 @@ namespace TriSaletaxSuport
 
 
 
-        yc1 += fl * 1.2F;
+        yc1 += distancia * 1.2F;
 
 
                                 // Text mode is closed before drawing ellipses, because PDF path
@@ -243,7 +243,7 @@ namespace TriSaletaxSuport
 
                                 // The mark positions are taken from where the digit row ended, so
                                 // lengthening that row moves the marks too.
-                                xc1 += tipor * 1.1f;
+                                xc1 += intervalo * 1.1f;
 
            
         // A mark is drawn only for the exact string "1"; any other value, including "true" or "
@@ -259,8 +259,8 @@ namespace TriSaletaxSuport
         }
 
        
-        // The second option sits 0.7 × fl (8.47 points) below the first, at the same x.
-        yc1 -= fl * 0.7F;
+        // The second option sits 0.7 × distancia (8.47 points) below the first, at the same x.
+        yc1 -= distancia * 0.7F;
         if (datas[24] == "1")
         {
             cb.Ellipse(xc1 + 0, yc1, xc1 + 12, yc1 + 7);
@@ -273,10 +273,10 @@ namespace TriSaletaxSuport
         cb.BeginText();
 
 
-        yc1 -= fl * 2.9f;
+        yc1 -= distancia * 2.9f;
         // Steps back 10.8 box widths (168.48 points) from the mark column to the start of the next
         // row.
-        xc1 -= tipor * 10.8f;
+        xc1 -= intervalo * 10.8f;
 
         valnito = datas[20];
 
@@ -292,37 +292,37 @@ namespace TriSaletaxSuport
         // appear.
         if (valnito.Length > 8)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
 
         if (valnito.Length > 5)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 4)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 3)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 0)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
@@ -338,18 +338,18 @@ namespace TriSaletaxSuport
         valnito = valnito.Replace(",", "");
 
 
-        // A wider jump (1.8 × tipor) crosses from the 9-box group to the 2-box group.
-        xc1 += tipor * 1.8f;
+        // A wider jump (1.8 × intervalo) crosses from the 9-box group to the 2-box group.
+        xc1 += intervalo * 1.8f;
 
 
         if (valnito.Length > 1)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 0)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
 
-        xc1 += tipor * 1.0F;
+        xc1 += intervalo * 1.0F;
 
         // datas[21] is placed after datas[22] on the form, so the index order differs from the
         // left-to-right order.
@@ -366,15 +366,15 @@ namespace TriSaletaxSuport
         // 4 right-aligned boxes.
         if (valnito.Length > 3)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 2)
           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 1)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 0)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
@@ -383,10 +383,10 @@ namespace TriSaletaxSuport
     
         cb.EndText();
 
-        yc1 -= fl * 1.3F;
+        yc1 -= distancia * 1.3F;
 
         // Returns 14.7 box widths left to reach the mark column for datas[25].
-        xc1 -= tipor * 14.7f;
+        xc1 -= intervalo * 14.7f;
 
 
         if (datas[25] == "1")
@@ -412,54 +412,54 @@ namespace TriSaletaxSuport
         valnito = valnito.Replace(".", "");
         valnito = valnito.Replace(",", "");
 
-        yc1 -= fl * 1.5F;
-        xc1 += tipor * 1.25f;
+        yc1 -= distancia * 1.5F;
+        xc1 += intervalo * 1.25f;
 
 
         // 12 right-aligned boxes for datas[26].
         if (valnito.Length > 11)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 12, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 10)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 8)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 6)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 5)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 4)
           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 3)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 2)
           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 1)
           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xc1, yc1, 0);
-        xc1 += tipor;
+        xc1 += intervalo;
 
         if (valnito.Length > 0)
           cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xc1, yc1, 0);
@@ -467,9 +467,9 @@ namespace TriSaletaxSuport
 
         // The next fields are placed relative to the last box of datas[26], so xg and yg are
         // recomputed from xc1 and yc1 rather than kept.
-        yg = yc1 - fl * 8.7f;
+        yg = yc1 - distancia * 8.7f;
 
-        xg = xc1 - tipor * 5f;
+        xg = xc1 - intervalo * 5f;
 
 
         valnito = datas[13];
@@ -484,7 +484,7 @@ namespace TriSaletaxSuport
         // Two boxes; a one-character value fills only the right box.
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
@@ -494,7 +494,7 @@ namespace TriSaletaxSuport
 
 
         // The "- 0" changes nothing; the gap between the 2-box groups is 1.2 box widths.
-        xg = xg + (tipor*1.2f)  -  0;
+        xg = xg + (intervalo*1.2f)  -  0;
 
         valnito = valnito.Replace("\\", "");
         valnito = valnito.Replace("/", "");
@@ -504,11 +504,11 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
-        xg += tipor*1.3f;
+        xg += intervalo*1.3f;
 
 
         valnito = datas[15];
@@ -522,15 +522,15 @@ namespace TriSaletaxSuport
         // 4 right-aligned boxes for datas[15].
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 0)
@@ -539,16 +539,16 @@ namespace TriSaletaxSuport
 
         // Moves far left (28 × 15.6 = 436.8 points) to write datas[27] as plain text in the
         // smaller 8-point size.
-        xg -= tipor * 28f;
-        yg -= fl * 2.7F;
+        xg -= intervalo * 28f;
+        yg -= distancia * 2.7F;
         cb.SetFontAndSize(bf, 8);
         cb.ShowTextAligned(0, datas[27], xg, yg, 0);
 
 
         // The font goes back to 10 points before the boxed copy of the same datas[27] value is
         // written below.
-        xg += tipor*21.4f;
-        yg -= fl * 2.8F;
+        xg += intervalo*21.4f;
+        yg -= distancia * 2.8F;
         cb.SetFontAndSize(bf, 10);
 
           valnito = datas[27];
@@ -563,39 +563,39 @@ namespace TriSaletaxSuport
         // 7 right-aligned boxes; with separators removed, "1,234.56" fills the last six.
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
 
     
-    // Goes back up 26.4 × fl (319.44 points) to the upper block that holds datas[0] to datas[12].
-    yg += fl * 26.4f;
+    // Goes back up 26.4 × distancia (319.44 points) to the upper block that holds datas[0] to datas[12].
+    yg += distancia * 26.4f;
 
 
-    xg += tipor * 9.7f;
+    xg += intervalo * 9.7f;
 
         valnito = datas[0];
 
@@ -606,58 +606,58 @@ namespace TriSaletaxSuport
         valnito = valnito.Replace(",", "");
 
 
-        // Each of datas[0] to datas[12] gets 11 right-aligned boxes on rows 2.2 × fl apart. After
-        // each row, xg -= tipor * 10 returns to the first box, because 11 boxes advance 10 steps.
+        // Each of datas[0] to datas[12] gets 11 right-aligned boxes on rows 2.2 × distancia apart. After
+        // each row, xg -= intervalo * 10 returns to the first box, because 11 boxes advance 10 steps.
         if (valnito.Length > 10)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
             //------NOMBRE
-        yg -= fl * 2.3F;
+        yg -= distancia * 2.3F;
         // 10 × 15.6 = 156 points, the distance the previous 11-box row advanced.
-        xg -= tipor * 10f;
+        xg -= intervalo * 10f;
 
         valnito = datas[1];
 
@@ -670,53 +670,53 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
         //--CONDOMINIO------
-        yg -= fl * 2.2F;
-        xg -= tipor * 10f;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10f;
 
         valnito = datas[2];
 
@@ -729,53 +729,53 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
             
         // CONPAÑIA
-        yg -= fl * 2.2F;
-        xg -= tipor * 10f;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10f;
 
         valnito = datas[3];
 
@@ -788,53 +788,53 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
 
-        yg -= fl * 2.2F;
-        xg -= tipor * 10f;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10f;
 
         valnito = datas[4];
 
@@ -847,52 +847,52 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
-        yg -= fl * 2.2F;
-        xg -= tipor * 10f;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10f;
 
         valnito = datas[5];
 
@@ -905,52 +905,52 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
-        yg -= fl * 2.2F;
-        xg -= tipor * 10F;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10F;
 
         valnito = datas[6];
 
@@ -963,52 +963,52 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
-        yg -= fl * 2.2F;
-        xg -= tipor * 10f;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10f;
 
         valnito = datas[7];
 
@@ -1021,51 +1021,51 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
-        yg -= fl * 2.2F;
-        xg -= tipor * 10f;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10f;
 
         valnito = datas[8];
 
@@ -1078,51 +1078,51 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
-        yg -= fl * 2.2F;
-        xg -= tipor * 10F;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10F;
 
         valnito = datas[9];
 
@@ -1135,51 +1135,51 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
-        yg -= fl * 2.2F;
-        xg -= tipor * 10F;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10F;
 
         valnito = datas[10];
 
@@ -1192,51 +1192,51 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
-        yg -= fl * 2.2F;
-        xg -= tipor * 10f;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10f;
 
         valnito = datas[11];
 
@@ -1249,52 +1249,52 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
 
-        yg -= fl * 2.2F;
-        xg -= tipor * 10f;
+        yg -= distancia * 2.2F;
+        xg -= intervalo * 10f;
 
         valnito = datas[12];
 
@@ -1307,46 +1307,46 @@ namespace TriSaletaxSuport
 
         if (valnito.Length > 10)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 11, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 9)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 10, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 8)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 9, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 7)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 8, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 6)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 7, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 5)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 6, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 4)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 5, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 3)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 4, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 2)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 3, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
 
         if (valnito.Length > 1)
            cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 2, 1), xg, yg, 0);
-        xg += tipor;
+        xg += intervalo;
 
         if (valnito.Length > 0)
             cb.ShowTextAligned(0, valnito.Substring(valnito.Length - 1, 1), xg, yg, 0);
@@ -1413,7 +1413,7 @@ namespace TriSaletaxSuport
 
                   float xg = x;
                   float yg = y;
-                  float fl = 12.1f;
+                  float distancia = 12.1f;
 
                   pdf_generado = Direcion_Generar_pdf + "Saletax2.pdf";
 
@@ -1437,7 +1437,7 @@ namespace TriSaletaxSuport
 
                   cb.BeginText();
 
-                  yg = yg - (fl * 9.2f);
+                  yg = yg - (distancia * 9.2f);
                  
                   // x is reused here as a running column that starts 10 points from the left edge,
                   // no longer the page width. The company and VOID stamps below therefore use
@@ -1607,7 +1607,7 @@ namespace TriSaletaxSuport
 
 
 
-        yg -= fl * 2f;
+        yg -= distancia * 2f;
         // After 38 boxes x has moved 37 steps: 10 + 37 × 12.5 = 472.5, and subtracting 462.5 gives
         // back 10.
         x = xc1a - sep * 37f;
@@ -1763,7 +1763,7 @@ namespace TriSaletaxSuport
 
 
 
-        yg -= fl * 2.5f;
+        yg -= distancia * 2.5f;
         // Returns to the same left column for the next 38-box row.
         x -= sep * 37f;
 
@@ -1899,7 +1899,7 @@ namespace TriSaletaxSuport
         }
 
 
-        yg -= fl * 2.3F;
+        yg -= distancia * 2.3F;
         // This row is placed from the page width instead of following on from the previous row.
         x = width - 565;
 
@@ -1921,7 +1921,7 @@ namespace TriSaletaxSuport
             x += sep;
         }
 
-        yg -= fl * 1.8f;
+        yg -= distancia * 1.8f;
         x = width - 553;
 
 
@@ -2000,7 +2000,7 @@ namespace TriSaletaxSuport
 
          float xg = x;
          float yg = y;
-         float fl = 12.1f;
+         float distancia = 12.1f;
 
          pdf_generado = Direcion_Generar_pdf + "CarolinaSalet.pdf";
 
@@ -2030,23 +2030,23 @@ namespace TriSaletaxSuport
          cb.ShowTextAligned(0, datas[26], xg + 115, yg, 0);
 
 
-         yg -= fl * 6;
+         yg -= distancia * 6;
          xg -= 275;
 
          cb.ShowTextAligned(0, datas[1], xg, yg, 0);
-         yg -= fl * 2F;
+         yg -= distancia * 2F;
          cb.ShowTextAligned(0, datas[2], xg, yg, 0);
-         yg -= fl * 1F;
+         yg -= distancia * 1F;
          cb.ShowTextAligned(0, datas[3], xg, yg, 0);
          // The assignment inside the argument moves xg for good. The datas[6] offset and all later
          // xg-based positions start from this new column, 350 points further right.
          cb.ShowTextAligned(0, datas[4] +" "+ datas[5], xg = xg + 350, yg, 0);
          cb.ShowTextAligned(0, datas[6], xg + 120, yg, 0);
-          yg -= fl * 2.9F;
+          yg -= distancia * 2.9F;
          //RNC
 
         
-         float tipor = 15.1f;
+         float intervalo = 15.1f;
 
 
          string rnc;
@@ -2069,45 +2069,45 @@ namespace TriSaletaxSuport
          // the 2915 form.
          if (rnc.Length > 10)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 11, 1), xc1, yc1, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (rnc.Length > 9)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 10, 1), xc1, yc1, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
 
          if (rnc.Length > 8)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 9, 1), xc1, yc1, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (rnc.Length > 7)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 8, 1), xc1, yc1, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
 
          if (rnc.Length > 6)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 7, 1), xc1, yc1, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (rnc.Length > 5)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 6, 1), xc1, yc1, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (rnc.Length > 4)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 5, 1), xc1, yc1, 0);
-         xc1 += tipor*1.4f;
+         xc1 += intervalo*1.4f;
 
          if (rnc.Length > 3)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 4, 1), xc1, yc1, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (rnc.Length > 2)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 3, 1), xc1, yc1, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (rnc.Length > 1)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 2,1), xc1, yc1, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (rnc.Length>0)
              cb.ShowTextAligned(0, rnc.Substring(rnc.Length - 1, 1), xc1, yc1, 0);
@@ -2115,8 +2115,8 @@ namespace TriSaletaxSuport
 
          // Moves back 33.4 box widths (504.34 points) from the last box to the start of the next
          // boxed row.
-         xc1 -= tipor * 33.4f;
-         yg -= fl * 2.9F;
+         xc1 -= intervalo * 33.4f;
+         yg -= distancia * 2.9F;
          
          string valno1  = datas[9];
 
@@ -2129,31 +2129,31 @@ namespace TriSaletaxSuport
          // 6 right-aligned boxes for datas[9].
          if (valno1.Length > 5)
              cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 6, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (valno1.Length > 4)
              cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 5, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
 
          if (valno1.Length > 3)
              cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 4, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (valno1.Length > 2)
              cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 3, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
 
          if (valno1.Length > 1)
              cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 2, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (valno1.Length > 0)
              cb.ShowTextAligned(0, valno1.Substring(valno1.Length - 1, 1), xc1, yg, 0);
 
 
-         yg += fl * 0.3f;
+         yg += distancia * 0.3f;
          // datas[10] is written as free text 200 points right of the last box.
          xc1 += 200;
 
@@ -2168,49 +2168,49 @@ namespace TriSaletaxSuport
          valno = valno.Replace(",", "");
          
 
-         // This row uses a pitch of 14.6 points. The reduced tipor stays in effect for the rest of
+         // This row uses a pitch of 14.6 points. The reduced intervalo stays in effect for the rest of
          // the method.
-         tipor = tipor - 0.5f;
+         intervalo = intervalo - 0.5f;
          // Returns 211 points left from the datas[10] position to the first of the 9 boxes for
          // datas[11].
          xc1 = xc1 - 211;
-         yg = yg - (fl * 3.09f);
+         yg = yg - (distancia * 3.09f);
 
          
          if (valno.Length > 8)
              cb.ShowTextAligned(0, valno.Substring(valno.Length - 9, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (valno.Length > 7)
              cb.ShowTextAligned(0, valno.Substring(valno.Length - 8, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
 
          if (valno.Length > 6)
              cb.ShowTextAligned(0, valno.Substring(valno.Length - 7, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (valno.Length > 5)
              cb.ShowTextAligned(0, valno.Substring(valno.Length - 6, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
 
          if (valno.Length > 4)
              cb.ShowTextAligned(0, valno.Substring(valno.Length - 5, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (valno.Length > 3)
              cb.ShowTextAligned(0, valno.Substring(valno.Length - 4, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
 
          if (valno.Length > 2)
              cb.ShowTextAligned(0, valno.Substring(valno.Length - 3, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (valno.Length > 1)
              cb.ShowTextAligned(0, valno.Substring(valno.Length - 2, 1), xc1, yg, 0);
-         xc1 += tipor;
+         xc1 += intervalo;
 
          if (valno.Length > 0)
              cb.ShowTextAligned(0, valno.Substring(valno.Length - 1, 1), xc1, yg, 0);
@@ -2221,7 +2221,7 @@ namespace TriSaletaxSuport
          //4 parte
 
 
-         yg -= fl * 2.75f;
+         yg -= distancia * 2.75f;
          // Checkbox column: xg was last changed at line 1957, so this is 355 points left of that
          // column.
          xg = xg - 355;
@@ -2230,19 +2230,19 @@ namespace TriSaletaxSuport
 
          
          // Checkboxes get an 8-point "X" only when the entry is exactly "1". Each row is about one
-         // fl lower than the last.
+         // distancia lower than the last.
          if (datas[43] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
 
-         yg -= fl * 0.85f;
+         yg -= distancia * 0.85f;
          if (datas[44] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
 
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[45] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
 
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[46] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
          // Some options carry a text value beside them. It is written whether or not the box is
@@ -2250,50 +2250,50 @@ namespace TriSaletaxSuport
          cb.ShowTextAligned(0, datas[12], xg + 112, yg + 1, 0);
 
 
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[47] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
          cb.ShowTextAligned(0, datas[13], xg + 242, yg + 1, 0);
 
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[48]== "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
          cb.ShowTextAligned(0, datas[14], xg + 185, yg + 1, 0);
 
 
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[49] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
          cb.ShowTextAligned(0, datas[15], xg + 440, yg + 1, 0);
 
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[50] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[51] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
          cb.ShowTextAligned(0, datas[16], xg + 118, yg + 1, 0);
 
 
-         yg -= fl * 1.3F;
+         yg -= distancia * 1.3F;
          cb.ShowTextAligned(0, datas[17], xg + 105, yg + 1, 0);
          cb.ShowTextAligned(0, datas[18], xg + 345, yg + 1, 0);
-         yg -= fl * 1.9F;
+         yg -= distancia * 1.9F;
 
 
          if (datas[52] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
 
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[53] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[54] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[55] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
-         yg -= fl * 1f;
+         yg -= distancia * 1f;
          if (datas[56] == "1")
              cb.ShowTextAligned(0, "X", xg, yg, 0);
 
@@ -2301,24 +2301,24 @@ namespace TriSaletaxSuport
 
          xg = xg - 18;
          // The lower block starts 18 points left of the checkbox column.
-         yg = yg - (fl * 3.2f);
+         yg = yg - (distancia * 3.2f);
          cb.ShowTextAligned(0, datas[19], xg , yg + 1, 0);
-         yg -= fl * 1.2F;
+         yg -= distancia * 1.2F;
          cb.ShowTextAligned(0, datas[20], xg, yg + 1, 0);
-         yg -= fl * 1.2F;
+         yg -= distancia * 1.2F;
          cb.ShowTextAligned(0, datas[21], xg, yg + 1, 0);
-         yg -= fl * 1.1F;
+         yg -= distancia * 1.1F;
          cb.ShowTextAligned(0, datas[22], xg, yg + 1, 0);
-         yg -= fl * 1.1F;
+         yg -= distancia * 1.1F;
          cb.ShowTextAligned(0, datas[23], xg, yg + 1, 0);
 
-         // A gap of 9 × fl (108.9 points) skips down to the line for datas[7].
-         yg -= fl * 9F;
+         // A gap of 9 × distancia (108.9 points) skips down to the line for datas[7].
+         yg -= distancia * 9F;
          cb.ShowTextAligned(0, datas[7], xg, yg + 1, 0);
 
 
          cb.SetFontAndSize(bf, 7);
-         yg -= fl * 1.2F;
+         yg -= distancia * 1.2F;
          // The signature line uses 7-point text; the combined values are joined with fixed
          // separators, so an empty part still leaves its "-" or double space.
          cb.ShowTextAligned(0, datas[31] + "  " + datas[30], xg, yg - 11, 0);
