@@ -71,21 +71,21 @@ namespace TriSaletaxSuport
             {
 
                 StringFormat sf1 = new StringFormat(StringFormatFlags.DirectionRightToLeft);
-                string[] df5 = c.BinRecordLector(dt.SetupyConfig, "");
+                string[] configuracion = c.BinRecordLector(dt.SetupyConfig, "");
                 // Without saved setup, a 20-slot array is built holding only the two offsets read
                 // below, so printing still works at a default position.
-                if(df5 == null)
+                if(configuracion == null)
                 {
-                    df5 = new string[20];
-                    df5[14] = "15";
-                    df5[15] = "15";
+                    configuracion = new string[20];
+                    configuracion[14] = "15";
+                    configuracion[15] = "15";
                 }
                 // With the fallback setup both offsets are "15", so x = 15 + 385 + 130 = 530
                 // before the first column step, and y2 = 15 + 10 = 25 after the point below is
                 // built.
-                float x = (float)c.tranformacadeadouble(df5[14]);
+                float x = (float)c.tranformacadeadouble(configuracion[14]);
                 float y = 40;
-                float y2 = (float)c.tranformacadeadouble(df5[15]);
+                float y2 = (float)c.tranformacadeadouble(configuracion[15]);
                 float y3 = 385;
                 x = x + y3;
                 x += 130;
