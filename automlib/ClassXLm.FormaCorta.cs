@@ -22,44 +22,44 @@ namespace automlib
 			// fixed index below 200 read as "" instead of failing. When several records are
 			// missing they all point at this one array, so a value stored into one of them, such
 			// as fCorta2[6] = "0" further down, shows up in the others too.
-			string[] limpioss = new string[200];
-			for (int r=0;r<limpioss.Length;r++)
+			string[] vacio = new string[200];
+			for (int r=0;r<vacio.Length;r++)
 			{
-				limpioss[r]="";
-				limpioss[r].Trim();
+				vacio[r]="";
+				vacio[r].Trim();
 			} 
 			// A null result means the record does not exist for this client; the checks below rely
 			// on that.
 			string [] fCorta1= c.BinRecordLectorI(clienteid+FCorta1,Servidor);
 			if(fCorta1==null)
-				fCorta1=limpioss;
+				fCorta1=vacio;
 			for(int a=0;a<fCorta1.Length;a++){
 				fCorta1[a].Trim();
 			}
 			string [] fCorta2= c.BinRecordLectorI(clienteid+FCorta2,Servidor);
 			if(fCorta2==null)
-				fCorta2=limpioss;
+				fCorta2=vacio;
 			for(int a=0;a<fCorta2.Length;a++){
 				fCorta2[a].Trim();
 			}
 			string [] fCorta3= c.BinRecordLectorI(clienteid+FCorta3,Servidor);
 			if(fCorta3==null)
-				fCorta3=limpioss;
+				fCorta3=vacio;
 			for(int a=0;a<fCorta3.Length;a++){
 				fCorta3[a].Trim();
 			}
 			string [] Parte1= c.BinRecordLectorI(clienteid+FCortacb,Servidor);
 			if(Parte1==null)
-				Parte1=limpioss;
+				Parte1=vacio;
 			string [] formas= c.BinRecordLectorI(clienteid+FCortaco,Servidor);
 			if(formas==null)
-				formas=limpioss;
+				formas=vacio;
 			for(int a=0;a<formas.Length;a++){
 				formas[a].Trim();
 			}
 			string [] formas2= c.BinRecordLectorI(clienteid+FCortaco2,Servidor);
 			if(formas2==null)
-				formas2=limpioss;
+				formas2=vacio;
 			for(int a=0;a<formas2.Length;a++){
 				formas2[a].Trim();
 			}
@@ -67,7 +67,7 @@ namespace automlib
 			// and with "" in place of Servidor.
 			string []Configuracion= c.BinRecordLectorI(SetupyConfig,"");
 			if(Configuracion==null)
-				Configuracion=limpioss;
+				Configuracion=vacio;
 			string x="";
 			
 			 XmlWriterSettings settings=new XmlWriterSettings();
@@ -1289,13 +1289,13 @@ namespace automlib
 					// A missing record is replaced by the blank array, so the null check further
 					// down always passes.
 					if(Est==null)
-						Est=limpioss;
+						Est=vacio;
 					for(int a=0;a<Est.Length;a++){
 						Est[a].Trim();
 					}
 					string [] Fest= c.BinRecordLectorI(clienteid+AnejoI2,Servidor);
 					if(Fest==null)
-						Fest=limpioss;	
+						Fest=vacio;	
 					for(int a=0;a<Fest.Length;a++){
 						Fest[a].Trim();
 					}

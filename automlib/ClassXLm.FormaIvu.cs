@@ -26,23 +26,23 @@ namespace automlib
             {
                 // Fallback of 200 empty strings used when datas or the setup record is null, so
                 // every index read below stays in range and writes an empty element.
-                string[] DatosVacio = new string[200];
-                for (int i = 0; i < DatosVacio.Length; i++)
+                string[] vacio = new string[200];
+                for (int i = 0; i < vacio.Length; i++)
                 {
-                    DatosVacio[i] = "";
+                    vacio[i] = "";
                     // Trim returns a new string and its result is discarded, so this line changes
                     // nothing.
-                    DatosVacio[i].Trim();
+                    vacio[i].Trim();
                 }
                 if (datas == null)
-                    datas = DatosVacio;
+                    datas = vacio;
                 string[] configuracion;
                 // Preparer details come from the setup record; indexes 1, 2, 6 and 7 form the
                 // name, 5 the phone, 9 the email and 12 the TIN, and the same values fill the
                 // specialist fields later.
                 configuracion = c.BinRecordLectorI(SetupyConfig, "");
                 if (configuracion == null)
-                    configuracion = DatosVacio;
+                    configuracion = vacio;
 
                 string Respuesta = "";
                 // The file is written as UTF-16 and overwritten if it exists. If an exception
