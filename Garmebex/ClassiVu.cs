@@ -34,21 +34,21 @@ namespace Garmebex
                 // A 200-slot array of empty strings serves as the fallback for both datas and the
                 // setup record when either is null, so the index lookups below do not fail on a
                 // null array.
-                string[] data = new string[200];
-                for (Int32 ii = 0; ii < data.Length; ii++)
+                string[] vacio = new string[200];
+                for (Int32 ii = 0; ii < vacio.Length; ii++)
                 {
-                    data[ii] = "";
+                    vacio[ii] = "";
                     // Trim returns a new string and the result is discarded here, so this line
                     // leaves the slot unchanged.
-                    data[ii].Trim();
+                    vacio[ii].Trim();
 
                 }
-                if (datas == null) { datas = data; }
+                if (datas == null) { datas = vacio; }
                 // The setup record supplies the preparer: indices 1, 2, 6 and 7 form the name, 12
                 // the TIN, 5 the phone and 9 the email. The same name and TIN are repeated as
                 // SpecialistName and RegistrationNo.
                 string[] configuracion = c.BinRecordLectorI(dt.SetupyConfig,"");
-                if (configuracion == null) { configuracion = data; }
+                if (configuracion == null) { configuracion = vacio; }
                 string t = "";
 
 
