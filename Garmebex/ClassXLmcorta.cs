@@ -104,13 +104,13 @@ namespace Garmebex
         {
             try
             {
-                int num3;
-                int num4;
-                int num6;
+                int posA1;
+                int indice;
+                int posH;
                 int num7;
-                int num25;
+                int fila;
                 int num27;
-                int num28;
+                int dueno;
                 string[] registro;
                 int index = 0;
                 string[] vacio = new string[200];
@@ -411,7 +411,7 @@ namespace Garmebex
                 writer.WriteAttributeString("NoWithholdingStatements", this.c.Formatint(fCorta1[5]));
                 if (!this.TipoAnejCO)
                 {
-                    int num5 = 0;
+                    int pares = 0;
                     if (fCortaco != null)
                     {
                         // The loop stops after 4 withholding/wage pairs. fCortaco2 is indexed with
@@ -419,13 +419,13 @@ namespace Garmebex
                         // as the pairs written.
                         for (int num26 = 0; num26 < fCortaco.Length; num26++)
                         {
-                            if (num5 == 4)
+                            if (pares == 4)
                             {
                                 break;
                             }
                             writer.WriteElementString("IncomeTaxWithheld", this.c.Formatint(fCortaco[num26]));
                             writer.WriteElementString("WagesCommAllowTips", this.c.Formatint(fCortaco2[num26]));
-                            num5++;
+                            pares++;
                         }
                     }
                 }
@@ -648,34 +648,34 @@ namespace Garmebex
                 // marker. A record with two markers produces two ScheduleA1 elements.
                 if (this.TipoAnejA1 && ((registro = this.c.BinRecordLectorI(clienteid + base.AnejA1, this.Servidor)) != null))
                 {
-                    for (num3 = 0; num3 < registro.Length; num3++)
+                    for (posA1 = 0; posA1 < registro.Length; posA1++)
                     {
-                        if (base.DSP != registro[num3])
+                        if (base.DSP != registro[posA1])
                         {
                             continue;
                         }
                         writer.WriteStartElement("ScheduleA1");
                         writer.WriteStartElement("Part1");
                         writer.WriteStartElement("HeadofHousehold");
-                        if (registro[1 + num3] != "")
+                        if (registro[1 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[1 + num3]);
-                            if (registro[2 + num3] == "")
+                            writer.WriteElementString("Name", registro[1 + posA1]);
+                            if (registro[2 + posA1] == "")
                             {
-                                registro[2 + num3] = "-";
+                                registro[2 + posA1] = "-";
                             }
                             // An empty initial is replaced by "-" in the record itself before it
                             // is written. Dependents below write "-" without changing the record.
-                            writer.WriteElementString("Initial", registro[2 + num3]);
-                            writer.WriteElementString("LastName", registro[3 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[4 + num3]);
-                            writer.WriteElementString("Relationship", registro[6 + num3]);
+                            writer.WriteElementString("Initial", registro[2 + posA1]);
+                            writer.WriteElementString("LastName", registro[3 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[4 + posA1]);
+                            writer.WriteElementString("Relationship", registro[6 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
                             // The head of household category is always written as "J"; dependents
                             // take theirs from the record.
                             writer.WriteElementString("Category", "J");
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[5 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[7 + num3].Replace("-", ""));
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[5 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[7 + posA1].Replace("-", ""));
                         }
                         writer.WriteEndElement();
                         writer.WriteStartElement("Dependents");
@@ -683,177 +683,177 @@ namespace Garmebex
                         // a slot: name +0, initial +1, last +2, second last +3, birth date +4,
                         // relationship +5, category +6, SSN +7. For example, the second slot runs
                         // from +16 to +23.
-                        if (registro[8 + num3] != "")
+                        if (registro[8 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[8 + num3]);
-                            if (registro[9 + num3] == "")
+                            writer.WriteElementString("Name", registro[8 + posA1]);
+                            if (registro[9 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[9 + num3]);
+                                writer.WriteElementString("Initial", registro[9 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[10 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[11 + num3]);
+                            writer.WriteElementString("LastName", registro[10 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[11 + posA1]);
                             // Unlike the other dependent slots, the first one writes no
                             // RelationshipDescription element.
-                            writer.WriteElementString("Relationship", registro[13 + num3]);
-                            writer.WriteElementString("Category", registro[14 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[12 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[15 + num3].Replace("-", ""));
+                            writer.WriteElementString("Relationship", registro[13 + posA1]);
+                            writer.WriteElementString("Category", registro[14 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[12 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[15 + posA1].Replace("-", ""));
                         }
-                        if (registro[16 + num3] != "")
+                        if (registro[16 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[16 + num3]);
-                            if (registro[17 + num3] == "")
+                            writer.WriteElementString("Name", registro[16 + posA1]);
+                            if (registro[17 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[17 + num3]);
+                                writer.WriteElementString("Initial", registro[17 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[18 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[19 + num3]);
-                            writer.WriteElementString("Relationship", registro[21 + num3]);
+                            writer.WriteElementString("LastName", registro[18 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[19 + posA1]);
+                            writer.WriteElementString("Relationship", registro[21 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("Category", registro[22 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[20 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[23 + num3].Replace("-", ""));
+                            writer.WriteElementString("Category", registro[22 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[20 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[23 + posA1].Replace("-", ""));
                         }
-                        if (registro[24 + num3] != "")
+                        if (registro[24 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[24 + num3]);
-                            if (registro[25 + num3] == "")
+                            writer.WriteElementString("Name", registro[24 + posA1]);
+                            if (registro[25 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[25 + num3]);
+                                writer.WriteElementString("Initial", registro[25 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[26 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[27 + num3]);
-                            writer.WriteElementString("Relationship", registro[29 + num3]);
+                            writer.WriteElementString("LastName", registro[26 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[27 + posA1]);
+                            writer.WriteElementString("Relationship", registro[29 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("Category", registro[30 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[28 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[31 + num3].Replace("-", ""));
+                            writer.WriteElementString("Category", registro[30 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[28 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[31 + posA1].Replace("-", ""));
                         }
-                        if (registro[32 + num3] != "")
+                        if (registro[32 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[32 + num3]);
-                            if (registro[33 + num3] == "")
+                            writer.WriteElementString("Name", registro[32 + posA1]);
+                            if (registro[33 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[33 + num3]);
+                                writer.WriteElementString("Initial", registro[33 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[34 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[35 + num3]);
-                            writer.WriteElementString("Relationship", registro[37 + num3]);
+                            writer.WriteElementString("LastName", registro[34 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[35 + posA1]);
+                            writer.WriteElementString("Relationship", registro[37 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("Category", registro[38 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[36 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[39 + num3].Replace("-", ""));
+                            writer.WriteElementString("Category", registro[38 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[36 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[39 + posA1].Replace("-", ""));
                         }
-                        if (registro[40 + num3] != "")
+                        if (registro[40 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[40 + num3]);
-                            if (registro[41 + num3] == "")
+                            writer.WriteElementString("Name", registro[40 + posA1]);
+                            if (registro[41 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[41 + num3]);
+                                writer.WriteElementString("Initial", registro[41 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[42 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[43 + num3]);
-                            writer.WriteElementString("Relationship", registro[45 + num3]);
+                            writer.WriteElementString("LastName", registro[42 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[43 + posA1]);
+                            writer.WriteElementString("Relationship", registro[45 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("Category", registro[46 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[44 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[47 + num3].Replace("-", ""));
+                            writer.WriteElementString("Category", registro[46 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[44 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[47 + posA1].Replace("-", ""));
                         }
-                        if (registro[48 + num3] != "")
+                        if (registro[48 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[48 + num3]);
-                            if (registro[49 + num3] == "")
+                            writer.WriteElementString("Name", registro[48 + posA1]);
+                            if (registro[49 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[49 + num3]);
+                                writer.WriteElementString("Initial", registro[49 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[50 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[51 + num3]);
-                            writer.WriteElementString("Relationship", registro[53 + num3]);
+                            writer.WriteElementString("LastName", registro[50 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[51 + posA1]);
+                            writer.WriteElementString("Relationship", registro[53 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("Category", registro[54 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[52 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[55 + num3].Replace("-", ""));
+                            writer.WriteElementString("Category", registro[54 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[52 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[55 + posA1].Replace("-", ""));
                         }
-                        if (registro[56 + num3] != "")
+                        if (registro[56 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[56 + num3]);
-                            if (registro[57 + num3] == "")
+                            writer.WriteElementString("Name", registro[56 + posA1]);
+                            if (registro[57 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[57 + num3]);
+                                writer.WriteElementString("Initial", registro[57 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[58 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[59 + num3]);
-                            writer.WriteElementString("Relationship", registro[61 + num3]);
+                            writer.WriteElementString("LastName", registro[58 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[59 + posA1]);
+                            writer.WriteElementString("Relationship", registro[61 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("Category", registro[62 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[60 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[63 + num3].Replace("-", ""));
+                            writer.WriteElementString("Category", registro[62 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[60 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[63 + posA1].Replace("-", ""));
                         }
-                        if (registro[64 + num3] != "")
+                        if (registro[64 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[64 + num3]);
-                            if (registro[65 + num3] == "")
+                            writer.WriteElementString("Name", registro[64 + posA1]);
+                            if (registro[65 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[65 + num3]);
+                                writer.WriteElementString("Initial", registro[65 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[66 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[67 + num3]);
-                            writer.WriteElementString("Relationship", registro[69 + num3]);
+                            writer.WriteElementString("LastName", registro[66 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[67 + posA1]);
+                            writer.WriteElementString("Relationship", registro[69 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("Category", registro[70 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[68 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[71 + num3].Replace("-", ""));
+                            writer.WriteElementString("Category", registro[70 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[68 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[71 + posA1].Replace("-", ""));
                         }
-                        if (registro[72 + num3] != "")
+                        if (registro[72 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[72 + num3]);
-                            if (registro[73 + num3] == "")
+                            writer.WriteElementString("Name", registro[72 + posA1]);
+                            if (registro[73 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[73 + num3]);
+                                writer.WriteElementString("Initial", registro[73 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[74 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[75 + num3]);
-                            writer.WriteElementString("Relationship", registro[77 + num3]);
+                            writer.WriteElementString("LastName", registro[74 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[75 + posA1]);
+                            writer.WriteElementString("Relationship", registro[77 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("Category", registro[78 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[76 + num3]));
-                            writer.WriteElementString("SocialSecurityNo", registro[79 + num3].Replace("-", ""));
+                            writer.WriteElementString("Category", registro[78 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[76 + posA1]));
+                            writer.WriteElementString("SocialSecurityNo", registro[79 + posA1].Replace("-", ""));
                         }
                         writer.WriteEndElement();
                         writer.WriteEndElement();
@@ -862,74 +862,74 @@ namespace Garmebex
                         // There are three beneficiary slots of 11 fields each, starting at +80
                         // (80, 91, 102). Their ContributedAmount and the total at +113 are
                         // written raw, without Formatint.
-                        if (registro[80 + num3] != "")
+                        if (registro[80 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[80 + num3]);
-                            if (registro[81 + num3] == "")
+                            writer.WriteElementString("Name", registro[80 + posA1]);
+                            if (registro[81 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[81 + num3]);
+                                writer.WriteElementString("Initial", registro[81 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[82 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[83 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[84 + num3]));
-                            writer.WriteElementString("Relationship", registro[85 + num3]);
+                            writer.WriteElementString("LastName", registro[82 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[83 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[84 + posA1]));
+                            writer.WriteElementString("Relationship", registro[85 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("SocialSecurityNo", registro[86 + num3].Replace("-", ""));
-                            writer.WriteElementString("FinancialInstitution", registro[87 + num3]);
-                            writer.WriteElementString("AccountNumber", registro[88 + num3]);
-                            writer.WriteElementString("EmployersIdNo", registro[89 + num3].Replace("-", ""));
-                            writer.WriteElementString("ContributedAmount", registro[90 + num3]);
+                            writer.WriteElementString("SocialSecurityNo", registro[86 + posA1].Replace("-", ""));
+                            writer.WriteElementString("FinancialInstitution", registro[87 + posA1]);
+                            writer.WriteElementString("AccountNumber", registro[88 + posA1]);
+                            writer.WriteElementString("EmployersIdNo", registro[89 + posA1].Replace("-", ""));
+                            writer.WriteElementString("ContributedAmount", registro[90 + posA1]);
                         }
-                        if (registro[91 + num3] != "")
+                        if (registro[91 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[91 + num3]);
-                            if (registro[92 + num3] == "")
+                            writer.WriteElementString("Name", registro[91 + posA1]);
+                            if (registro[92 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[92 + num3]);
+                                writer.WriteElementString("Initial", registro[92 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[93 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[94 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[95 + num3]));
-                            writer.WriteElementString("Relationship", registro[96 + num3]);
+                            writer.WriteElementString("LastName", registro[93 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[94 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[95 + posA1]));
+                            writer.WriteElementString("Relationship", registro[96 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("SocialSecurityNo", registro[97 + num3].Replace("-", ""));
-                            writer.WriteElementString("FinancialInstitution", registro[98 + num3]);
-                            writer.WriteElementString("AccountNumber", registro[99 + num3]);
-                            writer.WriteElementString("EmployersIdNo", registro[100 + num3].Replace("-", ""));
-                            writer.WriteElementString("ContributedAmount", registro[101 + num3]);
+                            writer.WriteElementString("SocialSecurityNo", registro[97 + posA1].Replace("-", ""));
+                            writer.WriteElementString("FinancialInstitution", registro[98 + posA1]);
+                            writer.WriteElementString("AccountNumber", registro[99 + posA1]);
+                            writer.WriteElementString("EmployersIdNo", registro[100 + posA1].Replace("-", ""));
+                            writer.WriteElementString("ContributedAmount", registro[101 + posA1]);
                         }
-                        if (registro[102 + num3] != "")
+                        if (registro[102 + posA1] != "")
                         {
-                            writer.WriteElementString("Name", registro[102 + num3]);
-                            if (registro[103 + num3] == "")
+                            writer.WriteElementString("Name", registro[102 + posA1]);
+                            if (registro[103 + posA1] == "")
                             {
                                 writer.WriteElementString("Initial", "-");
                             }
                             else
                             {
-                                writer.WriteElementString("Initial", registro[103 + num3]);
+                                writer.WriteElementString("Initial", registro[103 + posA1]);
                             }
-                            writer.WriteElementString("LastName", registro[104 + num3]);
-                            writer.WriteElementString("SecondLastName", registro[105 + num3]);
-                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[106 + num3]));
-                            writer.WriteElementString("Relationship", registro[107 + num3]);
+                            writer.WriteElementString("LastName", registro[104 + posA1]);
+                            writer.WriteElementString("SecondLastName", registro[105 + posA1]);
+                            writer.WriteElementString("DateOfBirth", this.fc.formatofechaCCYY_MM_DDEfile(registro[106 + posA1]));
+                            writer.WriteElementString("Relationship", registro[107 + posA1]);
                             writer.WriteElementString("RelationshipDescription", "");
-                            writer.WriteElementString("SocialSecurityNo", registro[108 + num3].Replace("-", ""));
-                            writer.WriteElementString("FinancialInstitution", registro[109 + num3]);
-                            writer.WriteElementString("AccountNumber", registro[110 + num3]);
-                            writer.WriteElementString("EmployersIdNo", registro[111 + num3].Replace("-", ""));
-                            writer.WriteElementString("ContributedAmount", registro[112 + num3]);
+                            writer.WriteElementString("SocialSecurityNo", registro[108 + posA1].Replace("-", ""));
+                            writer.WriteElementString("FinancialInstitution", registro[109 + posA1]);
+                            writer.WriteElementString("AccountNumber", registro[110 + posA1]);
+                            writer.WriteElementString("EmployersIdNo", registro[111 + posA1].Replace("-", ""));
+                            writer.WriteElementString("ContributedAmount", registro[112 + posA1]);
                         }
                         writer.WriteEndElement();
-                        writer.WriteElementString("TotalContributions", registro[113 + num3]);
+                        writer.WriteElementString("TotalContributions", registro[113 + posA1]);
                         writer.WriteEndElement();
                         writer.WriteEndElement();
                     }
@@ -946,20 +946,20 @@ namespace Garmebex
                         writer.WriteStartElement("Item1");
                         writer.WriteStartElement("ColumnA");
                         writer.WriteStartElement("TaxWithHeld");
-                        num4 = 0;
+                        indice = 0;
                         // Only entries that are exactly "0" are skipped; empty strings are still
                         // written through Formatint. A missing detail record lists no amounts.
-                        while (anejoCOW.Length > num4)
+                        while (anejoCOW.Length > indice)
                         {
-                            if (4 == num4)
+                            if (4 == indice)
                             {
                                 break;
                             }
-                            if ("0" != anejoCOW[num4])
+                            if ("0" != anejoCOW[indice])
                             {
-                                writer.WriteElementString("Amount", this.c.Formatint(anejoCOW[num4]));
+                                writer.WriteElementString("Amount", this.c.Formatint(anejoCOW[indice]));
                             }
-                            num4++;
+                            indice++;
                         }
                         writer.WriteEndElement();
                         writer.WriteElementString("Total", this.c.Formatint(anejoCO[5]));
@@ -968,36 +968,36 @@ namespace Garmebex
                         // followed by a total taken from the main CO record.
                         writer.WriteStartElement("ColumnB");
                         writer.WriteStartElement("TaxPayer");
-                        num4 = 0;
-                        while (anejoCOY.Length > num4)
+                        indice = 0;
+                        while (anejoCOY.Length > indice)
                         {
-                            if (4 == num4)
+                            if (4 == indice)
                             {
                                 break;
                             }
-                            if ("0" != anejoCOY[num4])
+                            if ("0" != anejoCOY[indice])
                             {
-                                writer.WriteElementString("Amount", this.c.Formatint(anejoCOY[num4]));
+                                writer.WriteElementString("Amount", this.c.Formatint(anejoCOY[indice]));
                             }
-                            num4++;
+                            indice++;
                         }
                         writer.WriteEndElement();
                         writer.WriteElementString("Total", this.c.Formatint(anejoCO[6]));
                         writer.WriteEndElement();
                         writer.WriteStartElement("ColumnC");
                         writer.WriteStartElement("Spouse");
-                        num4 = 0;
-                        while (anejoCOX.Length > num4)
+                        indice = 0;
+                        while (anejoCOX.Length > indice)
                         {
-                            if (4 == num4)
+                            if (4 == indice)
                             {
                                 break;
                             }
-                            if ("0" != anejoCOX[num4])
+                            if ("0" != anejoCOX[indice])
                             {
-                                writer.WriteElementString("Amount", this.c.Formatint(anejoCOX[num4]));
+                                writer.WriteElementString("Amount", this.c.Formatint(anejoCOX[indice]));
                             }
-                            num4++;
+                            indice++;
                         }
                         writer.WriteEndElement();
                         writer.WriteElementString("Total", this.c.Formatint(anejoCO[7]));
@@ -1230,158 +1230,158 @@ namespace Garmebex
                 }
                 if (this.TipoAnejH && ((registro = this.c.BinRecordLectorI(clienteid + base.AnejoH, this.Servidor)) != null))
                 {
-                    for (num6 = 0; num6 < registro.Length; num6++)
+                    for (posH = 0; posH < registro.Length; posH++)
                     {
                         // A Schedule H block is emitted only where the marker matches and its
                         // field at +49 is non-empty. Every other offset in the block is relative
-                        // to the marker position num6.
-                        if ((base.DSP == registro[num6]) && (registro[num6 + 49] != ""))
+                        // to the marker position posH.
+                        if ((base.DSP == registro[posH]) && (registro[posH + 49] != ""))
                         {
                             writer.WriteStartElement("ScheduleH");
                             writer.WriteStartElement("Form");
                             valor = "";
                             // Each of these choices is a group of "1" flags where the last one set
                             // wins. If no flag is set, the element is written empty.
-                            if (registro[51 + num6] == "1")
+                            if (registro[51 + posH] == "1")
                             {
                                 valor = "TaxPayer";
                             }
-                            if (registro[52 + num6] == "1")
+                            if (registro[52 + posH] == "1")
                             {
                                 valor = "Spouse";
                             }
                             writer.WriteElementString("RecipientPension", valor);
                             valor = "";
-                            if (registro[56 + num6] == "1")
+                            if (registro[56 + posH] == "1")
                             {
                                 valor = "Ela";
                             }
-                            if (registro[57 + num6] == "1")
+                            if (registro[57 + posH] == "1")
                             {
                                 valor = "Federal";
                             }
-                            if (registro[58 + num6] == "1")
+                            if (registro[58 + posH] == "1")
                             {
                                 valor = "Private";
                             }
                             writer.WriteElementString("PensionGranted", valor);
                             valor = "";
-                            if (registro[53 + num6] == "1")
+                            if (registro[53 + posH] == "1")
                             {
                                 valor = "PR";
                             }
-                            if (registro[54 + num6] == "1")
+                            if (registro[54 + posH] == "1")
                             {
                                 valor = "USA";
                             }
-                            if (registro[55 + num6] == "1")
+                            if (registro[55 + posH] == "1")
                             {
                                 valor = "Other";
                             }
                             writer.WriteElementString("PlaceServicePerformed", valor);
                             // The date is built as [3]-[2]-[1] from the block start and written
                             // without going through FormatDat.
-                            writer.WriteElementString("DateReceivingPension", registro[3 + num6] + "-" + registro[2 + num6] + "-" + registro[1 + num6]);
+                            writer.WriteElementString("DateReceivingPension", registro[3 + posH] + "-" + registro[2 + posH] + "-" + registro[1 + posH]);
                             writer.WriteStartElement("Part1");
-                            writer.WriteElementString("CostAnnuity", this.c.Formatint(registro[5 + num6]));
+                            writer.WriteElementString("CostAnnuity", this.c.Formatint(registro[5 + posH]));
                             writer.WriteStartElement("PensionReceivedPreviousYRS");
                             // The first year/amount pair is always written, even when empty. Up to
                             // four more are added only when their year is filled. The fifth pair
                             // stores its amount before its year ([43] amount, [44] year). The
                             // bare Amount after the pairs is the subtotal.
-                            writer.WriteElementString("Year", registro[19 + num6]);
-                            writer.WriteElementString("Amount", this.c.Formatint(registro[23 + num6]));
-                            if (registro[20 + num6] != "")
+                            writer.WriteElementString("Year", registro[19 + posH]);
+                            writer.WriteElementString("Amount", this.c.Formatint(registro[23 + posH]));
+                            if (registro[20 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[20 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[24 + num6]));
+                                writer.WriteElementString("Year", registro[20 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[24 + posH]));
                             }
-                            if (registro[21 + num6] != "")
+                            if (registro[21 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[21 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[25 + num6]));
+                                writer.WriteElementString("Year", registro[21 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[25 + posH]));
                             }
-                            if (registro[22 + num6] != "")
+                            if (registro[22 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[22 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[26 + num6]));
+                                writer.WriteElementString("Year", registro[22 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[26 + posH]));
                             }
-                            if (registro[44 + num6] != "")
+                            if (registro[44 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[44 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[43 + num6]));
+                                writer.WriteElementString("Year", registro[44 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[43 + posH]));
                             }
-                            writer.WriteElementString("Amount", this.c.Formatint(registro[6 + num6]));
+                            writer.WriteElementString("Amount", this.c.Formatint(registro[6 + posH]));
                             writer.WriteEndElement();
                             writer.WriteStartElement("Less");
                             writer.WriteStartElement("A.TaxablePension");
                             // This uses the same layout as the previous-years list: a leading
                             // pair, then optional pairs, and the fifth pair again stores amount
                             // then year ([45], [46]).
-                            writer.WriteElementString("Year", registro[27 + num6]);
-                            writer.WriteElementString("Amount", this.c.Formatint(registro[31 + num6]));
-                            if (registro[28 + num6] != "")
+                            writer.WriteElementString("Year", registro[27 + posH]);
+                            writer.WriteElementString("Amount", this.c.Formatint(registro[31 + posH]));
+                            if (registro[28 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[28 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[32 + num6]));
+                                writer.WriteElementString("Year", registro[28 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[32 + posH]));
                             }
-                            if (registro[29 + num6] != "")
+                            if (registro[29 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[29 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[33 + num6]));
+                                writer.WriteElementString("Year", registro[29 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[33 + posH]));
                             }
-                            if (registro[30 + num6] != "")
+                            if (registro[30 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[30 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[34 + num6]));
+                                writer.WriteElementString("Year", registro[30 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[34 + posH]));
                             }
-                            if (registro[46 + num6] != "")
+                            if (registro[46 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[46 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[45 + num6]));
+                                writer.WriteElementString("Year", registro[46 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[45 + posH]));
                             }
-                            writer.WriteElementString("Amount", this.c.Formatint(registro[7 + num6]));
+                            writer.WriteElementString("Amount", this.c.Formatint(registro[7 + posH]));
                             writer.WriteEndElement();
                             writer.WriteStartElement("B.TaxExempt");
                             // The pattern repeats: a leading pair, optional pairs, and the fifth
                             // stored as amount [47] then year [48].
-                            writer.WriteElementString("Year", registro[35 + num6]);
-                            writer.WriteElementString("Amount", this.c.Formatint(registro[39 + num6]));
-                            if (registro[36 + num6] != "")
+                            writer.WriteElementString("Year", registro[35 + posH]);
+                            writer.WriteElementString("Amount", this.c.Formatint(registro[39 + posH]));
+                            if (registro[36 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[36 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[40 + num6]));
+                                writer.WriteElementString("Year", registro[36 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[40 + posH]));
                             }
-                            if (registro[37 + num6] != "")
+                            if (registro[37 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[37 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[41 + num6]));
+                                writer.WriteElementString("Year", registro[37 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[41 + posH]));
                             }
-                            if (registro[38 + num6] != "")
+                            if (registro[38 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[38 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[42 + num6]));
+                                writer.WriteElementString("Year", registro[38 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[42 + posH]));
                             }
-                            if (registro[48 + num6] != "")
+                            if (registro[48 + posH] != "")
                             {
-                                writer.WriteElementString("Year", registro[48 + num6]);
-                                writer.WriteElementString("Amount", this.c.Formatint(registro[47 + num6]));
+                                writer.WriteElementString("Year", registro[48 + posH]);
+                                writer.WriteElementString("Amount", this.c.Formatint(registro[47 + posH]));
                             }
-                            writer.WriteElementString("Amount", this.c.Formatint(registro[8 + num6]));
+                            writer.WriteElementString("Amount", this.c.Formatint(registro[8 + posH]));
                             writer.WriteEndElement();
                             writer.WriteEndElement();
-                            writer.WriteElementString("Total", this.c.Formatint(registro[9 + num6]));
-                            writer.WriteElementString("CostPension", this.c.Formatint(registro[10 + num6]));
-                            writer.WriteElementString("CostRecovered", this.c.Formatint(registro[11 + num6]));
+                            writer.WriteElementString("Total", this.c.Formatint(registro[9 + posH]));
+                            writer.WriteElementString("CostPension", this.c.Formatint(registro[10 + posH]));
+                            writer.WriteElementString("CostRecovered", this.c.Formatint(registro[11 + posH]));
                             writer.WriteEndElement();
                             writer.WriteStartElement("Part2");
-                            writer.WriteElementString("TotalAmountReceived", this.c.Formatint(registro[12 + num6]));
-                            writer.WriteElementString("TaxExemptAmount", this.c.Formatint(registro[13 + num6]));
-                            writer.WriteElementString("PensionIncomeLess", this.c.Formatint(registro[14 + num6]));
-                            writer.WriteElementString("CostRecovered", this.c.Formatint(registro[15 + num6]));
-                            writer.WriteElementString("PensionIncomeExcess", this.c.Formatint(registro[16 + num6]));
-                            writer.WriteElementString("TaxablePensionIncome", this.c.Formatint(registro[17 + num6]));
-                            writer.WriteElementString("TaxWithheldOnAnnuity", this.c.Formatint(registro[18 + num6]));
+                            writer.WriteElementString("TotalAmountReceived", this.c.Formatint(registro[12 + posH]));
+                            writer.WriteElementString("TaxExemptAmount", this.c.Formatint(registro[13 + posH]));
+                            writer.WriteElementString("PensionIncomeLess", this.c.Formatint(registro[14 + posH]));
+                            writer.WriteElementString("CostRecovered", this.c.Formatint(registro[15 + posH]));
+                            writer.WriteElementString("PensionIncomeExcess", this.c.Formatint(registro[16 + posH]));
+                            writer.WriteElementString("TaxablePensionIncome", this.c.Formatint(registro[17 + posH]));
+                            writer.WriteElementString("TaxWithheldOnAnnuity", this.c.Formatint(registro[18 + posH]));
                             writer.WriteEndElement();
                             writer.WriteEndElement();
                             writer.WriteEndElement();
@@ -1410,20 +1410,20 @@ namespace Garmebex
                     }
                     if (anejoI != null)
                     {
-                        num28 = 0;
-                        // This loop runs exactly twice, with num28 = 0 and then num28 = 40. The
+                        dueno = 0;
+                        // This loop runs exactly twice, with dueno = 0 and then dueno = 40. The
                         // first pass is labelled Taxpayer and the second Spouse, each reading its
-                        // fields at num28 + 1 through num28 + 22. The first record must
+                        // fields at dueno + 1 through dueno + 22. The first record must
                         // therefore hold at least 63 entries.
-                        while (num28 < 60)
+                        while (dueno < 60)
                         {
                             valor = "";
                             writer.WriteStartElement("ScheduleI");
-                            if (num28 == 0)
+                            if (dueno == 0)
                             {
                                 valor = "Taxpayer";
                             }
-                            if (num28 == 40)
+                            if (dueno == 40)
                             {
                                 valor = "Spouse";
                             }
@@ -1432,84 +1432,84 @@ namespace Garmebex
                             writer.WriteElementString("FillIn", valor);
                             writer.WriteStartElement("Part1");
                             writer.WriteStartElement("MealsEntertainment");
-                            writer.WriteElementString("TotalExpenses", this.c.Formatint(anejoI[1 + num28]));
-                            writer.WriteElementString("ReimbursedExpenses", this.c.Formatint(anejoI[2 + num28]));
-                            writer.WriteElementString("Difference1B", this.c.Formatint(anejoI[3 + num28]));
-                            writer.WriteElementString("Difference1A", this.c.Formatint(anejoI[4 + num28]));
-                            writer.WriteElementString("Enter50percent", this.c.Formatint(anejoI[5 + num28]));
+                            writer.WriteElementString("TotalExpenses", this.c.Formatint(anejoI[1 + dueno]));
+                            writer.WriteElementString("ReimbursedExpenses", this.c.Formatint(anejoI[2 + dueno]));
+                            writer.WriteElementString("Difference1B", this.c.Formatint(anejoI[3 + dueno]));
+                            writer.WriteElementString("Difference1A", this.c.Formatint(anejoI[4 + dueno]));
+                            writer.WriteElementString("Enter50percent", this.c.Formatint(anejoI[5 + dueno]));
                             writer.WriteEndElement();
                             writer.WriteStartElement("OtherExpenses");
-                            writer.WriteElementString("CostMaintenanceUniforms", this.c.Formatint(anejoI[6 + num28]));
-                            writer.WriteElementString("UnionDues", this.c.Formatint(anejoI[7 + num28]));
-                            writer.WriteElementString("EducationMaterials", this.c.Formatint(anejoI[8 + num28]));
-                            writer.WriteElementString("TechicalBooks", this.c.Formatint(anejoI[9 + num28]));
-                            writer.WriteElementString("EducationalImprovements", this.c.Formatint(anejoI[10 + num28]));
-                            writer.WriteElementString("Depreciation", this.c.Formatint(anejoI[11 + num28]));
-                            writer.WriteElementString("OtherExpenses", this.c.Formatint(anejoI[12 + num28]));
-                            writer.WriteElementString("TotalOtherExpenses", this.c.Formatint(anejoI[13 + num28]));
-                            writer.WriteElementString("ReimbursementExpenses", this.c.Formatint(anejoI[14 + num28]));
-                            writer.WriteElementString("Diference", this.c.Formatint(anejoI[15 + num28]));
-                            writer.WriteElementString("Line2hExceeds", this.c.Formatint(anejoI[16 + num28]));
+                            writer.WriteElementString("CostMaintenanceUniforms", this.c.Formatint(anejoI[6 + dueno]));
+                            writer.WriteElementString("UnionDues", this.c.Formatint(anejoI[7 + dueno]));
+                            writer.WriteElementString("EducationMaterials", this.c.Formatint(anejoI[8 + dueno]));
+                            writer.WriteElementString("TechicalBooks", this.c.Formatint(anejoI[9 + dueno]));
+                            writer.WriteElementString("EducationalImprovements", this.c.Formatint(anejoI[10 + dueno]));
+                            writer.WriteElementString("Depreciation", this.c.Formatint(anejoI[11 + dueno]));
+                            writer.WriteElementString("OtherExpenses", this.c.Formatint(anejoI[12 + dueno]));
+                            writer.WriteElementString("TotalOtherExpenses", this.c.Formatint(anejoI[13 + dueno]));
+                            writer.WriteElementString("ReimbursementExpenses", this.c.Formatint(anejoI[14 + dueno]));
+                            writer.WriteElementString("Diference", this.c.Formatint(anejoI[15 + dueno]));
+                            writer.WriteElementString("Line2hExceeds", this.c.Formatint(anejoI[16 + dueno]));
                             writer.WriteEndElement();
-                            writer.WriteElementString("TotalOrdinary", this.c.Formatint(anejoI[17 + num28]));
-                            writer.WriteElementString("WagesCommissions", this.c.Formatint(anejoI[18 + num28]));
-                            writer.WriteElementString("FederalGovermentWages", this.c.Formatint(anejoI[19 + num28]));
-                            writer.WriteElementString("TotalWages", this.c.Formatint(anejoI[20 + num28]));
-                            writer.WriteElementString("MultiplyLine6", this.c.Formatint(anejoI[21 + num28]));
-                            writer.WriteElementString("DeductionOrdinaryExpenses", this.c.Formatint(anejoI[22 + num28]));
+                            writer.WriteElementString("TotalOrdinary", this.c.Formatint(anejoI[17 + dueno]));
+                            writer.WriteElementString("WagesCommissions", this.c.Formatint(anejoI[18 + dueno]));
+                            writer.WriteElementString("FederalGovermentWages", this.c.Formatint(anejoI[19 + dueno]));
+                            writer.WriteElementString("TotalWages", this.c.Formatint(anejoI[20 + dueno]));
+                            writer.WriteElementString("MultiplyLine6", this.c.Formatint(anejoI[21 + dueno]));
+                            writer.WriteElementString("DeductionOrdinaryExpenses", this.c.Formatint(anejoI[22 + dueno]));
                             writer.WriteEndElement();
                             writer.WriteStartElement("Part2");
                             writer.WriteStartElement("DetailsOfDepreciation");
-                            long num29 = 0L;
+                            long totaldepreciacion = 0L;
                             if (anejoI2 != null)
                             {
-                                num25 = 0;
+                                fila = 0;
                                 // The depreciation record is read in rows of 9 fields:
                                 // classification, three date parts, cost, prior depreciation,
                                 // useful life, current-year depreciation, and an owner code at +8.
                                 // The code "1" belongs to the taxpayer and "2" to the spouse. A
                                 // record whose length is not a multiple of 9 reads past its end on
                                 // the last row.
-                                while (num25 < anejoI2.Length)
+                                while (fila < anejoI2.Length)
                                 {
-                                    if (((valor == "Taxpayer") && (anejoI2[num25] != "")) && ("1" == anejoI2[num25 + 8]))
+                                    if (((valor == "Taxpayer") && (anejoI2[fila] != "")) && ("1" == anejoI2[fila + 8]))
                                     {
-                                        writer.WriteElementString("PropertyClassification", anejoI2[num25]);
+                                        writer.WriteElementString("PropertyClassification", anejoI2[fila]);
                                         // For the taxpayer, the date parts are joined with "-" and
                                         // passed through Formatint before FormatDat. The spouse
                                         // row below joins them with "/" and calls FormatDat
                                         // directly.
-                                        writer.WriteElementString("DateAcquired", this.fc.FormatDat(this.c.Formatint(anejoI2[num25 + 1] + "-" + anejoI2[num25 + 2] + "-" + anejoI2[num25 + 3])));
-                                        writer.WriteElementString("CostOrOtherBasis", this.c.Formatint(anejoI2[num25 + 4]));
-                                        writer.WriteElementString("DepreciationClaimed", this.c.Formatint(anejoI2[num25 + 5]));
-                                        writer.WriteElementString("EstimatedUsefullLife", anejoI2[num25 + 6]);
-                                        writer.WriteElementString("DepreciationClaimedThisYear", this.c.Formatint(anejoI2[num25 + 7]));
-                                        num29 += this.c.tranformacadealong(anejoI2[num25 + 7]);
+                                        writer.WriteElementString("DateAcquired", this.fc.FormatDat(this.c.Formatint(anejoI2[fila + 1] + "-" + anejoI2[fila + 2] + "-" + anejoI2[fila + 3])));
+                                        writer.WriteElementString("CostOrOtherBasis", this.c.Formatint(anejoI2[fila + 4]));
+                                        writer.WriteElementString("DepreciationClaimed", this.c.Formatint(anejoI2[fila + 5]));
+                                        writer.WriteElementString("EstimatedUsefullLife", anejoI2[fila + 6]);
+                                        writer.WriteElementString("DepreciationClaimedThisYear", this.c.Formatint(anejoI2[fila + 7]));
+                                        totaldepreciacion += this.c.tranformacadealong(anejoI2[fila + 7]);
                                     }
-                                    if (((valor == "Spouse") && (anejoI2[num25] != "")) && ("2" == anejoI2[num25 + 8]))
+                                    if (((valor == "Spouse") && (anejoI2[fila] != "")) && ("2" == anejoI2[fila + 8]))
                                     {
-                                        writer.WriteElementString("PropertyClassification", anejoI2[num25]);
-                                        writer.WriteElementString("DateAcquired", this.fc.FormatDat(anejoI2[num25 + 1] + "/" + anejoI2[num25 + 2] + "/" + anejoI2[num25 + 3]));
-                                        writer.WriteElementString("CostOrOtherBasis", this.c.Formatint(anejoI2[num25 + 4]));
-                                        writer.WriteElementString("DepreciationClaimed", this.c.Formatint(anejoI2[num25 + 5]));
-                                        writer.WriteElementString("EstimatedUsefullLife", anejoI2[num25 + 6]);
-                                        writer.WriteElementString("DepreciationClaimedThisYear", this.c.Formatint(anejoI2[num25 + 7]));
-                                        num29 += this.c.tranformacadealong(anejoI2[num25 + 7]);
+                                        writer.WriteElementString("PropertyClassification", anejoI2[fila]);
+                                        writer.WriteElementString("DateAcquired", this.fc.FormatDat(anejoI2[fila + 1] + "/" + anejoI2[fila + 2] + "/" + anejoI2[fila + 3]));
+                                        writer.WriteElementString("CostOrOtherBasis", this.c.Formatint(anejoI2[fila + 4]));
+                                        writer.WriteElementString("DepreciationClaimed", this.c.Formatint(anejoI2[fila + 5]));
+                                        writer.WriteElementString("EstimatedUsefullLife", anejoI2[fila + 6]);
+                                        writer.WriteElementString("DepreciationClaimedThisYear", this.c.Formatint(anejoI2[fila + 7]));
+                                        totaldepreciacion += this.c.tranformacadealong(anejoI2[fila + 7]);
                                     }
-                                    num25 += 9;
+                                    fila += 9;
                                 }
                             }
                             writer.WriteEndElement();
-                            // num29 is this year's depreciation of the rows written above.
-                            writer.WriteElementString("Total", this.c.Formatint(num29.ToString("##,###,###,###,###")));
+                            // totaldepreciacion is this year's depreciation of the rows written above.
+                            writer.WriteElementString("Total", this.c.Formatint(totaldepreciacion.ToString("##,###,###,###,###")));
                             writer.WriteEndElement();
                             writer.WriteEndElement();
-                            num28 += 40;
+                            dueno += 40;
                         }
                     }
                 }
                 valor = "";
-                int num30 = 0;
+                int posW2 = 0;
                 if (this.TipoW2)
                 {
                     // If the read returns null, the W2 element is written empty.
@@ -1517,29 +1517,29 @@ namespace Garmebex
                     writer.WriteStartElement("W2");
                     if (registro != null)
                     {
-                        while (num30 < registro.Length)
+                        while (posW2 < registro.Length)
                         {
                             // Every occurrence of the marker starts one W2 Form. Fields are read
                             // up to marker + 51, so each marker needs 51 more entries after it.
-                            if (registro[num30] == base.DSP)
+                            if (registro[posW2] == base.DSP)
                             {
                                 writer.WriteStartElement("Form");
-                                writer.WriteElementString("FirstName", registro[18 + num30]);
-                                writer.WriteElementString("SurName", registro[39 + num30]);
+                                writer.WriteElementString("FirstName", registro[18 + posW2]);
+                                writer.WriteElementString("SurName", registro[39 + posW2]);
                                 // The employee address is made from four fields joined with single
                                 // spaces. Empty fields still add a space, for example "A  C D".
-                                writer.WriteElementString("EmployeesMailingAddress", registro[16 + num30] + " " + registro[17 + num30] + " " + registro[19 + num30] + " " + registro[22 + num30]);
-                                writer.WriteElementString("EmployersName", registro[24 + num30]);
-                                writer.WriteElementString("EmployersMailingAddress", registro[25 + num30] + " " + registro[26 + num30] + " " + registro[27 + num30] + " " + registro[28 + num30]);
-                                writer.WriteElementString("EmployersTelephoneNumber", registro[29 + num30]);
-                                writer.WriteElementString("PensionDate", this.fc.FormatDat(registro[30 + num30]));
-                                writer.WriteElementString("CeaseOfOperationsDate", this.fc.FormatDat(registro[31 + num30]));
-                                writer.WriteElementString("ControlNumber", registro[38 + num30]);
-                                writer.WriteElementString("SocialSecurityNo", registro[1 + num30].Replace("-", ""));
+                                writer.WriteElementString("EmployeesMailingAddress", registro[16 + posW2] + " " + registro[17 + posW2] + " " + registro[19 + posW2] + " " + registro[22 + posW2]);
+                                writer.WriteElementString("EmployersName", registro[24 + posW2]);
+                                writer.WriteElementString("EmployersMailingAddress", registro[25 + posW2] + " " + registro[26 + posW2] + " " + registro[27 + posW2] + " " + registro[28 + posW2]);
+                                writer.WriteElementString("EmployersTelephoneNumber", registro[29 + posW2]);
+                                writer.WriteElementString("PensionDate", this.fc.FormatDat(registro[30 + posW2]));
+                                writer.WriteElementString("CeaseOfOperationsDate", this.fc.FormatDat(registro[31 + posW2]));
+                                writer.WriteElementString("ControlNumber", registro[38 + posW2]);
+                                writer.WriteElementString("SocialSecurityNo", registro[1 + posW2].Replace("-", ""));
                                 valor = "";
                                 // Only "1" maps to "M"; any other value, including empty, gives
                                 // "S".
-                                if ("1" == registro[34 + num30])
+                                if ("1" == registro[34 + posW2])
                                 {
                                     valor = "M";
                                 }
@@ -1549,27 +1549,27 @@ namespace Garmebex
                                 }
                                 writer.WriteElementString("CivilStatus", valor);
                                 valor = "";
-                                writer.WriteElementString("EmployersIdentNo", registro[32 + num30].Replace("-", ""));
-                                writer.WriteElementString("CostOfPensionorAnnuity", this.c.Formatint(registro[20 + num30]));
-                                writer.WriteElementString("Wages", this.c.Formatint(registro[2 + num30]));
-                                writer.WriteElementString("Commissions", this.c.Formatint(registro[3 + num30]));
-                                writer.WriteElementString("Allowances", this.c.Formatint(registro[4 + num30]));
-                                writer.WriteElementString("Tips", this.c.Formatint(registro[5 + num30]));
-                                writer.WriteElementString("Total", this.c.Formatint(registro[51 + num30]));
-                                writer.WriteElementString("ReimbursedExpenses", this.c.Formatint(registro[6 + num30]));
-                                writer.WriteElementString("TaxWithheld", this.c.Formatint(registro[7 + num30]));
-                                writer.WriteElementString("RetirementFund", this.c.Formatint(registro[8 + num30]));
-                                writer.WriteElementString("ContributionsToCODA", this.c.Formatint(registro[9 + num30]));
-                                writer.WriteElementString("SalariesUnderAct324", this.c.Formatint(registro[10 + num30]));
-                                writer.WriteElementString("SocialSecurityWages", this.c.Formatint(registro[33 + num30]));
-                                writer.WriteElementString("SocialSecurityTaxWithheld", this.c.Formatint(registro[11 + num30]));
-                                writer.WriteElementString("MedicareWagesAndTips", this.c.Formatint(registro[21 + num30]));
-                                writer.WriteElementString("MedicareTaxWithheld", this.c.Formatint(registro[12 + num30]));
-                                writer.WriteElementString("SocialSecurityTips", this.c.Formatint(registro[13 + num30]));
-                                writer.WriteElementString("UncollectedSocialSecurityTaxOnTips", this.c.Formatint(registro[14 + num30]));
-                                writer.WriteElementString("UncollectedMedicareTaxOnTips", this.c.Formatint(registro[15 + num30]));
+                                writer.WriteElementString("EmployersIdentNo", registro[32 + posW2].Replace("-", ""));
+                                writer.WriteElementString("CostOfPensionorAnnuity", this.c.Formatint(registro[20 + posW2]));
+                                writer.WriteElementString("Wages", this.c.Formatint(registro[2 + posW2]));
+                                writer.WriteElementString("Commissions", this.c.Formatint(registro[3 + posW2]));
+                                writer.WriteElementString("Allowances", this.c.Formatint(registro[4 + posW2]));
+                                writer.WriteElementString("Tips", this.c.Formatint(registro[5 + posW2]));
+                                writer.WriteElementString("Total", this.c.Formatint(registro[51 + posW2]));
+                                writer.WriteElementString("ReimbursedExpenses", this.c.Formatint(registro[6 + posW2]));
+                                writer.WriteElementString("TaxWithheld", this.c.Formatint(registro[7 + posW2]));
+                                writer.WriteElementString("RetirementFund", this.c.Formatint(registro[8 + posW2]));
+                                writer.WriteElementString("ContributionsToCODA", this.c.Formatint(registro[9 + posW2]));
+                                writer.WriteElementString("SalariesUnderAct324", this.c.Formatint(registro[10 + posW2]));
+                                writer.WriteElementString("SocialSecurityWages", this.c.Formatint(registro[33 + posW2]));
+                                writer.WriteElementString("SocialSecurityTaxWithheld", this.c.Formatint(registro[11 + posW2]));
+                                writer.WriteElementString("MedicareWagesAndTips", this.c.Formatint(registro[21 + posW2]));
+                                writer.WriteElementString("MedicareTaxWithheld", this.c.Formatint(registro[12 + posW2]));
+                                writer.WriteElementString("SocialSecurityTips", this.c.Formatint(registro[13 + posW2]));
+                                writer.WriteElementString("UncollectedSocialSecurityTaxOnTips", this.c.Formatint(registro[14 + posW2]));
+                                writer.WriteElementString("UncollectedMedicareTaxOnTips", this.c.Formatint(registro[15 + posW2]));
                                 valor = "";
-                                if ("1" == registro[35 + num30])
+                                if ("1" == registro[35 + posW2])
                                 {
                                     valor = "Y";
                                 }
@@ -1579,7 +1579,7 @@ namespace Garmebex
                                 }
                                 writer.WriteElementString("PensionIncome", valor);
                                 valor = "";
-                                if ("1" == registro[36 + num30])
+                                if ("1" == registro[36 + posW2])
                                 {
                                     valor = "Y";
                                 }
@@ -1590,7 +1590,7 @@ namespace Garmebex
                                 writer.WriteElementString("FederalIncome", valor);
                                 writer.WriteEndElement();
                             }
-                            num30++;
+                            posW2++;
                         }
                     }
                     writer.WriteEndElement();
@@ -1606,8 +1606,8 @@ namespace Garmebex
                 // The refund amount stored during Part4 decides what goes into the Payment block.
                 // When it converts to zero or less, the payment date and amount properties are
                 // cleared here. The caller sees them cleared after the method returns.
-                int num31 = this.c.tranformacadeainte(this.CantidadaReint);
-                if (num31 <= 0)
+                int reintegro = this.c.tranformacadeainte(this.CantidadaReint);
+                if (reintegro <= 0)
                 {
                     this.fechapagoarealisar = "";
                     this.pagoaefectuarElectr = "";
