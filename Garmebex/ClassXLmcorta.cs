@@ -184,13 +184,13 @@ namespace Garmebex
                 string valor = "";
                 // The file is UTF-8 with an XML declaration and indentation, and each attribute
                 // goes on its own line.
-                XmlWriterSettings settings1 = new XmlWriterSettings();
-                settings1.Indent = true;
-                settings1.OmitXmlDeclaration = false;
-                settings1.ConformanceLevel = ConformanceLevel.Document;
-                settings1.NewLineOnAttributes = true;
-                settings1.Encoding = System.Text.Encoding.UTF8;
-                XmlWriter writer = XmlWriter.Create(achivoaguardar, settings1);
+                XmlWriterSettings settings = new XmlWriterSettings();
+                settings.Indent = true;
+                settings.OmitXmlDeclaration = false;
+                settings.ConformanceLevel = ConformanceLevel.Document;
+                settings.NewLineOnAttributes = true;
+                settings.Encoding = System.Text.Encoding.UTF8;
+                XmlWriter writer = XmlWriter.Create(achivoaguardar, settings);
                 // The root element uses prefix n1 in the short-form namespace. The schemaLocation
                 // attribute pairs that same namespace URI with the schema file name, so the two
                 // must change together.
