@@ -1117,12 +1117,12 @@ namespace automlib
 						for(int a=0;a<formas.Length;a++)
 						{
 							// The record holds one block per pension form, each starting with a
-							// "separador" marker and followed by 58 fields at offsets 1 to 58 from
+							// DSP marker and followed by 58 fields at offsets 1 to 58 from
 							// it. A block is written only when the field at offset 49 is filled
 							// in. Reading that field means at least 49 entries must follow every
 							// marker, or the index fails. Each block produces its own ScheduleH
 							// element, so several forms give several sibling ScheduleH elements.
-							if(("separador"==formas[a])&&(formas[a+49]!=""))
+							if((DSP==formas[a])&&(formas[a+49]!=""))
 							{
 								writer.WriteStartElement("ScheduleH");
 								writer.WriteStartElement("Form");
@@ -1447,10 +1447,10 @@ namespace automlib
 					if(Wdos!=null){
 						for(int a=0;a<Wdos.Length;a++)
 						{
-							// Each W2 form starts at a "separador" marker, with its fields at
+							// Each W2 form starts at a DSP marker, with its fields at
 							// offsets 1 to 51 from it, so at least 51 entries must follow every
 							// marker. Civil status is M for "1" and S for anything else.
-							if(Wdos[a]=="separador"){
+							if(Wdos[a]==DSP){
 								writer.WriteStartElement("Form");
 								writer.WriteElementString("FirstName",Wdos[a+18]);
 								writer.WriteElementString("SurName",Wdos[a+39]);
