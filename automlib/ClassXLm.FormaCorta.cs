@@ -68,7 +68,7 @@ namespace automlib
 			string []Configuracion= c.BinRecordLectorI(SetupyConfig,"");
 			if(Configuracion==null)
 				Configuracion=vacio;
-			string x="";
+			string valor="";
 			
 			 XmlWriterSettings settings=new XmlWriterSettings();
 				settings.Indent=true;
@@ -95,22 +95,22 @@ namespace automlib
 			// Only "1" counts as deceased. In that case the date is built from indexes 53, 54 and
 			// 55 in that order and joined with '-', for example "03-15-2008".
 			if(heding[36]=="1"){
-			x="Y";
+			valor="Y";
 				//muereste año
 				
-				writer.WriteElementString("DeseasedDuringTheYear",x);
+				writer.WriteElementString("DeseasedDuringTheYear",valor);
 				writer.WriteElementString("DeseasedDate",heding[53] + "-" + heding[54] + "-" +  heding[55]);
 
 			}else{
-			x="N";
-				writer.WriteElementString("DeseasedDuringTheYear",x);
+			valor="N";
+				writer.WriteElementString("DeseasedDuringTheYear",valor);
 			
 			}
 			// Amended is written only when the flag is "1". In every other case the element is
 			// left out entirely instead of being written as "N".
 			if(heding[35]=="1"){
-				x="Y";
-				writer.WriteElementString("Amended",x);
+				valor="Y";
+				writer.WriteElementString("Amended",valor);
 
 				//enmendada
 			}
@@ -139,12 +139,12 @@ namespace automlib
 
 			// Any value other than "1", including an empty one, is written as F.
 			if(heding[30]=="1"){
-				x="M";
+				valor="M";
 			}else{
-				x="F";
+				valor="F";
 			}
 			//heding 30
-			writer.WriteElementString("Sex",x);
+			writer.WriteElementString("Sex",valor);
 			if(heding[12]!=""){
 				// The date is written only when heding[12] is filled in. Its parts are taken in
 				// the order 12, 11, 10 and joined with a backslash, for example "12\25\1970". This
@@ -155,19 +155,19 @@ namespace automlib
 				writer.WriteElementString("SpousesDateofBirth",heding[8] + "\\" + heding[3] + "\\" + heding[2]);//fecha de cumpleaños conyuge
 			}
 			if(heding[29]=="1"){
-				x="Y";
+				valor="Y";
 			}else{
-				x="N";
+				valor="N";
 				}
-				writer.WriteElementString("ChangeofAddress",x);
+				writer.WriteElementString("ChangeofAddress",valor);
 			//cambio de direccion
 			if(heding[42]!=""){
 				if(heding[42]=="1"){
-				x="S";
+				valor="S";
 				}else{
-				x="E";
+				valor="E";
 				}
-				writer.WriteElementString("ReturnLanguage",x);
+				writer.WriteElementString("ReturnLanguage",valor);
 				//leguaje de retorno
 			}
 			
@@ -198,37 +198,37 @@ namespace automlib
 		// are always written. Each one is Y only for "1" and N otherwise, including when the
 		// record is missing.
 		if(Parte1[1]=="1"){
-				x="Y";
-				writer.WriteElementString("USCitizen",x);//Indica si es o no ciudadano de EEUU
+				valor="Y";
+				writer.WriteElementString("USCitizen",valor);//Indica si es o no ciudadano de EEUU
 		}else{
-			x="N";
-			writer.WriteElementString("USCitizen",x);//Indica si es o no ciudadano de EEUU
+			valor="N";
+			writer.WriteElementString("USCitizen",valor);//Indica si es o no ciudadano de EEUU
 		}
 				if(Parte1[2]=="1"){
-				x="Y";
-				writer.WriteElementString("PRResident",x);//Indica si es o no residente Puerto Rico
+				valor="Y";
+				writer.WriteElementString("PRResident",valor);//Indica si es o no residente Puerto Rico
 		}else{
-			x="N";
-				writer.WriteElementString("PRResident",x);//Indica si es o no residente Puerto Rico
+			valor="N";
+				writer.WriteElementString("PRResident",valor);//Indica si es o no residente Puerto Rico
 
 			
 			}
 		if(Parte1[3]=="1"){
-			x="Y";
-				writer.WriteElementString("LotteryIncome",x);//Inica si tiene o no ingresos de la loteria
+			valor="Y";
+				writer.WriteElementString("LotteryIncome",valor);//Inica si tiene o no ingresos de la loteria
 		}else{
-			x="N";
-				writer.WriteElementString("LotteryIncome",x);//Inica si tiene o no ingresos de la loteria
+			valor="N";
+				writer.WriteElementString("LotteryIncome",valor);//Inica si tiene o no ingresos de la loteria
 
 			
 			}
 		if(Parte1[4]=="1"){
-				x="Y";
+				valor="Y";
 				
-				writer.WriteElementString("RaceTrackWinnings",x);//ingresos de hipodromo
+				writer.WriteElementString("RaceTrackWinnings",valor);//ingresos de hipodromo
 		}else{
-			x="N";
-				writer.WriteElementString("RaceTrackWinnings",x);//ingresos de hipodromo
+			valor="N";
+				writer.WriteElementString("RaceTrackWinnings",valor);//ingresos de hipodromo
 			
 			}
 			if(Parte1[5]=="1"){
@@ -245,19 +245,19 @@ namespace automlib
 			}else{
 				writer.WriteElementString("AsumePayment","N");
 			}
-			x="";
+			valor="";
 		
 			// These checks are independent, so when several flags are set the last one checked
 			// wins. If none is "1", the element is written empty.
 			if (Parte1[12] == "1")
-				x="G";
+				valor="G";
 			if (Parte1[13]=="1")
-				x="H";
+				valor="H";
 			if (Parte1[14]=="1")
-				x="I";
+				valor="I";
 			if (Parte1[15]=="1")
-				x="J";
-			writer.WriteElementString("HighestSourceOfIncome",x);
+				valor="J";
+			writer.WriteElementString("HighestSourceOfIncome",valor);
 			if(fCorta1[1]!=""){
 				writer.WriteElementString("TaxpayerOcupation",fCorta1[1]);//Ocupasion primera de contribuyente 
 			}
@@ -268,26 +268,26 @@ namespace automlib
 			// The checks run in order, so a later flag overrides an earlier one. For example,
 			// flags 8 and 10 both set gives "4".
 			if(Parte1[7]=="1"){
-				x="1";//solo
+				valor="1";//solo
 			}
 			if(Parte1[8]=="1"){
-				x="2";//casados unidos
+				valor="2";//casados unidos
 			}
 			if(Parte1[9]=="1"){
-				x="3";//casados separados
+				valor="3";//casados separados
 			}
 			if(Parte1[10]=="1"){
-				x="4";//jefe de familia
+				valor="4";//jefe de familia
 			}
-			writer.WriteElementString("FillingStatus",x);
+			writer.WriteElementString("FillingStatus",valor);
 			//estaus civil
-			x="";
+			valor="";
 			// This reads the same flag that selects filing status "4" above.
 			if (Parte1[10] == "1")
-			x="Y";
+			valor="Y";
 			else
-			x="N";
-			writer.WriteElementString("FillInScheduleCO",x);
+			valor="N";
+			writer.WriteElementString("FillInScheduleCO",valor);
 			//ScheduleCV
 			writer.WriteEndElement();
 	writer.WriteStartElement("Part2");
@@ -433,12 +433,12 @@ namespace automlib
 				//inicio de la parte 5
 				writer.WriteStartElement("Part5");
 				// If both flags are "1", Savings wins. If neither is set, TypeAccount is empty.
-				x="";
+				valor="";
 				if(fCorta3[31]=="1")
-					x="Checks";
+					valor="Checks";
 				if(fCorta3[32]=="1")
-					x="Savings";
-				writer.WriteElementString("TypeAccount",x);
+					valor="Savings";
+				writer.WriteElementString("TypeAccount",valor);
 				writer.WriteElementString("RouteNo",fCorta3[23]);
 				writer.WriteElementString("AccountNumber",fCorta3[22]);
 				writer.WriteElementString("AccountInNameof",fCorta3[24]);
@@ -453,13 +453,13 @@ namespace automlib
 				
 				writer.WriteElementString("EmployersIdentificationNo",Configuracion[11]);
 				if(Configuracion[16]=="1"){
-				x="Y";
+				valor="Y";
 					//SELF
 				}
 				else{
-				x="N";
+				valor="N";
 				}
-				writer.WriteElementString("SelfEmployed",x);
+				writer.WriteElementString("SelfEmployed",valor);
 
 				writer.WriteElementString("Address",Configuracion[4]);
 				writer.WriteElementString("Date",fc.fechahuyEfile());
@@ -1131,48 +1131,48 @@ namespace automlib
 								if(formas!=null){
 								    // In each of the three groups of flags, the last flag set to
 								    // "1" wins. If none is set, the element is written empty.
-								    x="";
+								    valor="";
                                     if (formas[51 + a] == "1")
                                     {
-                                        x = "TaxPayer";
+                                        valor = "TaxPayer";
                                        
                                     }
                                     if (formas[52 + a] == "1")
                                     {
-                                        x = "Spouse";
+                                        valor = "Spouse";
                                             
                                     }
-                                    writer.WriteElementString("RecipientPension", x);
-                                    x = "";
+                                    writer.WriteElementString("RecipientPension", valor);
+                                    valor = "";
                                     if (formas[56 + a] == "1")
                                     {
-                                        x = "Ela";
+                                        valor = "Ela";
                                     }
                                     if (formas[57 + a] == "1")
                                     {
-                                        x = "Federal";
+                                        valor = "Federal";
                                     }
                                     if (formas[58 + a] == "1")
                                     {
-                                        x = "Private";
+                                        valor = "Private";
                                     }
-                                    writer.WriteElementString("PensionGranted", x);
-                                    x = "";
+                                    writer.WriteElementString("PensionGranted", valor);
+                                    valor = "";
                                     if (formas[53 + a] == "1")
                                     {
-                                        x = "PR";
+                                        valor = "PR";
                                     }
                                     if (formas[54 + a] == "1")
                                     {
-                                        x = "USA";
+                                        valor = "USA";
                                     }
                                     if (formas[55 + a] == "1")
                                     {
-                                        x = "Other";
+                                        valor = "Other";
                                     }
 
                                 }
-								writer.WriteElementString("PlaceServicePerformed",x);
+								writer.WriteElementString("PlaceServicePerformed",valor);
 								
 								// The date parts are taken at offsets 3, 2, 1 and joined with '-'.
 								// For example, "2005-06-30" if the fields hold year, month and day
@@ -1312,16 +1312,16 @@ namespace automlib
 						
 							writer.WriteStartElement("ScheduleI");
 							
-						x="";
+						valor="";
 						if(a==0){
-							x="TaxPayer";
+							valor="TaxPayer";
 						}
 						if(a==40){
-							x="Spouse";
+							valor="Spouse";
 						}
 						
 							
-								writer.WriteElementString("FillIn",x);
+								writer.WriteElementString("FillIn",valor);
 						//inicio de la parte 1
 							writer.WriteStartElement("Part1");
 							
@@ -1394,7 +1394,7 @@ namespace automlib
 							for(int i=0;i<Fest.Length;i=i+9)
 							{
 								//line 1 property
-								if(x=="TaxPayer"){
+								if(valor=="TaxPayer"){
 								if(Fest[i]!="" && Fest[i+8]=="1" ){
 									writer.WriteElementString("PropertyClassification",Fest[i]);//line 1 propery
 									writer.WriteElementString("DateAcquired",Fest[i+1] + "/" + Fest[i+2] + "/" + Fest[i+3]);//line 2 date
@@ -1405,7 +1405,7 @@ namespace automlib
 									margen+=c.tranformacadealong(Fest[i+7]);
 							}
 								}
-								if(x=="Spouse"){
+								if(valor=="Spouse"){
 								if(Fest[i]!="" && Fest[i+8]=="2" ){
 								writer.WriteElementString("PropertyClassification",Fest[i]);//line 1 propery
 									writer.WriteElementString("DateAcquired",Fest[i+1] + "/" + Fest[i+2] + "/" + Fest[i+3]);//line 2 date
@@ -1438,7 +1438,7 @@ namespace automlib
 					}
 					}
 				
-				x="";
+				valor="";
 				// When the flag is set, the W2 element is written even if the record is missing,
 				// and it is then empty.
 				if(TipoW2){
@@ -1462,14 +1462,14 @@ namespace automlib
 								writer.WriteElementString("CeaseOfOperationsDate",Wdos[a+31]);
 								writer.WriteElementString("ControlNumber",Wdos[a+38]);
 								writer.WriteElementString("SocialSecurityNo",Wdos[a+1]);
-								x="";
+								valor="";
 								if(Wdos[34+a]=="1"){
-									x="M";
+									valor="M";
 								}else{
-									x="S";
+									valor="S";
 								}
-								writer.WriteElementString("CivilStatus",x);
-								x="";
+								writer.WriteElementString("CivilStatus",valor);
+								valor="";
 								writer.WriteElementString("EmployersIdentNo",Wdos[a+32]);
 								writer.WriteElementString("CostOfPensionorAnnuity",Wdos[a+20]);
 								writer.WriteElementString("Wages",Wdos[a+2]);
@@ -1491,20 +1491,20 @@ namespace automlib
 								writer.WriteElementString("SocialSecurityTips",Wdos[a+13]);
 								writer.WriteElementString("UncollectedSocialSecurityTaxOnTips",Wdos[a+14]);
 								writer.WriteElementString("UncollectedMedicareTaxOnTips",Wdos[a+15]);
-								x="";
+								valor="";
 								if(Wdos[35+a]=="1"){
-									x="Y";
+									valor="Y";
 								}else{
-									x="N";
+									valor="N";
 								}
-								writer.WriteElementString("PensionIncome",x);
-								x="";
+								writer.WriteElementString("PensionIncome",valor);
+								valor="";
 								if(Wdos[36+a]=="1"){
-									x="Y";
+									valor="Y";
 								}else{
-									x="N";
+									valor="N";
 								}
-								writer.WriteElementString("FederalIncome",x);
+								writer.WriteElementString("FederalIncome",valor);
 								writer.WriteEndElement();
 							}
 						}
@@ -1519,7 +1519,7 @@ namespace automlib
 				writer.WriteElementString("UserPart4","");
 				writer.WriteElementString("UserPart5","");
 				writer.WriteEndElement();
-				x="";
+				valor="";
 				writer.WriteStartElement("Payment");
 				// The two account-holder names are joined with a single space, so two blank names
 				// give " ".
@@ -1527,12 +1527,12 @@ namespace automlib
 				writer.WriteElementString("AccountNo",fCorta3[22]);
 				writer.WriteElementString("RouteNo",fCorta3[23]);
 				if(fCorta3[31]=="1")
-					x="Checks";
+					valor="Checks";
 				if(fCorta3[32]=="1")
-					x="Savings";
-				writer.WriteElementString("AccountType",x);
+					valor="Savings";
+				writer.WriteElementString("AccountType",valor);
 				// Amount is written only when an account type is set.
-				if(x!=""){
+				if(valor!=""){
 					writer.WriteElementString("Amount",fCorta3[20]);
 				}
 				writer.WriteElementString("TransId","");
